@@ -262,6 +262,28 @@ Partial Public Class ComPorts
     End Sub
 
 
+    ''' <summary>
+    ''' Mono's SerialPort never raises DataReceived. Under Mono this thread polls the open port
+    ''' and hands what has arrived to DataReceived, on a secondary thread as the event would.
+    ''' </summary>
+    Private receivePoll As System.Threading.Thread
+
+    Private Sub StartReceivePoll()
+        If receivePoll IsNot Nothing Then Exit Sub
+        receivePoll = New System.Threading.Thread(Sub()
+                                                      Do
+                                                          System.Threading.Thread.Sleep(10)
+                                                          Try
+                                                              If SelectedPort.IsOpen AndAlso SelectedPort.BytesToRead > 0 Then DataReceived(SelectedPort, Nothing)
+                                                          Catch ex As Exception
+                                                          End Try
+                                                      Loop
+                                                  End Sub)
+        receivePoll.IsBackground = True
+        receivePoll.Start()
+    End Sub
+
+
     Private Sub DisplayException(ByVal moduleName As String, ByVal ex As Exception)
         ' display an Exception error
         Dim lErrorMssage As String
@@ -344,6 +366,7 @@ Partial Public Class ComPorts
                         SelectedPort.WriteTimeout = 5000  '1-input, Timeout for all "Write()" operations
                         AddHandler SelectedPort.DataReceived, SerialDataReceivedEventHandler1
                         AddHandler SelectedPort.ErrorReceived, SerialErrorReceivedEventHandler1
+                        If Type.GetType("Mono.Runtime") IsNot Nothing Then StartReceivePoll()
 
 
                         'the serial port is open so display status, current settings etc

@@ -81,17 +81,17 @@ Public Class FFT_DSP_Panel
         End If
         ' The rate is stored and sent as the list index, not in samples per second: 0 is
         ' Automatic, and "4000 samples/sec" sends "ft,s,2".
-        If CStr(Me.ComboBox1.SelectedIndex) <> ComPorts.allGiDevices.Item(MainForm.CurDevInd).FFT_SampleRate Then
+        If CStr(Me.ComboBox1.SelectedIndex) <> ComPorts.allGiDevices(MainForm.CurDevInd).FFT_SampleRate Then
             Dim nndx As String = ComboBox1.SelectedIndex
             ComPorts.SendComandToTxQueue("ft,s," & nndx)
             CommandCount += 1
         End If
-        If Me.numFFTtrigLevel.Value <> Val(ComPorts.allGiDevices.Item(MainForm.CurDevInd).FFT_TriggerLevel) Then
+        If Me.numFFTtrigLevel.Value <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).FFT_TriggerLevel) Then
             buf = Me.numFFTtrigLevel.Value
             ComPorts.SendComandToTxQueue("ft,t," & buf)
             CommandCount += 1
         End If
-        If Me.numFFT_MNT.Value <> Val(ComPorts.allGiDevices.Item(MainForm.CurDevInd).FFT_NoizeThresh) Then
+        If Me.numFFT_MNT.Value <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).FFT_NoizeThresh) Then
             buf = Me.numFFT_MNT.Value
             ComPorts.SendComandToTxQueue("ft,n," & buf)
             CommandCount += 1
@@ -103,7 +103,7 @@ Public Class FFT_DSP_Panel
         Else
             buf0 = "D"
         End If
-        If ComPorts.allGiDevices.Item(MainForm.CurDevInd).FFT_DampingMode <> buf0 Then
+        If ComPorts.allGiDevices(MainForm.CurDevInd).FFT_DampingMode <> buf0 Then
             ComPorts.SendComandToTxQueue("ft,d," & buf0)
             CommandCount += 1
         End If
@@ -112,7 +112,7 @@ Public Class FFT_DSP_Panel
         Else
             buf = "D"
         End If
-        If ComPorts.allGiDevices.Item(MainForm.CurDevInd).FFT_Mode <> buf Then
+        If ComPorts.allGiDevices(MainForm.CurDevInd).FFT_Mode <> buf Then
             ComPorts.SendComandToTxQueue("ft,m," & buf)
             CommandCount += 1
         End If
@@ -168,7 +168,7 @@ Public Class FFT_DSP_Panel
     Private Function Attenuator_Values_Changed(ByVal TargetLevel As Integer) As Boolean
         Attenuator_Values_Changed = False
         ' Val reads a non-numeric stored value as 0.
-        If Me.numFFT_TL.Value <> Val(ComPorts.allGiDevices.Item(MainForm.CurDevInd).FFT_TargetLevel) Then
+        If Me.numFFT_TL.Value <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).FFT_TargetLevel) Then
             Attenuator_Values_Changed = True
             Exit Function
         End If
@@ -178,7 +178,7 @@ Public Class FFT_DSP_Panel
         Else
             buf = "M"
         End If
-        If buf <> ComPorts.allGiDevices.Item(MainForm.CurDevInd).FFT_AttMode Then
+        If buf <> ComPorts.allGiDevices(MainForm.CurDevInd).FFT_AttMode Then
             Attenuator_Values_Changed = True
             Exit Function
         End If

@@ -731,7 +731,27 @@ Partial Public Class MainForm
         ' ProcessTextboxInput.
         If KeyAscii = 8 Then
             UserPort1.WriteToComPort(Chr(8))
+        ElseIf KeyAscii = 13 Or KeyAscii >= 32 Then
+            typedInput &= e.KeyChar
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Typed characters, Enter as CR, kept until TextChanged shows them in the terminal.
+    ''' </summary>
+    Private typedInput As String = ""
+
+    ''' <summary>
+    ''' Sends what the user typed in the terminal straight to the port. Text that AccessForm
+    ''' appends from the port, and the rewrite in TrimTextBoxContents, were not typed, so they
+    ''' are not sent.
+    ''' </summary>
+    Private Sub ProcessTextboxInput()
+        If UserPort1 IsNot Nothing AndAlso rtbMonitor.TextLength > userInputIndex AndAlso typedInput <> "" Then
+            UserPort1.WriteToComPort(typedInput)
+        End If
+        typedInput = ""
+        userInputIndex = rtbMonitor.TextLength
     End Sub
 
     Private Sub LoadFromEEPROMToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadFromEEPROMToolStripMenuItem.Click

@@ -98,7 +98,7 @@ Partial Public Class MainForm
       ToolStripButton10.Enabled = True
       ' The start branch disabled this item unconditionally, but it is restored only when
       ' InterfaceType is set.
-      If Settings.Default.InterfaceType Then
+      If My.Settings.InterfaceType Then
         SynchroniseAllToolStripMenuItem.Enabled = True
       End If
       FileToolStripMenuItem.Enabled = True

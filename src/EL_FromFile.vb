@@ -1,0 +1,3 @@
+Public Class EL_FromFile
+
+End Class

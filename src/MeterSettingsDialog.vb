@@ -1,0 +1,3 @@
+Public Class MeterSettingsDialog
+
+End Class
