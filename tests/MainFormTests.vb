@@ -9,7 +9,7 @@ Public Class MainFormTests
                    Assert.True(f.Visible)
                    Assert.Equal(myPortNames.Length, f.MyPortSettingsDialog.cmbPort.Items.Count)
                    Assert.Equal(VortexCommunicationUtility.My.MySettings.Default.BitRate, f.MyPortSettingsDialog.cmbBitRate.SelectedItem)
-                   Assert.Contains("CLOSED", f.ToolStripStatusLabel4.Text)
+                   Assert.Contains(Program.PortName & "   9600", f.ToolStripStatusLabel4.Text)
                End Sub)
     End Sub
 

@@ -20,6 +20,9 @@ Public Module Ui
                                           Next
                                       End Sub)
                 uiThread.IsBackground = True
+                ' An exception in one of the program's handlers fails the test instead of
+                ' opening an error dialog that nobody answers.
+                Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
                 uiThread.SetApartmentState(ApartmentState.STA)
                 uiThread.Start()
             End If
@@ -62,13 +65,118 @@ End Module
 ''' </summary>
 Public Module Program
 
+    ''' <summary>The program's side of the line to the stand-in meter (METER_PORT).</summary>
+    Public ReadOnly PortName As String = If(Environment.GetEnvironmentVariable("METER_PORT"), "/dev/ttyACM0")
+
+    ''' <summary>Starts the program with the stand-in meter's line as its saved port.</summary>
     Public Function Main() As MainForm
         Dim f = VortexCommunicationUtility.My.MyProject.Forms.MainForm
         If Not f.Visible Then
+            Meter.Start()
+            VortexCommunicationUtility.My.MySettings.Default.ComPort = PortName
             f.Show()
             Pump(100)
         End If
         Return f
     End Function
+
+End Module
+
+''' <summary>
+''' The stand-in meter and its serial line, started and stopped through stubs/meter-line.sh.
+''' </summary>
+Public Module Meter
+
+    Public ReadOnly Root As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
+
+    Public Sub Start()
+        Script("start")
+    End Sub
+
+    Public Sub [Stop]()
+        Script("stop")
+    End Sub
+
+    Private Sub Script(ByVal action As String)
+        Dim psi As New Diagnostics.ProcessStartInfo("bash", "stubs/meter-line.sh " & action)
+        psi.WorkingDirectory = Root
+        psi.UseShellExecute = False
+        Using p = Diagnostics.Process.Start(psi)
+            p.WaitForExit()
+            If p.ExitCode <> 0 Then Throw New Exception("meter-line.sh " & action & " failed")
+        End Using
+    End Sub
+
+End Module
+
+''' <summary>
+''' Answers the program's modal dialogs (message boxes, file dialogs, its own forms) from a timer
+''' that runs inside the dialog's message loop, as a user would.
+''' </summary>
+Public Module Dialogs
+
+    ''' <summary>Runs the action on the next modal dialog that is shown.</summary>
+    Public Sub OnNext(ByVal act As Action(Of Form))
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               If d Is Nothing Then Exit Sub
+                               t.Stop()
+                               t.Dispose()
+                               act(d)
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Opens a dialog with the open action and runs the act on it inside its message loop; a
+    ''' failure in the act closes the dialog and is thrown here once the dialog has returned.
+    ''' </summary>
+    Public Sub Handle(ByVal open As Action, ByVal act As Action(Of Form))
+        Dim failure As Exception = Nothing
+        OnNext(Sub(d)
+                   Try
+                       act(d)
+                   Catch ex As Exception
+                       failure = ex
+                       d.Close()
+                   End Try
+               End Sub)
+        open()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Closes the next modal dialog with the given answer.</summary>
+    Public Sub Answer(ByVal result As DialogResult)
+        OnNext(Sub(d) d.DialogResult = result)
+    End Sub
+
+    ''' <summary>Types the path into the next file dialog and presses its Open or Save button.</summary>
+    Public Sub ChooseFile(ByVal path As String)
+        OnNext(Sub(d)
+                   d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = path
+                   CType(d.AcceptButton, Button).PerformClick()
+               End Sub)
+    End Sub
+
+End Module
+
+''' <summary>
+''' Tools › Meter Settings: opens the dialog from the main window, shows the task with the given
+''' caption and runs the body on its panel; the dialog then closes.
+''' </summary>
+Public Module MeterSettings
+
+    Public Sub WithTask(ByVal caption As String, ByVal body As Action(Of TaskPanelBase))
+        Dim f = Program.Main()
+        Dialogs.Handle(Sub() f.MeterSettingsToolStripMenuItem.PerformClick(),
+                       Sub(d)
+                           Dim dialog = CType(d, MeterSettingsDialog)
+                           Dim tasks = dialog.TaskTree.Nodes.Cast(Of TreeNode).SelectMany(Function(g) g.Nodes.Cast(Of TreeNode))
+                           dialog.TaskTree.SelectedNode = tasks.First(Function(n) n.Text = caption)
+                           body(CType(dialog.PanelHost.Controls(0), TaskPanelBase))
+                           dialog.Close()
+                       End Sub)
+    End Sub
 
 End Module
