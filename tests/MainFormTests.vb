@@ -13,4 +13,29 @@ Public Class MainFormTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Properties › Port Settings: OK applies a choice, which the status bar shows; Cancel puts
+    ''' the dialog back to the applied values.
+    ''' </summary>
+    <Fact>
+    Public Sub PortSettingsOkAppliesAndCancelRestores()
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   Dim choose = Sub(rate As Integer, button As String)
+                                    Dialogs.Handle(Sub() f.mnuProperties_PortSettings1.PerformClick(),
+                                                   Sub(d)
+                                                       f.MyPortSettingsDialog.cmbBitRate.SelectedItem = rate
+                                                       CType(d.Controls.Find(button, True)(0), Button).PerformClick()
+                                                   End Sub)
+                                End Sub
+                   choose(19200, "btnOK")
+                   Assert.Contains("   19200   ", f.ToolStripStatusLabel4.Text)
+                   choose(4800, "btnCancel")
+                   Assert.Contains("   19200   ", f.ToolStripStatusLabel4.Text)
+                   Assert.Equal(19200, f.MyPortSettingsDialog.cmbBitRate.SelectedItem)
+                   choose(9600, "btnOK")
+                   Assert.Contains("   9600   ", f.ToolStripStatusLabel4.Text)
+               End Sub)
+    End Sub
+
 End Class
