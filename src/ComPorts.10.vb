@@ -399,9 +399,9 @@ Partial Public Class ComPorts
                                 If Not PanelNotExist Then
                                     ' Any mode other than "E" selects RadioButton2.
                                     If temp = "E" Then
-                                        NG_Panel.GetInstance().RadioButton1.Checked = True
+                                        DataLog_Panel.GetInstance().RadioButton1.Checked = True
                                     Else
-                                        NG_Panel.GetInstance().RadioButton2.Checked = True
+                                        DataLog_Panel.GetInstance().RadioButton2.Checked = True
                                     End If
                                 End If
                             End If
