@@ -8,24 +8,65 @@ Partial Class DT_Panel
     'NOTE: The following procedure is required by the Windows Form Designer
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.txtDate = New System.Windows.Forms.TextBox
-        Me.txtTime = New System.Windows.Forms.TextBox
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.txtDate = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtTime = New System.Windows.Forms.TextBox()
         Me.GroupBox2.SuspendLayout()
         Me.SuspendLayout()
         '
+        'DescriptionTextBox
+        '
+        Me.DescriptionTextBox.Multiline = True
+        Me.DescriptionTextBox.Size = New System.Drawing.Size(361, 72)
+        Me.DescriptionTextBox.Text = "Reads the date and time of the meter's clock; ""Reset Values"" reads them again."
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.txtTime)
+        Me.GroupBox2.Controls.Add(Me.Label2)
+        Me.GroupBox2.Controls.Add(Me.txtDate)
+        Me.GroupBox2.Controls.Add(Me.Label1)
+        Me.GroupBox2.Controls.SetChildIndex(Me.ExececuteMethodButton, 0)
+        Me.GroupBox2.Controls.SetChildIndex(Me.ResetValuesButton, 0)
+        Me.GroupBox2.Controls.SetChildIndex(Me.Label1, 0)
+        Me.GroupBox2.Controls.SetChildIndex(Me.txtDate, 0)
+        Me.GroupBox2.Controls.SetChildIndex(Me.Label2, 0)
+        Me.GroupBox2.Controls.SetChildIndex(Me.txtTime, 0)
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(100, 80)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(33, 13)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Date:"
+        '
         'txtDate
         '
-        Me.txtDate.Location = New System.Drawing.Point(20, 20)
+        Me.txtDate.Location = New System.Drawing.Point(183, 77)
         Me.txtDate.Name = "txtDate"
-        Me.txtDate.TabIndex = 0
-        Me.GroupBox2.Controls.Add(Me.txtDate)
+        Me.txtDate.ReadOnly = True
+        Me.txtDate.Size = New System.Drawing.Size(100, 20)
+        Me.txtDate.TabIndex = 1
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(100, 120)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(33, 13)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "Time:"
         '
         'txtTime
         '
-        Me.txtTime.Location = New System.Drawing.Point(20, 46)
+        Me.txtTime.Location = New System.Drawing.Point(183, 117)
         Me.txtTime.Name = "txtTime"
-        Me.txtTime.TabIndex = 1
-        Me.GroupBox2.Controls.Add(Me.txtTime)
+        Me.txtTime.ReadOnly = True
+        Me.txtTime.Size = New System.Drawing.Size(100, 20)
+        Me.txtTime.TabIndex = 3
         '
         'DT_Panel
         '
@@ -36,7 +77,9 @@ Partial Class DT_Panel
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents txtDate As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents txtTime As System.Windows.Forms.TextBox
 
 End Class
