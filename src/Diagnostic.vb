@@ -14,10 +14,11 @@ Public Class Diagnostic
     Friend ComNumHold As Integer = 0
 
     ''' <summary>
-    ''' Only chkMask(0) to chkMask(10) are read, so those entries must be filled in before this
-    ''' runs.
+    ''' Only chkMask(0) to chkMask(10) are read, so those entries are built first, on the first
+    ''' load.
     ''' </summary>
-    Private Sub Diagnostic_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Diagnostic_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If Not FormCompLoaded Then InitializeUserControls()
         ComNum = 0
         For jj As Byte = 0 To 10
             If (chkMask(jj).Checked = True) Then
@@ -46,7 +47,30 @@ Public Class Diagnostic
 
     End Sub
 
+    ''' <summary>
+    ''' Builds the eleven read rows in TableLayoutPanel1: the read number, the label that shows
+    ''' the reply (lblDescr) and the tick box that selects the row for polling (chkMask). Sets
+    ''' FormCompLoaded, so the rows are built once and read replies reach lblDescr.
+    ''' </summary>
     Private Sub InitializeUserControls()
+        For jj As Integer = 0 To 10
+            labels(jj) = New Label
+            labels(jj).TextAlign = ContentAlignment.MiddleLeft
+            labels(jj).Text = "read," & jj
+            TableLayoutPanel1.Controls.Add(labels(jj), 0, jj)
+
+            lblDescr(jj) = New Label
+            lblDescr(jj).Size = New Size(180, 20)
+            lblDescr(jj).TextAlign = ContentAlignment.MiddleLeft
+            lblDescr(jj).Text = ""
+            TableLayoutPanel1.Controls.Add(lblDescr(jj), 1, jj)
+
+            chkMask(jj) = New CheckBox
+            chkMask(jj).Size = New Size(20, 20)
+            AddHandler chkMask(jj).Click, AddressOf CheckBox_Click
+            TableLayoutPanel1.Controls.Add(chkMask(jj), 2, jj)
+        Next
+        FormCompLoaded = True
     End Sub
 
     ''' <summary>

@@ -123,6 +123,7 @@ Public Class LTCalibration
 
     Private Sub LTCalibration_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'if this is the first time called do all the init work
+        If Not LTFormCompLoaded Then InitializeUserControls()
         EELoaded = False
         EELoadActive = True
         Call GetLinTable()
@@ -157,6 +158,42 @@ Public Class LTCalibration
             ' Likewise sends "fc,S" when no condition is stored.
             cmbVolUnitsConditions.SelectedItem = "S"
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Builds the eleven table rows in TableLayoutPanel1 under the headers: the row's radio
+    ''' button, its %F.S. and frequency boxes (disabled until the row is chosen) and its EE
+    ''' index (the %F.S. location; the frequency is at the next one), and attaches the row
+    ''' handlers. Sets LTFormCompLoaded, so this runs once.
+    ''' </summary>
+    Private Sub InitializeUserControls()
+        For i As Integer = 0 To 10
+            rdButton(i) = New RadioButton
+            rdButton(i).Size = New Size(20, 20)
+            AddHandler rdButton(i).Click, AddressOf RadioButton_Click
+            TableLayoutPanel1.Controls.Add(rdButton(i), 0, i)
+
+            txtPFS(i) = New TextBox
+            txtPFS(i).Size = New Size(70, 20)
+            txtPFS(i).BackColor = Color.White
+            txtPFS(i).Enabled = False
+            AddHandler txtPFS(i).KeyPress, AddressOf PFSTextBox_KeyPress
+            TableLayoutPanel1.Controls.Add(txtPFS(i), 1, i)
+
+            txtFreqVal(i) = New TextBox
+            txtFreqVal(i).Size = New Size(130, 20)
+            txtFreqVal(i).BackColor = Color.White
+            txtFreqVal(i).Enabled = False
+            AddHandler txtFreqVal(i).KeyPress, AddressOf FreqTextBox_KeyPress
+            TableLayoutPanel1.Controls.Add(txtFreqVal(i), 2, i)
+
+            labels(i) = New Label
+            labels(i).Size = New Size(50, 20)
+            labels(i).TextAlign = ContentAlignment.MiddleLeft
+            labels(i).Text = (108 - 2 * i).ToString
+            TableLayoutPanel1.Controls.Add(labels(i), 3, i)
+        Next
+        LTFormCompLoaded = True
     End Sub
 
     Friend Function GetLinTable() As Integer

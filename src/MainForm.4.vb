@@ -791,4 +791,51 @@ Partial Public Class MainForm
   Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
     CreateRS485DatabaseFile()
   End Sub
+
+  Private Sub DiagnosticToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagnosticToolStripMenuItem.Click
+    If UserPort1.PortOpen = False Then
+      UserPort1.PortOpen = UserPort1.OpenComPort()
+      UserPort1.ReadyToTransmit = True
+      AccessForm("DisplayCurrentSettings", "", Color.Black)
+      AccessForm("DisplayStatus", "", Color.Black)
+    End If
+
+    Diagnostic.ShowDialog()
+  End Sub
+
+  Private Sub LinearizerCalibrationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinearizerCalibrationToolStripMenuItem.Click
+    If UserPort1.PortOpen = False Then
+      UserPort1.PortOpen = UserPort1.OpenComPort()
+      UserPort1.ReadyToTransmit = True
+      AccessForm("DisplayCurrentSettings", "", Color.Black)
+      AccessForm("DisplayStatus", "", Color.Black)
+    End If
+
+    LTCalibration.ShowDialog()
+  End Sub
+
+  Private Sub ViewHelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewHelpToolStripMenuItem.Click
+    ViewHelp()
+  End Sub
+
+  Private Sub HelpToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpToolStripButton.Click
+    ViewHelp()
+  End Sub
+
+  ''' <summary>
+  ''' The short help shared by Help > View Help and the toolbar's Help button.
+  ''' </summary>
+  Private Sub ViewHelp()
+    MessageBox.Show("To connect: choose the meter's serial port and bit rate under Properties > Port Settings, " & _
+                    "then open it with Commands > Open COM Port (RS-485: pick the device address in the toolbar)." & vbCrLf & vbCrLf & _
+                    "File: process-information and alarm log files, and the RS-485 device list." & vbCrLf & _
+                    "Commands: open or close the port, synchronise, start or stop the process-information update, terminal." & vbCrLf & _
+                    "Tools: meter settings, analog output calibration, configuration files, data log, event log, " & _
+                    "diagnostic, linearizer calibration and RS-485 bus configuration." & vbCrLf & _
+                    "Properties: port settings.", "Help")
+  End Sub
+
+  Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
+    MessageBox.Show(My.Application.Info.ProductName & vbCrLf & "Version " & My.Application.Info.Version.ToString, "About")
+  End Sub
 End Class
