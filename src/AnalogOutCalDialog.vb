@@ -23,11 +23,11 @@ Public Class AnalogOutCalDialog
 
     ''' <summary>
     ''' Sends n to the same setting that write,4,Y switches into test mode, then hides the form.
-    ''' Hide keeps the instance and its fields.
+    ''' Ending the dialog with a result, not Close, keeps the instance and its fields.
     ''' </summary>
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         SendComandToTxQueue("write,4,n")
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 

@@ -85,7 +85,7 @@ Public Class BusSettingsDialog
 
         DataGridView1.Columns.Remove("PresentOnBus") 'presentonBus column also removed 
         DataGridView1.Columns.Clear() 'remove all columns from the grid 
-        Me.Hide() 'Hide the form
+        Me.DialogResult = DialogResult.Cancel 'Hide the form
 
     End Sub
 
@@ -349,7 +349,7 @@ Public Class BusSettingsDialog
         DataGridView1.Columns.Clear()
 
 
-        Me.Hide() 'hides the form after data has been saved 
+        Me.DialogResult = DialogResult.Cancel 'hides the form after data has been saved 
     End Sub
 
     Private Sub DataGridView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown

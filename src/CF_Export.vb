@@ -27,7 +27,7 @@ Public Class CF_Export
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         EE_Export_Active = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Function LoadEEtoArray() As Boolean
@@ -134,6 +134,6 @@ Public Class CF_Export
 
         ' Both the saved and the not-loaded paths end the export and hide the form.
         EE_Export_Active = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 End Class

@@ -74,8 +74,8 @@ Public Class DL_FromEE
     Button1.Enabled = True
     GroupBox1.Enabled = True
 
-    ' Hide keeps this instance and its loaded records for reopening.
-    Me.Hide()
+    ' Ending the dialog with a result keeps this instance and its loaded records for reopening.
+    Me.DialogResult = DialogResult.Cancel
   End Sub
 
   Private Function LoadEEtoArray() As Boolean

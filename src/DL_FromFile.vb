@@ -44,7 +44,7 @@ Public Class DL_FromFile
         Button4.Enabled = True
         Button3.Enabled = True
         ' Hiding keeps the form, its table and its header fields for the next time it is shown.
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>

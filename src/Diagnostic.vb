@@ -74,13 +74,13 @@ Public Class Diagnostic
     End Sub
 
     ''' <summary>
-    ''' Hide rather than Close keeps the mask selections for the next time the form is shown. The
+    ''' Ending the dialog rather than closing it keeps the mask selections for the next time the form is shown. The
     ''' timer is stopped so no reads are queued while the form is hidden.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Timer1.Stop()
         Timer1.Enabled = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 

@@ -474,7 +474,7 @@ Public Class EditConfig
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ReadyToReadEE = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>
@@ -607,9 +607,9 @@ Public Class EditConfig
 
             MessageBox.Show("Meter Configuration Parameters Table has been Up Loaded to the EEPROM." & Chr(13) & Chr(10) & "Click [OK] to continue.", "System Monitor")
             ReadyToReadEE = False
-            ' Hide rather than Close keeps this instance and its controls for the next time it is
+            ' Ending the dialog rather than closing it keeps this instance and its controls for the next time it is
             ' shown.
-            Me.Hide()
+            Me.DialogResult = DialogResult.Cancel
         End If
 
     End Sub

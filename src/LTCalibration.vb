@@ -26,12 +26,12 @@ Public Class LTCalibration
     'This subrutine controls "cancel" button; it stops the EE read sequence and hides
     'the form with no data save
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Stopping the timer ends both the pending frequency reads and the flow polling. Hide
+        ' Stopping the timer ends both the pending frequency reads and the flow polling. Ending the dialog
         ' keeps the instance and its control arrays.
         Timer1.Stop()
         Timer1.Enabled = False
         EELoadActive = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     'this subroutine is the main handler for radiobutton clicks; on click it will control the states of
