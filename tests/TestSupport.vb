@@ -84,6 +84,8 @@ End Module
 
 ''' <summary>
 ''' The stand-in meter and its serial line, started and stopped through stubs/meter-line.sh.
+''' Stop stops only the meter (the line stays, so the program's open port is still good after
+''' Start, which starts the meter again on it).
 ''' </summary>
 Public Module Meter
 
@@ -94,7 +96,7 @@ Public Module Meter
     End Sub
 
     Public Sub [Stop]()
-        Script("stop")
+        Script("stop-meter")
     End Sub
 
     Private Sub Script(ByVal action As String)

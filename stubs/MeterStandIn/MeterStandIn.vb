@@ -31,6 +31,8 @@ Module Program
                     port.Encoding = Encoding.ASCII
                     port.ReadTimeout = SerialPort.InfiniteTimeout
                     port.Open()
+                    ' Commands sent while the meter was stopped are not answered when it starts.
+                    port.DiscardInBuffer()
                     If Verbose Then Console.WriteLine("open " & pos(0) & " " & baud)
                     Dim buf(255) As Byte, line As New StringBuilder()
                     Do
