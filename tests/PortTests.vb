@@ -1,0 +1,167 @@
+Imports VortexCommunicationUtility.ComPorts
+
+''' <summary>
+''' The serial-line jobs of the main window: open/close, terminal, Tx/Rx monitor, synchronise,
+''' time-outs and the HART/RS-485 mode, against the stand-in meter.
+''' </summary>
+Public Class PortTests
+
+    <Fact>
+    Public Sub OpenCloseMenuTogglesThePortAndTheStatusBar()
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   For i = 1 To 2
+                       Dim wasOpen = f.UserPort1.SelectedPort.IsOpen
+                       f.mnuCommands_OpenOrClosePort1.PerformClick()
+                       Assert.NotEqual(wasOpen, f.UserPort1.SelectedPort.IsOpen)
+                       Assert.EndsWith(If(wasOpen, "CLOSED", "OPEN"), f.ToolStripStatusLabel4.Text)
+                       Assert.Equal(If(wasOpen, "Open COM Port", "Close COM Port"), f.mnuCommands_OpenOrClosePort1.Text)
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TerminalSendsTypedCommandAndShowsReply()
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   f.mnu_Commands_OpenTerminal.PerformClick()
+                   Assert.True(f.rtbMonitor.Visible)
+                   Dim start = f.rtbMonitor.TextLength
+                   TypeKeys(f.rtbMonitor, "mi" & vbCr)
+                   Assert.True(Ui.WaitFor(Function() f.rtbMonitor.Text.Substring(start).Contains("MI:")), f.rtbMonitor.Text.Substring(start))
+                   f.ToolStripButton2.PerformClick()
+                   Assert.False(f.rtbMonitor.Visible)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MonitorShowsLastLineSentAndLastReply()
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   Dim monitor = f.MyPortSettingsDialog.chkMonitor.Checked
+                   PortSettings(f, Sub(d) d.chkMonitor.Checked = True)
+                   Try
+                       Assert.True(f.grbTRmonitor.Visible)
+                       Sync(f, f.ToolStripButton3)
+                       Assert.Equal("t,2,s", f.lblTr.Text)
+                       Assert.StartsWith("T2S:", f.lblRs.Text)
+                   Finally
+                       PortSettings(f, Sub(d) d.chkMonitor.Checked = monitor)
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SynchroniseFillsTheStatusBar()
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   Sync(f, f.SynchroniseCurrentToolStripMenuItem)
+                   Dim fields = StatusFields(f)
+                   Assert.Matches("^S/N: \S+$", fields(0))
+                   Assert.Matches("^Size: \S+ inch$", fields(1))
+                   Assert.Matches("^T/P: [YN]$", fields(2))
+                   Assert.Matches("^FS: [0-9.]+ L/min$", fields(3))
+                   Assert.Matches("^FF: \S+", fields(4))
+                   Assert.Matches("^FC: [SAN]$", fields(5))
+                   Assert.Matches("^4-20mA: \S+,\S+$", fields(6))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NoReplyCountsTimeOutsAndShowsTheMessage()
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   Dim rep = f.MyPortSettingsDialog.chkErrorRep.Checked
+                   Dim limit = f.MyPortSettingsDialog.numErrEventLimit.Value
+                   Dim timeOut = f.MyPortSettingsDialog.txtRxTimeOut.Text
+                   PortSettings(f, Sub(d)
+                                       d.chkErrorRep.Checked = True
+                                       d.numErrEventLimit.Value = 2
+                                       d.txtRxTimeOut.Text = "500"
+                                   End Sub)
+                   Dim message As String = Nothing
+                   Meter.Stop()
+                   Try
+                       Dialogs.OnNext(Sub(d)
+                                          message = d.Text
+                                          d.DialogResult = DialogResult.Yes
+                                      End Sub)
+                       f.SynchroniseCurrentToolStripMenuItem.PerformClick()
+                       Assert.True(Ui.WaitFor(Function() f.ToolStripStatusLabel5.Text = "EC:1" OrElse message IsNot Nothing))
+                       Assert.Equal("EC:1", f.ToolStripStatusLabel5.Text)
+                       Assert.True(Ui.WaitFor(Function() message IsNot Nothing))
+                       Assert.Equal("Communication Error", message)
+                       Assert.Equal("EC:0", f.ToolStripStatusLabel5.Text)
+                   Finally
+                       Meter.Start()
+                       Ui.WaitFor(Function() TxQueueTailIndex = 0 AndAlso Not f.tmrRxTimeOut.Enabled)
+                       PortSettings(f, Sub(d)
+                                           d.chkErrorRep.Checked = rep
+                                           d.numErrEventLimit.Value = limit
+                                           d.txtRxTimeOut.Text = timeOut
+                                       End Sub)
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HartModeSendsAddressAndParsesReplies()
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   Sync(f, f.SynchroniseCurrentToolStripMenuItem)
+                   Dim rs232 = StatusFields(f)
+                   PortSettings(f, Sub(d) d.cmbInterfaceType.SelectedItem = "HART/RS-485")
+                   Try
+                       f.ToolStripComboBox1.SelectedItem = "12"
+                       Sync(f, f.SynchroniseCurrentToolStripMenuItem)
+                       Assert.Equal("12,t,2,s", f.lblTr.Text)
+                       Assert.StartsWith("!12,T2S:", f.lblRs.Text)
+                       Assert.Equal(rs232, StatusFields(f))
+                   Finally
+                       f.ToolStripComboBox1.SelectedIndex = 0
+                       PortSettings(f, Sub(d) d.cmbInterfaceType.SelectedItem = "RS-232")
+                   End Try
+                   Assert.True(f.RS232)
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Types the text into the control as the keyboard does: one WM_CHAR message per character to the
+    ''' control's window procedure (SendKeys needs an active window, which Xvfb without a window
+    ''' manager never gives).
+    ''' </summary>
+    Private Shared Sub TypeKeys(ByVal c As Control, ByVal text As String)
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each ch In text
+            wndProc.Invoke(c, {Message.Create(c.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)})
+        Next
+    End Sub
+
+    ''' <summary>Properties › Port Settings: changes the dialog's controls, then OK.</summary>
+    Private Shared Sub PortSettings(ByVal f As MainForm, ByVal change As Action(Of PortSettingsDialog))
+        Dialogs.Handle(Sub() f.mnuProperties_PortSettings1.PerformClick(),
+                       Sub(d)
+                           change(CType(d, PortSettingsDialog))
+                           CType(d, PortSettingsDialog).btnOK.PerformClick()
+                       End Sub)
+    End Sub
+
+    ''' <summary>Clears the device fields, synchronises with the given item and waits for the last reply.</summary>
+    Private Shared Sub Sync(ByVal f As MainForm, ByVal item As ToolStripItem)
+        For Each l In StatusLabels(f)
+            l.Text = ""
+        Next
+        item.PerformClick()
+        Assert.True(Ui.WaitFor(Function() Not f.SyncCurrentActive AndAlso TxQueueTailIndex = 0))
+    End Sub
+
+    Private Shared Function StatusLabels(ByVal f As MainForm) As ToolStripItem()
+        Return {f.ToolStripStatusLabel6, f.ToolStripStatusLabel10, f.ToolStripStatusLabel11, f.ToolStripStatusLabel12,
+                f.ToolStripStatusLabel13, f.ToolStripStatusLabel14, f.ToolStripStatusLabel15}
+    End Function
+
+    Private Shared Function StatusFields(ByVal f As MainForm) As String()
+        Return StatusLabels(f).Select(Function(l) l.Text).ToArray()
+    End Function
+
+End Class
