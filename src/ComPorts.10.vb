@@ -106,7 +106,7 @@ Partial Public Class ComPorts
                                 temp = "&H" + Value
                                 SEL_Cond = CInt(temp)
 
-                                If Not PanelNotExist Then
+                                If Not PanelNotExist4Masks Then
                                     For i = 0 To 15
                                         Mask = 1 << i
                                         ' A bit that is set gives a value above zero, because the

@@ -269,7 +269,7 @@ Partial Public Class ComPorts
         delimiter = ":"
         lpanel_ff_fl = False : lpanel_ff_gs = False : lpanel_gd = False
 
-        lpanel_ff_fl = FindDirectoriesPanel.panelInstance Is Nothing
+        lpanel_ff_fl = CopyFilePanel.panelInstance Is Nothing
         lpanel_ff_gs = FF_Panel.panelInstance Is Nothing
         lpanel_gd = GD_Panel.panelInstance Is Nothing
 

@@ -280,8 +280,8 @@ Partial Public Class ComPorts
                         Else
                             Console.WriteLine("Wrong number of arguments")
                         End If
-                    Case "v" 'means T,1,v or T,2,v
-                        ' v and m require four arguments, whereas the other sub-commands require
+                    Case "V" 'means T,1,V or T,2,V
+                        ' V and M require four arguments, whereas the other sub-commands require
                         ' two.
                         If myCommandInfo.NumOfArg = 4 Then
                             TotalNumOfFieldsToProcess = 2
@@ -336,7 +336,7 @@ Partial Public Class ComPorts
                         Else
                             Console.WriteLine("Wrong number of arguments")
                         End If
-                    Case "m"  'means T,1,m or T,2,m 
+                    Case "M"  'means T,1,M or T,2,M 
                         If myCommandInfo.NumOfArg = 4 Then
                             TotalNumOfFieldsToProcess = 2
                             EndOfSubString = InStr(Reply, Delimiter)
