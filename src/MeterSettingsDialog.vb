@@ -65,6 +65,8 @@ Public Class MeterSettingsDialog
 
     Private Sub MeterSettingsDialog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         PanelHost.Controls.Clear()
+        ' The dialog is shown again later: choosing the same task then shows its panel again.
+        TaskTree.SelectedNode = Nothing
     End Sub
 
 End Class

@@ -84,7 +84,7 @@ Public Class MeterState
                         "stdT=60.0", "stdP=14.696", "nrmT=32.0", "nrmP=14.696", "ogM=0", "ogG=0.6", "ogR=0.6", "ogCT=60", "ogCP=14.7",
                         "ogZ=1.0", "ogW=28.96", "ngM=0", "ngD=0.0448", "ngG=0.6", "ngN2=1.0", "ngCO2=0.5", "ngRT=60", "ngRP=14.73",
                         "faMode=D", "faPV=V", "faHi=1.0", "faLo=0.0", "faDelay=0", "faLatch=0",
-                        "taMode=D", "taLo=0", "taHi=500", "taDelay=0", "taLatch=0",
+                        "taMode=D", "taLo=0", "taHi=250", "taDelay=0", "taLatch=0",
                         "paMode=D", "paLo=0", "paHi=6894757", "paDelay=0", "paLatch=0",
                         "t1Mode=E", "t1PV=V", "t1Start=0.05", "t1Limit=100000", "t2Mode=D", "t2PV=V", "t2Start=0.05", "t2Limit=100000",
                         "poMode=D", "poPV=V", "poUPP=1.0", "poTime=100",
