@@ -4,7 +4,8 @@ Public Class FormsTests
 
     ''' <summary>
     ''' Every window and every task panel of the program can be created and shown: their
-    ''' resources load and their designers run under Mono (panels through their GetInstance).
+    ''' resources load and their designers run under Mono (through their default instances and
+    ''' the panels' GetInstance, as the program reaches them).
     ''' </summary>
     <Fact>
     Public Sub EveryFormAndPanelOpens()
@@ -14,11 +15,10 @@ Public Class FormsTests
                    Dim drained = Function() Ui.WaitFor(Function() TxQueueTailIndex = 0, 30000)
                    Dim types = GetType(MainForm).Assembly.GetTypes()
                    For Each t In types.Where(Function(x) x.IsSubclassOf(GetType(Form)) AndAlso x IsNot GetType(MainForm))
-                       Dim f = CType(Activator.CreateInstance(t, True), Form)
+                       Dim f = CType(CallByName(VortexCommunicationUtility.My.MyProject.Forms, t.Name, CallType.Get), Form)
                        f.Show()
-                       Ui.Pump(50)
-                       f.Close()
                        Assert.True(drained(), t.Name)
+                       f.Close()
                    Next
                    Dim host As New Form
                    host.Show()
