@@ -22,12 +22,13 @@ Public Class AnalogOutCalDialog
     End Sub
 
     ''' <summary>
-    ''' Sends n to the same setting that write,4,Y switches into test mode, then hides the form.
-    ''' Hide keeps the instance and its fields.
+    ''' Sends n to the same setting that write,4,Y switches into test mode, then closes the form.
+    ''' A closed dialog is hidden, not disposed, so the instance keeps its fields; Hide would leave
+    ''' the main window disabled under Mono.
     ''' </summary>
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         SendComandToTxQueue("write,4,n")
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

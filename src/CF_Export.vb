@@ -27,7 +27,7 @@ Public Class CF_Export
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         EE_Export_Active = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Function LoadEEtoArray() As Boolean
@@ -132,8 +132,8 @@ Public Class CF_Export
                             "Please try again! Click [OK] to continue.", "System Monitor")
         End If
 
-        ' Both the saved and the not-loaded paths end the export and hide the form.
+        ' Both the saved and the not-loaded paths end the export and close the form.
         EE_Export_Active = False
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

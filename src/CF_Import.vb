@@ -18,7 +18,7 @@ Public Class CF_Import
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -148,7 +148,7 @@ Public Class CF_Import
             ProgressBar1.Visible = False
             MessageBox.Show("Meter Configuration Parameters Table has been Up Loaded to the EEPROM." & vbCrLf &
                             "Click [OK] to continue.", "System Monitor")
-            Me.Hide()
+            Me.Close()
         End If
 
     End Sub

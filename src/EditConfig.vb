@@ -469,12 +469,12 @@ Public Class EditConfig
     End Sub
 
     ''' <summary>
-    ''' Cancel hides the form instead of closing it. Nothing is sent to the meter, and the instance
-    ''' and any typed text stay as they are.
+    ''' Cancel closes the dialog, which hides it without disposing it. Nothing is sent to the meter,
+    ''' and the instance and any typed text stay as they are.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ReadyToReadEE = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -607,9 +607,9 @@ Public Class EditConfig
 
             MessageBox.Show("Meter Configuration Parameters Table has been Up Loaded to the EEPROM." & Chr(13) & Chr(10) & "Click [OK] to continue.", "System Monitor")
             ReadyToReadEE = False
-            ' Hide rather than Close keeps this instance and its controls for the next time it is
-            ' shown.
-            Me.Hide()
+            ' Closing a dialog hides it without disposing it, so this instance keeps its controls
+            ' for the next time it is shown. Hide would leave the main window disabled under Mono.
+            Me.Close()
         End If
 
     End Sub
