@@ -62,7 +62,7 @@ Public Class ConfigTests
                                                  Assert.Equal("150" & vbTab & "8.25", import.TextBox1.Lines(150))
                                                  OkMessage()
                                                  import.Button1.PerformClick()
-                                                 Assert.True(Ui.WaitFor(Function() Not import.Visible, 60000))
+                                                 Assert.True(Ui.WaitFor(Function() import.DialogResult <> DialogResult.None, 60000))
                                              End Sub)
                    Dim after = ExportedLines(f)
                    restore()
@@ -96,7 +96,7 @@ Public Class ConfigTests
                                                   edit.txtBoxes(14).Text = "Bench 8"
                                                   OkMessage()
                                                   edit.Button2.PerformClick()
-                                                  Assert.True(Ui.WaitFor(Function() Not edit.Visible))
+                                                  Assert.True(Ui.WaitFor(Function() edit.DialogResult <> DialogResult.None))
                                                   edit.txtBoxes(14).Text = ""
                                                   edit.txtBoxes(16).Text = ""
                                               End Sub)
