@@ -11,13 +11,14 @@ Public Class FormsTests
     Public Sub EveryFormAndPanelOpens()
         Ui.Run(Sub()
                    ' Synchronising opens the port, so that the reads the windows queue go out.
-                   Program.Main().SynchroniseCurrentToolStripMenuItem.PerformClick()
+                   Dim main = Program.Main()
+                   main.SynchroniseCurrentToolStripMenuItem.PerformClick()
                    Dim drained = Function() Ui.WaitFor(Function() TxQueueTailIndex = 0, 30000)
                    Dim types = GetType(MainForm).Assembly.GetTypes()
                    For Each t In types.Where(Function(x) x.IsSubclassOf(GetType(Form)) AndAlso x IsNot GetType(MainForm))
                        Dim f = CType(CallByName(VortexCommunicationUtility.My.MyProject.Forms, t.Name, CallType.Get), Form)
                        f.Show()
-                       Assert.True(drained(), t.Name)
+                       Assert.True(drained(), t.Name & ": " & main.rtbStatus.Text)
                        f.Close()
                    Next
                    Dim host As New Form
@@ -27,7 +28,7 @@ Public Class FormsTests
                        host.Controls.Add(panel)
                        Ui.Pump(50)
                        host.Controls.Clear()
-                       Assert.True(drained(), t.Name)
+                       Assert.True(drained(), t.Name & ": " & main.rtbStatus.Text)
                    Next
                    host.Close()
                End Sub)
