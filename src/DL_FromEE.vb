@@ -10,8 +10,7 @@ Public Class DL_FromEE
   Friend DL_Index As Integer
   Friend DL_Start_Index As Integer
   ''' <summary>
-  ''' Upper bound 15872 gives one slot past the End Ind maximum of 15871, which the chart and save
-  ''' loops reach because they run up to DL_Index, one past End Ind once loading finishes.
+  ''' Upper bound 15872 gives one slot past the End Ind maximum of 15871.
   ''' </summary>
   Friend Shared allDLRecords(15872) As DataLogInfo
   Friend myDblArray() As Double = {5.0, 7.5, 10.0, 9.2, 8.5, 3.5}
@@ -67,6 +66,8 @@ Public Class DL_FromEE
   Private Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
     DL_Active = False
     Chart_Active = False
+    Chart1.Titles.Clear()
+    Button4.Text = "View Chart"
     Timer1.Enabled = False
     ProgressBar1.Visible = False
     Label3.Text = ""
@@ -74,8 +75,9 @@ Public Class DL_FromEE
     Button1.Enabled = True
     GroupBox1.Enabled = True
 
-    ' Hide keeps this instance and its loaded records for reopening.
-    Me.Hide()
+    ' Ending the dialog rather than closing it keeps this instance and its loaded records for
+    ' reopening (a Hide leaves the main window disabled under Mono).
+    Me.DialogResult = DialogResult.Cancel
   End Sub
 
   Private Function LoadEEtoArray() As Boolean
@@ -135,6 +137,9 @@ Public Class DL_FromEE
       DL_Index = DL_Index + 1
       ProgressBar1.PerformStep()
       Timer1.Start()
+    ElseIf ComPorts.TxQueueTailIndex > 0 OrElse Not MainForm.UserPort1.ReadyToTransmit Then
+      ' The table is built once the queue is empty and the last reply is in.
+      Timer1.Start()
     Else
       Timer1.Enabled = False
       ProgressBar1.Visible = False
@@ -147,9 +152,9 @@ Public Class DL_FromEE
       '
       dtTest.Rows.Clear()
 
-      ' DL_Index is End Ind + 1 here, so the range covers one index past End Ind; Start 0 and End
-      ' 99 give 101 rows.
-      myEndIndex = DL_Index
+      ' DL_Index is End Ind + 1 here, so the range ends one below it; Start 0 and End 99 give 100
+      ' rows.
+      myEndIndex = DL_Index - 1
 
       For myIndex = DL_Start_Index To myEndIndex Step 1
         If Len(allDLRecords(myIndex).DL_Date) > 0 Then
@@ -252,9 +257,9 @@ Public Class DL_FromEE
         If (mystream IsNot Nothing) Then
           Using writetext As New System.IO.StreamWriter(mystream)
             writetext.WriteLine("Device Info:" & ComPorts.allGiDevices(MainForm.CurDevInd).SerialNumber & "," & TytleString & "," & UnitsString)
-            ' Writes the same Start..DL_Index range as the chart, as tab-separated date, time and
+            ' Writes the same Start..End Ind range as the chart, as tab-separated date, time and
             ' value after a header line of serial, title and units.
-            For myIndex = DL_Start_Index To DL_Index Step 1
+            For myIndex = DL_Start_Index To DL_Index - 1 Step 1
               writetext.WriteLine(allDLRecords(myIndex).DL_Date & vbTab & allDLRecords(myIndex).DL_Time & vbTab & allDLRecords(myIndex).PV_Value)
             Next myIndex
             writetext.Close()

@@ -41,10 +41,13 @@ Public Class DL_FromFile
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Label3.Text = ""
         Chart_Active = False
+        Chart1.Titles.Clear()
+        Button4.Text = "View Chart"
         Button4.Enabled = True
         Button3.Enabled = True
-        ' Hiding keeps the form, its table and its header fields for the next time it is shown.
-        Me.Hide()
+        ' Ending the dialog rather than closing it keeps the form, its table and its header fields
+        ' for the next time it is shown.
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     ''' <summary>
