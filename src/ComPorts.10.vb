@@ -106,7 +106,7 @@ Partial Public Class ComPorts
                                 temp = "&H" + Value
                                 SEL_Cond = CInt(temp)
 
-                                If Not PanelNotExist Then
+                                If Not PanelNotExist4Masks Then
                                     For i = 0 To 15
                                         Mask = 1 << i
                                         ' A bit that is set gives a value above zero, because the
@@ -399,9 +399,9 @@ Partial Public Class ComPorts
                                 If Not PanelNotExist Then
                                     ' Any mode other than "E" selects RadioButton2.
                                     If temp = "E" Then
-                                        NG_Panel.GetInstance().RadioButton1.Checked = True
+                                        DataLog_Panel.GetInstance().RadioButton1.Checked = True
                                     Else
-                                        NG_Panel.GetInstance().RadioButton2.Checked = True
+                                        DataLog_Panel.GetInstance().RadioButton2.Checked = True
                                     End If
                                 End If
                             End If

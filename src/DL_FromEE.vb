@@ -75,8 +75,7 @@ Public Class DL_FromEE
     Button1.Enabled = True
     GroupBox1.Enabled = True
 
-    ' Ending the dialog rather than closing it keeps this instance and its loaded records for
-    ' reopening (a Hide leaves the main window disabled under Mono).
+    ' Ending the dialog with a result keeps this instance and its loaded records for reopening.
     Me.DialogResult = DialogResult.Cancel
   End Sub
 
