@@ -273,7 +273,9 @@ Public Class BusSettingsDialog
 
             ' Grid row i is taken as table row i, which holds only while the grid shows rows in
             ' table order.
-            If DataGridView1.Rows(i).Cells("PresentOnBus").Value.Equals(True) Then 'If the PresentOnBus checkbox is set to true then the Active cell will be set to 1
+            ' A row added in the grid has no checkbox value until it is ticked, so the value is
+            ' compared from the True side.
+            If True.Equals(DataGridView1.Rows(i).Cells("PresentOnBus").Value) Then 'If the PresentOnBus checkbox is set to true then the Active cell will be set to 1
 
                 Row("Active") = "1"
 

@@ -96,9 +96,9 @@ Partial Public Class MainForm
       ToolStripButton8.Enabled = True
       ToolStripButton9.Enabled = True
       ToolStripButton10.Enabled = True
-      ' The start branch disabled this item unconditionally, but it is restored only when
-      ' InterfaceType is set.
-      If My.Settings.InterfaceType Then
+      ' The start branch disabled this item unconditionally; it comes back in HART/RS-485 mode,
+      ' the mode in use now (RS232), as SetPortParameters sets it.
+      If Not RS232 Then
         SynchroniseAllToolStripMenuItem.Enabled = True
       End If
       FileToolStripMenuItem.Enabled = True
@@ -698,7 +698,7 @@ Partial Public Class MainForm
                   If LogCount > 0 Then
                     tempString = tempString & vbTab
                   End If
-                  tempString = tempString & vbTab & allPiDevices(CurDevInd).FlowAlarmReading
+                  tempString = tempString & allPiDevices(CurDevInd).FlowAlarmReading
                 Case 8
                   If allGiDevices(CurDevInd).TPoption = "Y" Then
                     If LogCount > 0 Then
