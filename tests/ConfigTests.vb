@@ -20,11 +20,10 @@ Public Class ConfigTests
                                       Assert.True(Ui.WaitFor(Function() export.EE_Loaded, 60000))
                                       lines = export.TextBox1.Lines.Where(Function(l) l <> "").ToArray()
                                       ' The save dialog's suggested name, then the folder typed in front of it.
-                                      WhenShown(Function(x) x IsNot export AndAlso x.GetType().Name <> "MessageBoxForm",
-                                                Sub(save)
-                                                    name = save.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text
-                                                    Dialogs.ChooseFile(Path.Combine(dir, name & ".epr"))
-                                                End Sub)
+                                      Dialogs.OnNext(Sub(save)
+                                                         name = save.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text
+                                                         Dialogs.ChooseFile(Path.Combine(dir, name & ".epr"))
+                                                     End Sub, Function(x) x IsNot export AndAlso x.GetType().Name <> "MessageBoxForm")
                                       OkMessage()
                                       export.Button1.PerformClick()
                                   End Sub)
@@ -127,13 +126,13 @@ Public Class ConfigTests
                                       For ch = 1 To 2
                                           cal.TabControl1.SelectedIndex = ch - 1
                                           Dim isInput = Function(x As Form) x IsNot cal AndAlso x.GetType().Name <> "MessageBoxForm"
-                                          WhenShown(isInput, Sub(span)
-                                                                 Reading(span, "20.1")
-                                                                 WhenShown(isInput, Sub(offset)
-                                                                                        OkMessage()
-                                                                                        Reading(offset, "4.2")
-                                                                                    End Sub)
-                                                             End Sub)
+                                          Dialogs.OnNext(Sub(span)
+                                                             Reading(span, "20.1")
+                                                             Dialogs.OnNext(Sub(offset)
+                                                                                OkMessage()
+                                                                                Reading(offset, "4.2")
+                                                                            End Sub, isInput)
+                                                         End Sub, isInput)
                                           OkMessage()
                                           If ch = 1 Then cal.btnStartCal1.PerformClick() Else cal.Button2.PerformClick()
                                           Dim group = If(ch = 1, cal.GroupBox1, cal.GroupBox2)
@@ -203,18 +202,8 @@ Public Class ConfigTests
     ''' then opens, inside its loop; a failure closes the form and is thrown here.
     ''' </summary>
     Private Sub PastWarning(Of T As Form)(ByVal open As Action, ByVal act As Action(Of T))
-        Dim failure As Exception = Nothing
         OkMessage()
-        WhenShown(Function(d) TypeOf d Is T, Sub(d)
-                                                  Try
-                                                      act(CType(d, T))
-                                                  Catch ex As Exception
-                                                      failure = ex
-                                                      d.Close()
-                                                  End Try
-                                              End Sub)
-        open()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        Dialogs.Handle(open, Sub(d) act(CType(d, T)), Function(d) TypeOf d Is T)
     End Sub
 
     ''' <summary>
@@ -231,20 +220,7 @@ Public Class ConfigTests
 
     ''' <summary>Answers the next message box (and no other dialog) with OK.</summary>
     Private Sub OkMessage()
-        WhenShown(Function(d) d.GetType().Name = "MessageBoxForm", Sub(d) d.DialogResult = DialogResult.OK)
-    End Sub
-
-    ''' <summary>Runs the act on the next modal form the match accepts, from a timer in its loop.</summary>
-    Private Sub WhenShown(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                               If d Is Nothing OrElse Not match(d) Then Exit Sub
-                               t.Stop()
-                               t.Dispose()
-                               act(d)
-                           End Sub
-        t.Start()
+        Dialogs.OnNext(Sub(d) d.DialogResult = DialogResult.OK, Function(d) d.GetType().Name = "MessageBoxForm")
     End Sub
 
 End Class

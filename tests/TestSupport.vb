@@ -117,12 +117,12 @@ End Module
 ''' </summary>
 Public Module Dialogs
 
-    ''' <summary>Runs the action on the next modal dialog that is shown.</summary>
-    Public Sub OnNext(ByVal act As Action(Of Form))
+    ''' <summary>Runs the action on the next modal dialog that is shown (and that the match accepts).</summary>
+    Public Sub OnNext(ByVal act As Action(Of Form), Optional ByVal match As Func(Of Form, Boolean) = Nothing)
         Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                               If d Is Nothing Then Exit Sub
+                               If d Is Nothing OrElse (match IsNot Nothing AndAlso Not match(d)) Then Exit Sub
                                t.Stop()
                                t.Dispose()
                                act(d)
@@ -134,7 +134,7 @@ Public Module Dialogs
     ''' Opens a dialog with the open action and runs the act on it inside its message loop; a
     ''' failure in the act closes the dialog and is thrown here once the dialog has returned.
     ''' </summary>
-    Public Sub Handle(ByVal open As Action, ByVal act As Action(Of Form))
+    Public Sub Handle(ByVal open As Action, ByVal act As Action(Of Form), Optional ByVal match As Func(Of Form, Boolean) = Nothing)
         Dim failure As Exception = Nothing
         OnNext(Sub(d)
                    Try
@@ -143,7 +143,7 @@ Public Module Dialogs
                        failure = ex
                        d.Close()
                    End Try
-               End Sub)
+               End Sub, match)
         open()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub

@@ -16,6 +16,7 @@ dotnet build stubs/MeterStandIn -c Release -v q --nologo >/dev/null || exit 1
 out=$(mktemp)
 LD_PRELOAD="$PWD/stubs/bin/ptyfix.so" dotnet test tests/VortexCommunicationUtility.Tests.vbproj --nologo 2>&1 | tee "$out"
 code=${PIPESTATUS[0]}
+bash stubs/meter-line.sh stop >/dev/null
 passed=$(grep -oE "Passed: +[0-9]+" "$out" | tail -1 | grep -oE "[0-9]+")
 failed=$(grep -oE "Failed: +[0-9]+" "$out" | tail -1 | grep -oE "[0-9]+")
 echo "${passed:-0} passed, ${failed:-0} failed"
