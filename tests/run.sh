@@ -13,11 +13,22 @@ fi
 mkdir -p stubs/bin
 gcc -shared -fPIC -o stubs/bin/ptyfix.so stubs/ptyfix.c -ldl || exit 1
 dotnet build stubs/MeterStandIn -c Release -v q --nologo >/dev/null || exit 1
-out=$(mktemp)
-LD_PRELOAD="$PWD/stubs/bin/ptyfix.so" dotnet test tests/VortexCommunicationUtility.Tests.vbproj --nologo 2>&1 | tee "$out"
-code=${PIPESTATUS[0]}
-bash stubs/meter-line.sh stop >/dev/null
-passed=$(grep -oE "Passed: +[0-9]+" "$out" | tail -1 | grep -oE "[0-9]+")
-failed=$(grep -oE "Failed: +[0-9]+" "$out" | tail -1 | grep -oE "[0-9]+")
-echo "${passed:-0} passed, ${failed:-0} failed"
-[ "$code" -eq 0 ] && [ "${failed:-0}" -eq 0 ] && [ "${passed:-0}" -gt 0 ]
+# One test process per test class: each class starts the program and the stand-in meter anew.
+passed=0
+failed=0
+code=0
+dotnet build tests/VortexCommunicationUtility.Tests.vbproj -v q --nologo >/dev/null || exit 1
+for file in tests/*Tests.vb; do
+  class=$(basename "$file" .vb)
+  out=$(mktemp)
+  LD_PRELOAD="$PWD/stubs/bin/ptyfix.so" dotnet test tests/VortexCommunicationUtility.Tests.vbproj --no-build --nologo \
+    --filter "FullyQualifiedName~VortexCommunicationUtility.Tests.$class." 2>&1 | tee "$out"
+  [ "${PIPESTATUS[0]}" -eq 0 ] || code=1
+  p=$(grep -oE "Passed: +[0-9]+" "$out" | tail -1 | grep -oE "[0-9]+")
+  f=$(grep -oE "Failed: +[0-9]+" "$out" | tail -1 | grep -oE "[0-9]+")
+  passed=$((passed + ${p:-0}))
+  failed=$((failed + ${f:-0}))
+  bash stubs/meter-line.sh stop >/dev/null
+done
+echo "$passed passed, $failed failed"
+[ "$code" -eq 0 ] && [ "$failed" -eq 0 ] && [ "$passed" -gt 0 ]
