@@ -97,7 +97,7 @@ Public Class PITests
     Public Sub PILogWritesHeaderAndTickedColumns()
         Ui.Run(Sub()
                    Dim f = Program.Main()
-                   Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "pitest.vpi")
+                   Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".vpi")
                    IO.File.Delete(path)
                    Dim oldMask = f.MyPortSettingsDialog.GetPIlogMask()
                    Dim oldSeconds = CInt(f.MyPortSettingsDialog.txtLogSampleInterval.Text)
@@ -134,7 +134,7 @@ Public Class PITests
     Public Sub AlarmLogRecordsAlarmChangeAndTotalizerLimit()
         Ui.Run(Sub()
                    Dim f = Program.Main()
-                   Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "pitest.val")
+                   Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".val")
                    IO.File.Delete(path)
                    ' The PI update's synchronisation reads the limit, so it is set in a first run.
                    StartPI(f)
