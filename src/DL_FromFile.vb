@@ -246,14 +246,14 @@ Public Class DL_FromFile
 
             For i = 0 To (RecInd - 1)
 
-                If Len(DL_FromEE.allDLRecords(i).DL_Date) > 0 And DL_FromEE.allDLRecords(i).DL_Date <> "ERROR" Then
+                If Len(DL_FromEE.allDLRecords(i).DL_Date) > 0 And DL_FromEE.allDLRecords(i).DL_Date <> "ERROR" And DL_FromEE.allDLRecords(i).DL_Time <> "ERROR" Then
                     ' Time comes before date, and parsing uses en-US, so the date must be in
                     ' month/day order.
                     my_date_string = DL_FromEE.allDLRecords(i).DL_Time & " " & DL_FromEE.allDLRecords(i).DL_Date
                     my_Date = DateTime.Parse(my_date_string, System.Globalization.CultureInfo.CreateSpecificCulture("en-US"))
                 Else
                     my_date_string = "1/1/2010 16:20:02"
-                    ' A bad date is plotted at a fixed placeholder time instead of being dropped.
+                    ' A bad date or time is plotted at a fixed placeholder time instead of being dropped.
                     my_Date = New DateTime(2010, 1, 1)
                 End If
 

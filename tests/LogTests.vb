@@ -22,22 +22,28 @@ Public Class LogTests
     End Sub
 
     ''' <summary>
-    ''' Clicks a Print Chart button, closes what comes before the print preview (page set-up, or
-    ''' "No printers are installed" where there is no printer) and the preview; True if it opened.
+    ''' Clicks a Print Chart button, closes the page set-up (or "No printers are installed") and,
+    ''' once it has drawn its page or after three seconds, the print preview; gives the number of
+    ''' chart pages the preview drew.
     ''' </summary>
-    Private Shared Function PreviewOpens(ByVal print As Button) As Boolean
-        Dim seen = False
+    Private Shared Function PreviewPages(ByVal print As Button, ByVal chart As DataVisualization.Charting.Chart) As Integer
+        Dim pages = 0
+        Dim ticks = 0
+        Dim counter As Drawing.Printing.PrintPageEventHandler = Sub(s, e) pages += 1
+        AddHandler chart.Printing.PrintDocument.PrintPage, counter
         Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x IsNot print.FindForm())
                                If d Is Nothing Then Exit Sub
-                               seen = seen OrElse TypeOf d Is PrintPreviewDialog
+                               ticks += 1
+                               If TypeOf d Is PrintPreviewDialog AndAlso pages = 0 AndAlso ticks < 30 Then Exit Sub
                                d.Close()
                            End Sub
         t.Start()
         print.PerformClick()
         t.Dispose()
-        Return seen
+        RemoveHandler chart.Printing.PrintDocument.PrintPage, counter
+        Return pages
     End Function
 
     ''' <summary>
@@ -73,7 +79,7 @@ Public Class LogTests
 
                                       dl.Button4.PerformClick()
                                       Assert.Equal(lines.Skip(1).Select(Function(l) Val(l.Split(ControlChars.Tab)(2))), dl.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)))
-                                      Assert.True(PreviewOpens(dl.Button5))
+                                      Assert.Equal(1, PreviewPages(dl.Button5, dl.Chart1))
                                       dl.Button2.PerformClick()
                                   End Sub)
                    Assert.True(MainEnabled(f))
@@ -86,18 +92,19 @@ Public Class LogTests
         Ui.Run(Sub()
                    Dim f = Program.Main()
                    Dim file = Path.Combine(Dir, "in.vdl")
-                   IO.File.WriteAllLines(file, {"Device Info:SN1,Volumetric Flow Rate,litr/min", "01/15/2013" & vbTab & "14:30:00" & vbTab & "12.5", "01/15/2013" & vbTab & "14:30:10" & vbTab & "13.5"})
+                   IO.File.WriteAllLines(file, {"Device Info:SN1,Volumetric Flow Rate,litr/min", "01/15/2013" & vbTab & "14:30:00" & vbTab & "12.5", "01/15/2013" & vbTab & "14:30:10" & vbTab & "13.5", "12/14/2026" & vbTab & "22:56:30"})
                    Dialogs.Handle(Sub() f.LoadFromFileToolStripMenuItem.PerformClick(),
                                   Sub(d)
                                       Dim dl = CType(d, DL_FromFile)
                                       Dialogs.ChooseFile(file)
                                       dl.Button3.PerformClick()
-                                      Assert.Equal("2", dl.Label3.Text)
+                                      Assert.Equal("3", dl.Label3.Text)
                                       Assert.Contains("14:30:10" & vbTab & "13.5", dl.TextBox1.Text)
 
                                       dl.Button4.PerformClick()
-                                      Assert.Equal({12.5, 13.5}, dl.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)))
-                                      Assert.True(PreviewOpens(dl.Button1))
+                                      Assert.Equal({12.5, 13.5, 0.0}, dl.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)))
+                                      Assert.Contains("2010", dl.Chart1.Series(0).Points(2).AxisLabel)
+                                      Assert.Equal(1, PreviewPages(dl.Button1, dl.Chart1))
                                       dl.Button2.PerformClick()
                                   End Sub)
                    Assert.True(MainEnabled(f))

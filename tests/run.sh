@@ -1,15 +1,18 @@
 #!/usr/bin/env bash
 # Builds the program, the stand-ins and the tests, then runs the tests under Mono with a
-# display (Xvfb when none is set) and the serial-line shim; ends with "N passed, N failed".
+# display (Xvfb when none is set), a printer queue (stubs/printer.sh) and the serial-line shim;
+# ends with "N passed, N failed".
 set -uo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+xvfb=""
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
   xvfb=$!
-  trap 'kill $xvfb 2>/dev/null' EXIT
   export DISPLAY=:97
 fi
+source stubs/printer.sh start || exit 1
+trap '[ -n "$xvfb" ] && kill $xvfb 2>/dev/null; source stubs/printer.sh stop' EXIT
 mkdir -p stubs/bin
 gcc -shared -fPIC -o stubs/bin/ptyfix.so stubs/ptyfix.c -ldl || exit 1
 dotnet build stubs/MeterStandIn -c Release -v q --nologo >/dev/null || exit 1
