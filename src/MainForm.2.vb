@@ -46,7 +46,9 @@ Partial Public Class MainForm
 				rtbMonitor.SelectionColor = colorReceive
 				' Text appended while the colour is colorReceive takes that colour. Restoring
 				' colorTransmit afterwards keeps later text in the transmit colour.
-				rtbMonitor.AppendText(formText)
+				' The meter ends its replies with a bare CR, which Mono's text box does not take as
+				' a line break, so each CR is shown as LF.
+				rtbMonitor.AppendText(formText.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf))
 				rtbMonitor.SelectionColor = colorTransmit
 				rtbMonitor.ScrollToCaret()
 
@@ -397,7 +399,10 @@ Partial Public Class MainForm
             ' Get the selected text.
             trimText.Rtf = rtbMonitor.SelectedRtf
 
-            ' Delete the full text.
+            ' Delete the full text. Mono's text box throws in Clear while it is scrolled down
+            ' through many lines, so it is scrolled to the top first.
+            rtbMonitor.Select(0, 0)
+            rtbMonitor.ScrollToCaret()
             rtbMonitor.Clear()
 
             ' Copy the half text back.

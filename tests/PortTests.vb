@@ -29,6 +29,16 @@ Public Class PortTests
                    Dim start = f.rtbMonitor.TextLength
                    TypeKeys(f.rtbMonitor, "mi" & vbCr)
                    Assert.True(Ui.WaitFor(Function() f.rtbMonitor.Text.Substring(start).Contains("MI:")), f.rtbMonitor.Text.Substring(start))
+                   TypeKeys(f.rtbMonitor, "u,v" & vbCr)
+                   Assert.True(Ui.WaitFor(Function() f.rtbMonitor.Text.Substring(start).Contains("UV:")), f.rtbMonitor.Text.Substring(start))
+                   ' Each CR-ended reply stands on its own line, and the next typed command on the next.
+                   Dim lines = f.rtbMonitor.Lines.ToList()
+                   Dim reply = lines.FindLastIndex(Function(l) l.StartsWith("MI:"))
+                   Assert.Equal({"u,v", "UV:"}, lines.Skip(reply + 1).Take(2).Select(Function(l) Left(l, 3)))
+                   ' A full terminal keeps its newest half and goes on showing the replies.
+                   f.rtbMonitor.AppendText(String.Join(vbLf, Enumerable.Repeat("filler", 1500)))
+                   TypeKeys(f.rtbMonitor, "mi" & vbCr)
+                   Assert.True(Ui.WaitFor(Function() f.rtbMonitor.TextLength < 10000 AndAlso f.rtbMonitor.Text.Contains("MI:")), f.rtbMonitor.TextLength.ToString())
                    f.ToolStripButton2.PerformClick()
                    Assert.False(f.rtbMonitor.Visible)
                End Sub)
