@@ -23,6 +23,9 @@ Public Module Ui
                 ' An exception in one of the program's handlers fails the test instead of
                 ' opening an error dialog that nobody answers.
                 Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+                ' Text is drawn as in the program, whose start (the VB application framework) turns
+                ' compatible text rendering off; Mono's own default is on.
+                Application.SetCompatibleTextRenderingDefault(False)
                 uiThread.SetApartmentState(ApartmentState.STA)
                 uiThread.Start()
             End If
