@@ -177,6 +177,7 @@ Partial Class CopyFilePanel
         Me.lblSerialNumber.Size = New System.Drawing.Size(49, 15)
         Me.lblSerialNumber.TabIndex = 11
         Me.lblSerialNumber.Text = "**********"
+        Me.lblSerialNumber.UseCompatibleTextRendering = True
         '
         'lblModelNumber
         '
@@ -188,6 +189,7 @@ Partial Class CopyFilePanel
         Me.lblModelNumber.Size = New System.Drawing.Size(49, 15)
         Me.lblModelNumber.TabIndex = 12
         Me.lblModelNumber.Text = "**********"
+        Me.lblModelNumber.UseCompatibleTextRendering = True
         '
         'lblTagNumber
         '
@@ -199,6 +201,7 @@ Partial Class CopyFilePanel
         Me.lblTagNumber.Size = New System.Drawing.Size(49, 15)
         Me.lblTagNumber.TabIndex = 13
         Me.lblTagNumber.Text = "**********"
+        Me.lblTagNumber.UseCompatibleTextRendering = True
         '
         'lblFlowingFluid
         '
@@ -210,6 +213,7 @@ Partial Class CopyFilePanel
         Me.lblFlowingFluid.Size = New System.Drawing.Size(49, 15)
         Me.lblFlowingFluid.TabIndex = 14
         Me.lblFlowingFluid.Text = "**********"
+        Me.lblFlowingFluid.UseCompatibleTextRendering = True
         '
         'lblMeterSize
         '
@@ -221,6 +225,7 @@ Partial Class CopyFilePanel
         Me.lblMeterSize.Size = New System.Drawing.Size(49, 15)
         Me.lblMeterSize.TabIndex = 15
         Me.lblMeterSize.Text = "**********"
+        Me.lblMeterSize.UseCompatibleTextRendering = True
         '
         'lblMeterFullScale
         '
@@ -232,6 +237,7 @@ Partial Class CopyFilePanel
         Me.lblMeterFullScale.Size = New System.Drawing.Size(49, 15)
         Me.lblMeterFullScale.TabIndex = 16
         Me.lblMeterFullScale.Text = "**********"
+        Me.lblMeterFullScale.UseCompatibleTextRendering = True
         '
         'lblTPOption
         '
@@ -243,6 +249,7 @@ Partial Class CopyFilePanel
         Me.lblTPOption.Size = New System.Drawing.Size(49, 15)
         Me.lblTPOption.TabIndex = 17
         Me.lblTPOption.Text = "**********"
+        Me.lblTPOption.UseCompatibleTextRendering = True
         '
         'Label8
         '

@@ -64,9 +64,16 @@ Public Class PanelTests
     Public Sub GeneralInformationShowsTheMeter()
         Task(Of CopyFilePanel)("General Information",
             Sub(p)
-                Assert.Equal({"SN123456", "VTX-200-01", "TAG-001", "Water", "2", "300.0", "Y"},
-                             {p.lblSerialNumber.Text, p.lblModelNumber.Text, p.lblTagNumber.Text, p.lblFlowingFluid.Text,
-                              p.lblMeterSize.Text, p.lblMeterFullScale.Text, p.lblTPOption.Text})
+                Dim boxes = {p.lblSerialNumber, p.lblModelNumber, p.lblTagNumber, p.lblFlowingFluid, p.lblMeterSize, p.lblMeterFullScale, p.lblTPOption}
+                Assert.Equal({"SN123456", "VTX-200-01", "TAG-001", "Water", "2", "300.0", "Y"}, boxes.Select(Function(l) l.Text).ToArray())
+                ' The user sees each value: the box draws dark text inside its border.
+                For Each l In boxes
+                    Using b As New Drawing.Bitmap(l.Width, l.Height)
+                        l.DrawToBitmap(b, New Drawing.Rectangle(0, 0, l.Width, l.Height))
+                        Assert.True(Enumerable.Range(2, l.Width - 4).Any(Function(x) Enumerable.Range(2, l.Height - 4).Any(Function(y) b.GetPixel(x, y).GetBrightness() < 0.5)),
+                                    l.Name & " draws no text")
+                    End Using
+                Next
             End Sub)
     End Sub
 
