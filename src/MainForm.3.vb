@@ -504,7 +504,7 @@ Partial Public Class MainForm
     Friend Sub DisplayDeviceAddresses()
 
         Dim testName As String
-        testName = "Address >= 0"
+        testName = "Address >= '0'"
         Dim testOrder As String
         testOrder = "Address ASC"
         Dim myTestArr As DataRow()
@@ -513,7 +513,7 @@ Partial Public Class MainForm
 
         If TableExsist Then
 
-            ' Only rows with Address >= 0, sorted by ascending address; the combo order and
+            ' Only rows with Address >= '0' as text, sorted by ascending address; the combo order and
             ' CurDevInd follow this sorted order, not the table order.
             myTestArr = RS485BusTable.Select(testName, testOrder)
 

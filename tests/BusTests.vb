@@ -24,8 +24,8 @@ Public Class BusTests
     End Sub
 
     ''' <summary>
-    ''' Tools › RS-485 Bus Configuration (toolbar and menu): a device changed and one added are
-    ''' saved to My.Settings, the toolbar's address list and "Total Devices" follow, and the dialog
+    ''' Tools › RS-485 Bus Configuration (toolbar and menu): a device changed (to a hex address) and
+    ''' one added are saved to My.Settings, the toolbar's address list and "Total Devices" follow, and the dialog
     ''' shows them when opened again.
     ''' </summary>
     <Fact>
@@ -39,12 +39,13 @@ Public Class BusTests
                                          Dim table = CType(d.DataGridView1.DataSource, DataTable)
                                          Assert.Equal(saved.Length, table.Rows.Count)
                                          table.Rows(1)("Description") = "Boiler feed"
+                                         table.Rows(1)("Address") = "1B"
                                          table.Rows.Add("5", "15", "Vortex Meter #5", "0")
                                          d.btnSave.PerformClick()
                                      End Sub)
-                       Assert.Contains("2,12,Boiler feed,0", Bus())
+                       Assert.Contains("2,1B,Boiler feed,0", Bus())
                        Assert.Contains("5,15,Vortex Meter #5,0", Bus())
-                       Assert.Equal({"11", "12", "13", "14", "15"}, f.ToolStripComboBox1.Items.Cast(Of String))
+                       Assert.Equal({"11", "13", "14", "15", "1B"}, f.ToolStripComboBox1.Items.Cast(Of String))
                        Assert.Equal("Total Devices: 5", f.ToolStripStatusLabel8.Text)
                        WithBusDialog(f.RS485BusConfigurationToolStripMenuItem,
                                      Sub(d)
