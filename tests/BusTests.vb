@@ -45,6 +45,9 @@ Public Class BusTests
                                      End Sub)
                        Assert.Contains("2,1B,Boiler feed,0", Bus())
                        Assert.Contains("5,15,Vortex Meter #5,0", Bus())
+                       ' Saved and read back by a fresh settings object, as at the next start.
+                       MySettings.Default.Save()
+                       Assert.Equal(Bus(), (New MySettings).RS485Bus.Cast(Of String))
                        Assert.Equal({"11", "13", "14", "15", "1B"}, f.ToolStripComboBox1.Items.Cast(Of String))
                        Assert.Equal("Total Devices: 5", f.ToolStripStatusLabel8.Text)
                        WithBusDialog(f.RS485BusConfigurationToolStripMenuItem,
@@ -57,6 +60,7 @@ Public Class BusTests
                        MySettings.Default.RS485Bus.Clear()
                        MySettings.Default.RS485Bus.AddRange(saved)
                        WithBusDialog(f.ToolStripButton5, Sub(d) d.btnSave.PerformClick())
+                       MySettings.Default.Save()
                    End Try
                    Assert.Equal(saved, Bus())
                End Sub)
