@@ -201,6 +201,19 @@ Public Class BusSettingsDialog
 
     Private Sub DataGridView1_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
 
+        ' Mono's grid goes on from here to a fresh new row, which cancels the row being added and
+        ' throws, unless that row is first committed to the table. Until its Address is valid it
+        ' stays pending as the last row, with the new row turned off so Mono does not move on.
+        If e.RowIndex = DataGridView1.Rows.Count - 1 Then
+            Try
+                BindingContext(DataGridView1.DataSource).EndCurrentEdit()
+                DataGridView1.AllowUserToAddRows = True
+            Catch ex As DataException
+                DataGridView1.AllowUserToAddRows = False
+                If TypeOf ex Is ConstraintException Then DataGridView1_DataError(sender, New DataGridViewDataErrorEventArgs(ex, e.ColumnIndex, e.RowIndex, DataGridViewDataErrorContexts.Commit))
+            End Try
+        End If
+
     End Sub
 
     ''' <summary>

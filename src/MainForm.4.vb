@@ -742,6 +742,8 @@ Partial Public Class MainForm
 
   Private Sub RS485BusConfiguration()
     My.Forms.BusSettingsDialog.ShowDialog()
+    ' Mono's grid keeps the state of a row added through it, so each opening gets a fresh dialog.
+    My.Forms.BusSettingsDialog.Dispose()
   End Sub
 
   Private Sub ToolStripButton11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click

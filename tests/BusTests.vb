@@ -23,10 +23,17 @@ Public Class BusTests
                        End Sub)
     End Sub
 
+    ''' <summary>Goes to a cell of the grid and types the text into it, as a user does.</summary>
+    Private Shared Sub Type(ByVal g As DataGridView, ByVal row As Integer, ByVal column As String, ByVal text As String)
+        g.CurrentCell = g.Rows(row).Cells(column)
+        g.BeginEdit(True)
+        g.EditingControl.Text = text
+    End Sub
+
     ''' <summary>
     ''' Tools › RS-485 Bus Configuration (toolbar and menu): a device changed (to a hex address) and
-    ''' one added are saved to My.Settings, the toolbar's address list and "Total Devices" follow, and the dialog
-    ''' shows them when opened again.
+    ''' one added through the grid's new row are saved to My.Settings, the toolbar's address list and
+    ''' "Total Devices" follow, and the dialog shows them when opened again.
     ''' </summary>
     <Fact>
     Public Sub BusDialogSavesChangedAndAddedDevice()
@@ -40,7 +47,11 @@ Public Class BusTests
                                          Assert.Equal(saved.Length, table.Rows.Count)
                                          table.Rows(1)("Description") = "Boiler feed"
                                          table.Rows(1)("Address") = "1B"
-                                         table.Rows.Add("5", "15", "Vortex Meter #5", "0")
+                                         Dim added = d.DataGridView1.NewRowIndex
+                                         Type(d.DataGridView1, added, "Number", "5")
+                                         Type(d.DataGridView1, added, "Address", "15")
+                                         Type(d.DataGridView1, added, "Description", "Vortex Meter #5")
+                                         d.DataGridView1.CurrentCell = d.DataGridView1.Rows(0).Cells(0)
                                          d.btnSave.PerformClick()
                                      End Sub)
                        Assert.Contains("2,1B,Boiler feed,0", Bus())
