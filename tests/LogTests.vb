@@ -23,27 +23,31 @@ Public Class LogTests
 
     ''' <summary>
     ''' Clicks a Print Chart button, closes the page set-up (or "No printers are installed") and,
-    ''' once it has drawn its page or after three seconds, the print preview; gives the number of
-    ''' chart pages the preview drew.
+    ''' once it shows a page or after three seconds, the print preview; tells whether the preview
+    ''' showed the chart's page (white on its grey).
     ''' </summary>
-    Private Shared Function PreviewPages(ByVal print As Button, ByVal chart As DataVisualization.Charting.Chart) As Integer
-        Dim pages = 0
+    Private Shared Function PreviewShowsPage(ByVal print As Button) As Boolean
+        Dim shown = False
         Dim ticks = 0
-        Dim counter As Drawing.Printing.PrintPageEventHandler = Sub(s, e) pages += 1
-        AddHandler chart.Printing.PrintDocument.PrintPage, counter
         Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible AndAlso x IsNot print.FindForm())
                                If d Is Nothing Then Exit Sub
                                ticks += 1
-                               If TypeOf d Is PrintPreviewDialog AndAlso pages = 0 AndAlso ticks < 30 Then Exit Sub
+                               If TypeOf d Is PrintPreviewDialog Then
+                                   Dim p = CType(d, PrintPreviewDialog).PrintPreviewControl
+                                   Using b As New Drawing.Bitmap(p.Width, p.Height)
+                                       p.DrawToBitmap(b, New Drawing.Rectangle(Drawing.Point.Empty, p.Size))
+                                       shown = Enumerable.Range(0, b.Height).Any(Function(y) b.GetPixel(b.Width \ 2, y).ToArgb() = Drawing.Color.White.ToArgb())
+                                   End Using
+                                   If Not shown AndAlso ticks < 30 Then Exit Sub
+                               End If
                                d.Close()
                            End Sub
         t.Start()
         print.PerformClick()
         t.Dispose()
-        RemoveHandler chart.Printing.PrintDocument.PrintPage, counter
-        Return pages
+        Return shown
     End Function
 
     ''' <summary>
@@ -79,7 +83,7 @@ Public Class LogTests
 
                                       dl.Button4.PerformClick()
                                       Assert.Equal(lines.Skip(1).Select(Function(l) Val(l.Split(ControlChars.Tab)(2))), dl.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)))
-                                      Assert.Equal(1, PreviewPages(dl.Button5, dl.Chart1))
+                                      Assert.True(PreviewShowsPage(dl.Button5))
                                       dl.Button2.PerformClick()
                                   End Sub)
                    Assert.True(MainEnabled(f))
@@ -104,7 +108,8 @@ Public Class LogTests
                                       dl.Button4.PerformClick()
                                       Assert.Equal({12.5, 13.5, 0.0}, dl.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)))
                                       Assert.Contains("2010", dl.Chart1.Series(0).Points(2).AxisLabel)
-                                      Assert.Equal(1, PreviewPages(dl.Button1, dl.Chart1))
+                                      Assert.True(PreviewShowsPage(dl.Button1))
+                                      Assert.True(PreviewShowsPage(dl.Button1))
                                       dl.Button2.PerformClick()
                                   End Sub)
                    Assert.True(MainEnabled(f))

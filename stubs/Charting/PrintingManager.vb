@@ -25,10 +25,14 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         End Sub
 
         Public Sub PrintPreview()
+            ' Mono's preview leaves its own controller in the document, and a later preview would
+            ' print to that one, so the document gets its controller back afterwards.
+            Dim controller = PrintDocument.PrintController
             Using dlg As New PrintPreviewDialog
                 dlg.Document = PrintDocument
                 dlg.ShowDialog(_chart.FindForm())
             End Using
+            PrintDocument.PrintController = controller
         End Sub
 
         Private Sub PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
