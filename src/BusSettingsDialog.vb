@@ -216,6 +216,35 @@ Public Class BusSettingsDialog
 
     End Sub
 
+    Private Sub DataGridView1_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellEnter
+
+        ' Once an added row is committed, Mono's grid shows one row more than the table holds, with
+        ' nothing behind it to take a value. When that row is entered, the grid is rebuilt from the
+        ' table, keeping the PresentOnBus ticks, and a new row is started in its place.
+        If e.RowIndex >= BindingContext(DataGridView1.DataSource).Count Then BeginInvoke(New MethodInvoker(AddressOf RenewNewRow))
+
+    End Sub
+
+    Private Sub RenewNewRow()
+
+        Dim manager = CType(BindingContext(DataGridView1.DataSource), CurrencyManager)
+
+        If DataGridView1.CurrentCell Is Nothing OrElse DataGridView1.CurrentCell.RowIndex < manager.Count Then Exit Sub
+
+        Dim present = DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("PresentOnBus").Value).ToArray()
+        DataGridView1.AllowUserToAddRows = False
+        DataGridView1.CurrentCell = Nothing
+        manager.Refresh()
+
+        For i As Integer = 0 To manager.Count - 1
+            DataGridView1.Rows(i).Cells("PresentOnBus").Value = present(i)
+        Next
+
+        DataGridView1.AllowUserToAddRows = True
+        DataGridView1.CancelEdit() ' Mono starts the new row here
+
+    End Sub
+
     ''' <summary>
     ''' Appends to whatever each slot already holds, so btnSave must empty the slots first or the
     ''' new text joins the old.

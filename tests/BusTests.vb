@@ -26,14 +26,32 @@ Public Class BusTests
     ''' <summary>Goes to a cell of the grid and types the text into it, as a user does.</summary>
     Private Shared Sub Type(ByVal g As DataGridView, ByVal row As Integer, ByVal column As String, ByVal text As String)
         g.CurrentCell = g.Rows(row).Cells(column)
+        Application.DoEvents()
         g.BeginEdit(True)
         g.EditingControl.Text = text
     End Sub
 
+    ''' <summary>Answers each message box shown while act runs with OK; gives how many there were.</summary>
+    Private Shared Function Messages(ByVal act As Action) As Integer
+        Dim count = 0
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim m = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm")
+                               If m Is Nothing Then Exit Sub
+                               count += 1
+                               m.DialogResult = DialogResult.OK
+                           End Sub
+        t.Start()
+        act()
+        t.Dispose()
+        Return count
+    End Function
+
     ''' <summary>
     ''' Tools › RS-485 Bus Configuration (toolbar and menu): a device changed (to a hex address) and
-    ''' one added through the grid's new row are saved to My.Settings, the toolbar's address list and
-    ''' "Total Devices" follow, and the dialog shows them when opened again.
+    ''' two added one after the other through the grid's new row (the first ticked PresentOnBus, the
+    ''' second first with a duplicate address, which gets the message and is corrected) are saved to My.Settings, the toolbar's
+    ''' address list and "Total Devices" follow, and the dialog shows them when opened again.
     ''' </summary>
     <Fact>
     Public Sub BusDialogSavesChangedAndAddedDevice()
@@ -51,19 +69,29 @@ Public Class BusTests
                                          Type(d.DataGridView1, added, "Number", "5")
                                          Type(d.DataGridView1, added, "Address", "15")
                                          Type(d.DataGridView1, added, "Description", "Vortex Meter #5")
+                                         d.DataGridView1.Rows(added).Cells("PresentOnBus").Value = True
+                                         added = d.DataGridView1.NewRowIndex
+                                         Assert.Equal(1, Messages(Sub()
+                                                                      Type(d.DataGridView1, added, "Number", "6")
+                                                                      Type(d.DataGridView1, added, "Address", "15")
+                                                                      d.DataGridView1.CurrentCell = d.DataGridView1.Rows(added).Cells("Description")
+                                                                      Type(d.DataGridView1, added, "Address", "1D")
+                                                                      Type(d.DataGridView1, added, "Description", "Vortex Meter #6")
+                                                                  End Sub))
                                          d.DataGridView1.CurrentCell = d.DataGridView1.Rows(0).Cells(0)
                                          d.btnSave.PerformClick()
                                      End Sub)
                        Assert.Contains("2,1B,Boiler feed,0", Bus())
-                       Assert.Contains("5,15,Vortex Meter #5,0", Bus())
+                       Assert.Contains("5,15,Vortex Meter #5,1", Bus())
+                       Assert.Contains("6,1D,Vortex Meter #6,0", Bus())
                        ' Saved and read back by a fresh settings object, as at the next start.
                        MySettings.Default.Save()
                        Assert.Equal(Bus(), (New MySettings).RS485Bus.Cast(Of String))
-                       Assert.Equal({"11", "13", "14", "15", "1B"}, f.ToolStripComboBox1.Items.Cast(Of String))
-                       Assert.Equal("Total Devices: 5", f.ToolStripStatusLabel8.Text)
+                       Assert.Equal({"11", "13", "14", "15", "1B", "1D"}, f.ToolStripComboBox1.Items.Cast(Of String))
+                       Assert.Equal("Total Devices: 6", f.ToolStripStatusLabel8.Text)
                        WithBusDialog(f.RS485BusConfigurationToolStripMenuItem,
                                      Sub(d)
-                                         Assert.Equal("5", d.lblTotalDev.Text)
+                                         Assert.Equal("6", d.lblTotalDev.Text)
                                          Assert.Equal("Boiler feed", d.DataGridView1.Rows(1).Cells("Description").Value)
                                          d.btnCancel.PerformClick()
                                      End Sub)
