@@ -50,8 +50,9 @@ Public Class BusTests
     ''' <summary>
     ''' Tools › RS-485 Bus Configuration (toolbar and menu): a device changed (to a hex address) and
     ''' two added one after the other through the grid's new row (the first ticked PresentOnBus, the
-    ''' second first with a duplicate address, which gets the message and is corrected) are saved to My.Settings, the toolbar's
-    ''' address list and "Total Devices" follow, and the dialog shows them when opened again.
+    ''' second first with a duplicate address, which gets the message and is corrected) are saved
+    ''' to My.Settings, the toolbar's address list and "Total Devices" follow, and the dialog shows
+    ''' them when opened again.
     ''' </summary>
     <Fact>
     Public Sub BusDialogSavesChangedAndAddedDevice()
