@@ -241,4 +241,17 @@ Public Class PortSettingsDialog
         Me.DialogResult = DialogResult.Cancel
     End Sub
 
+    ''' <summary>
+    ''' Closing with the title bar's X is a Cancel too, so that SavePreferences stores no value
+    ''' that was never applied (an emptied Rx time-out saved as 0 would stop the next start).
+    ''' </summary>
+    Private Sub PortSettingsDialog_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.UserClosing AndAlso Me.DialogResult <> DialogResult.OK Then btnCancel_Click(sender, e)
+    End Sub
+
+    ' Mono keeps the last DialogResult on a dialog that is shown again, and runs Load on each showing.
+    Private Sub PortSettingsDialog_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        Me.DialogResult = DialogResult.None
+    End Sub
+
 End Class

@@ -14,8 +14,8 @@ Public Class MainFormTests
     End Sub
 
     ''' <summary>
-    ''' Properties › Port Settings: OK applies a choice, which the status bar shows; Cancel puts
-    ''' the dialog back to the applied values.
+    ''' Properties › Port Settings: OK applies a choice, which the status bar shows; Cancel, or
+    ''' closing the dialog, puts it back to the applied values.
     ''' </summary>
     <Fact>
     Public Sub PortSettingsOkAppliesAndCancelRestores()
@@ -35,6 +35,15 @@ Public Class MainFormTests
                    Assert.Equal(19200, f.MyPortSettingsDialog.cmbBitRate.SelectedItem)
                    choose(9600, "btnOK")
                    Assert.Contains("   9600   ", f.ToolStripStatusLabel4.Text)
+                   ' Closed with the title bar's X, the dialog is put back as by Cancel: an emptied Rx
+                   ' time-out is not saved as 0, which would stop the next start.
+                   Dim timeOut = f.MyPortSettingsDialog.txtRxTimeOut.Text
+                   Dialogs.Handle(Sub() f.mnuProperties_PortSettings1.PerformClick(),
+                                  Sub(d)
+                                      f.MyPortSettingsDialog.txtRxTimeOut.Text = ""
+                                      d.Close()
+                                  End Sub)
+                   Assert.Equal(timeOut, f.MyPortSettingsDialog.txtRxTimeOut.Text)
                End Sub)
     End Sub
 
