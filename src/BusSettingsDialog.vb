@@ -137,13 +137,15 @@ Public Class BusSettingsDialog
             ' The first saved line fixes the field count; a later line with fewer fields, or a
             ' first line with fewer than four, throws and leaves the table with no rows.
             Fields = My.Settings.RS485Bus(0).Split(","c)
-            TotalColumns = UBound(Fields) 'get total columns
+            TotalColumns = Math.Min(UBound(Fields), 3) 'get total columns (a comma in a Description adds none)
             ' Sized one row larger than needed; only rows 0 to intTotalLength - 1 are filled.
             ReDim arrString(intTotalLength, TotalColumns)
 
             For i = 0 To intTotalLength - 1
 
                 Fields = My.Settings.RS485Bus(i).Split(","c)
+                ' A comma typed into a Description stays in it: Active is the line's last field.
+                If UBound(Fields) > 3 Then Fields = {Fields(0), Fields(1), String.Join(",", Fields, 2, UBound(Fields) - 2), Fields(UBound(Fields))}
 
                 For j = 0 To TotalColumns
 
@@ -258,8 +260,8 @@ Public Class BusSettingsDialog
 
                 If i < (reader.FieldCount - 1) Then
 
-                    ' Values are joined with no quoting, so a comma typed into a Description
-                    ' becomes an extra field when GetBusTable splits the line again.
+                    ' Values are joined with no quoting; GetBusTable keeps a comma typed into a
+                    ' Description in it.
                     CSFStringArray(rowIndex) += reader(i).ToString & ","
 
 
@@ -302,7 +304,7 @@ Public Class BusSettingsDialog
 
         packageAddress = My.Application.Info.DirectoryPath 'Find the current directory path 
 
-        For j As Integer = 0 To 63
+        For j As Integer = 0 To UBound(CSFStringArray)
             CSFStringArray(j) = ""
         Next
 
@@ -355,6 +357,9 @@ Public Class BusSettingsDialog
 
             Loop While dataReader.NextResult
 
+        Catch excp As IndexOutOfRangeException ' more rows than the 65 the bus list holds: nothing is saved
+            MessageBox.Show(excp.Message)
+            Exit Sub
         Finally
 
             If dataReader IsNot Nothing Then
@@ -445,12 +450,12 @@ Public Class BusSettingsDialog
 
                 ' The grid reuses one editing TextBox for its text columns, so the hex filter must
                 ' be detached for other columns or it would also block typing in Description.
+                RemoveHandler e.Control.KeyPress, AddressOf CheckCell   ' attached once, however often edited
                 AddHandler e.Control.KeyPress, AddressOf CheckCell
 
             Else
 
-                ' A second removal clears a handler that was attached twice by repeated edits in
-                ' the address column.
+                ' The address column attaches the filter once at most, so this clears it.
                 RemoveHandler e.Control.KeyPress, AddressOf CheckCell
                 RemoveHandler e.Control.KeyPress, AddressOf CheckCell
             End If

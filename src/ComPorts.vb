@@ -364,6 +364,8 @@ Partial Public Class ComPorts
                         ' Assignment of Handlers
                         SelectedPort.ReadTimeout = 5000  '1-input, Timeout for all "Read()" operations
                         SelectedPort.WriteTimeout = 5000  '1-input, Timeout for all "Write()" operations
+                        RemoveHandler SelectedPort.DataReceived, SerialDataReceivedEventHandler1   ' once only, on a reopen too
+                        RemoveHandler SelectedPort.ErrorReceived, SerialErrorReceivedEventHandler1
                         AddHandler SelectedPort.DataReceived, SerialDataReceivedEventHandler1
                         AddHandler SelectedPort.ErrorReceived, SerialErrorReceivedEventHandler1
                         If Type.GetType("Mono.Runtime") IsNot Nothing Then StartReceivePoll()
@@ -498,14 +500,16 @@ Partial Public Class ComPorts
     ''' and False is returned. The queue is Shared, so every instance uses the same one.
     ''' </summary>
     Friend Shared Function SendComandToTxQueue(ByVal textToWrite As String) As Boolean
-        If (TxQueueTailIndex < MaxTxQueueLen) Then
-            TxQueue(TxQueueTailIndex) = textToWrite
-            TxQueueTailIndex += 1
-            Return True
-        Else
-            Console.WriteLine("TxQueue is overloaded: " & CStr(TxQueueTailIndex))
-            Return False
-        End If
+        SyncLock TxQueue    ' RecupTxQueue shifts the queue on WriteCompleted's thread-pool thread
+            If (TxQueueTailIndex < MaxTxQueueLen) Then
+                TxQueue(TxQueueTailIndex) = textToWrite
+                TxQueueTailIndex += 1
+                Return True
+            Else
+                Console.WriteLine("TxQueue is overloaded: " & CStr(TxQueueTailIndex))
+                Return False
+            End If
+        End SyncLock
 
     End Function
 
@@ -625,13 +629,15 @@ Partial Public Class ComPorts
         Dim cnt As Integer = 0
         Dim i As Integer = 19
 
-        Do
-            TxQueue(cnt) = TxQueue(cnt + 1)
-            cnt = cnt + 1
-            i = i - 1
-        Loop While (i <> 0)
+        SyncLock TxQueue
+            Do
+                TxQueue(cnt) = TxQueue(cnt + 1)
+                cnt = cnt + 1
+                i = i - 1
+            Loop While (i <> 0)
 
-        TxQueueTailIndex = TxQueueTailIndex - 1
+            TxQueueTailIndex = TxQueueTailIndex - 1
+        End SyncLock
 
     End Sub
 

@@ -409,6 +409,7 @@ Partial Public Class MainForm
             rtbMonitor.Rtf = trimText.Rtf
 
         ' Clean up
+        trimText.Dispose()
         trimText = Nothing
 
         ' Position the editing cursor at the end of the text

@@ -227,7 +227,7 @@ Partial Public Class MainForm
         Loop Until A = 0    ' Keep looking until no more found.
 
         B = Len(Data)      ' Calculate length of string
-        For A = 1 To B
+        For A = B To 1 Step -1   ' from the end, so a removal shifts no character still to be read
             Char1 = Mid(Data, A, 1)
             ASCIIValue = Asc(Char1)
 

@@ -51,8 +51,8 @@ Public Class BusTests
     ''' Tools › RS-485 Bus Configuration (toolbar and menu): a device changed (to a hex address) and
     ''' two added one after the other through the grid's new row (the first ticked PresentOnBus, the
     ''' second first with a duplicate address, which gets the message and is corrected) are saved
-    ''' to My.Settings, the toolbar's address list and "Total Devices" follow, and the dialog shows
-    ''' them when opened again.
+    ''' to My.Settings (a comma in a Description too), the toolbar's address list and "Total
+    ''' Devices" follow, and the dialog shows them when opened again; a 66th device is refused.
     ''' </summary>
     <Fact>
     Public Sub BusDialogSavesChangedAndAddedDevice()
@@ -64,7 +64,7 @@ Public Class BusTests
                                      Sub(d)
                                          Dim table = CType(d.DataGridView1.DataSource, DataTable)
                                          Assert.Equal(saved.Length, table.Rows.Count)
-                                         table.Rows(1)("Description") = "Boiler feed"
+                                         table.Rows(1)("Description") = "Boiler, feed"
                                          table.Rows(1)("Address") = "1B"
                                          Dim added = d.DataGridView1.NewRowIndex
                                          Type(d.DataGridView1, added, "Number", "5")
@@ -82,7 +82,7 @@ Public Class BusTests
                                          d.DataGridView1.CurrentCell = d.DataGridView1.Rows(0).Cells(0)
                                          d.btnSave.PerformClick()
                                      End Sub)
-                       Assert.Contains("2,1B,Boiler feed,0", Bus())
+                       Assert.Contains("2,1B,Boiler, feed,0", Bus())
                        Assert.Contains("5,15,Vortex Meter #5,1", Bus())
                        Assert.Contains("6,1D,Vortex Meter #6,0", Bus())
                        ' Saved and read back by a fresh settings object, as at the next start.
@@ -93,9 +93,17 @@ Public Class BusTests
                        WithBusDialog(f.RS485BusConfigurationToolStripMenuItem,
                                      Sub(d)
                                          Assert.Equal("6", d.lblTotalDev.Text)
-                                         Assert.Equal("Boiler feed", d.DataGridView1.Rows(1).Cells("Description").Value)
+                                         Assert.Equal("Boiler, feed", d.DataGridView1.Rows(1).Cells("Description").Value)
+                                         Assert.Equal(True, d.DataGridView1.Rows(4).Cells("PresentOnBus").Value)
+                                         ' The list holds 65 devices: a 66th gets a message on Save and nothing is saved.
+                                         Dim table = CType(d.DataGridView1.DataSource, DataTable)
+                                         For number = 7 To 66
+                                             table.Rows.Add(number.ToString, (number + 57).ToString("X"), "Meter " & number, "0")
+                                         Next
+                                         Assert.Equal(1, Messages(Sub() d.btnSave.PerformClick()))
                                          d.btnCancel.PerformClick()
                                      End Sub)
+                       Assert.Equal(6, Bus().Length)
                    Finally
                        MySettings.Default.RS485Bus.Clear()
                        MySettings.Default.RS485Bus.AddRange(saved)
