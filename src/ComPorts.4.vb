@@ -112,17 +112,16 @@ Partial Public Class ComPorts
                                                 ' comma, so any extra trailing text lands here too.
                                                 If tmpLen > 0 Then
                                                     tmp_Str = tmpData
-                                                    If TAbNoPanel = False Then
-                                                        ' Only a value of exactly 1 sets the latch. "0",
-                                                        ' other numbers and text all clear it.
-                                                        If Val(tmp_Str) = 1 Then
-                                                            allGiDevices(MainForm.CurDevInd).TempAlarmLatch = True
-                                                            TempAlarmPanel.GetInstance.CheckBox3.Checked = True
-                                                        Else
-                                                            allGiDevices(MainForm.CurDevInd).TempAlarmLatch = False
-                                                            TempAlarmPanel.GetInstance.CheckBox3.Checked = False
-                                                        End If
+                                                    ' Only a value of exactly 1 sets the latch. "0",
+                                                    ' other numbers and text all clear it.
+                                                    If Val(tmp_Str) = 1 Then
+                                                        allGiDevices(MainForm.CurDevInd).TempAlarmLatch = True
+                                                        If TAbNoPanel = False Then TempAlarmPanel.GetInstance.CheckBox3.Checked = True
+                                                    Else
+                                                        allGiDevices(MainForm.CurDevInd).TempAlarmLatch = False
+                                                        If TAbNoPanel = False Then TempAlarmPanel.GetInstance.CheckBox3.Checked = False
                                                     End If
+                                                    NumGoodArg = NumGoodArg + 1
                                                 Else
                                                     Console.WriteLine("Argument#6 is missing")
                                                     Return passed
@@ -408,17 +407,16 @@ Partial Public Class ComPorts
                                                 tmpLen = Len(tmpData)
                                                 If tmpLen > 0 Then
                                                     tmp_Str = tmpData
-                                                    If PAbNoPanel = False Then
-                                                        ' Only a value of exactly 1 sets the latch. Anything
-                                                        ' else clears it.
-                                                        If Val(tmp_Str) = 1 Then
-                                                            allGiDevices(MainForm.CurDevInd).PresAlarmLatch = True
-                                                            PresAlarmPanel.GetInstance.CheckBox3.Checked = True
-                                                        Else
-                                                            allGiDevices(MainForm.CurDevInd).PresAlarmLatch = False
-                                                            PresAlarmPanel.GetInstance.CheckBox3.Checked = False
-                                                        End If
+                                                    ' Only a value of exactly 1 sets the latch. Anything
+                                                    ' else clears it.
+                                                    If Val(tmp_Str) = 1 Then
+                                                        allGiDevices(MainForm.CurDevInd).PresAlarmLatch = True
+                                                        If PAbNoPanel = False Then PresAlarmPanel.GetInstance.CheckBox3.Checked = True
+                                                    Else
+                                                        allGiDevices(MainForm.CurDevInd).PresAlarmLatch = False
+                                                        If PAbNoPanel = False Then PresAlarmPanel.GetInstance.CheckBox3.Checked = False
                                                     End If
+                                                    NumGoodArg = NumGoodArg + 1
                                                 Else
                                                     Console.WriteLine("Argument#6 is missing")
                                                     Return passed

@@ -16,7 +16,7 @@ Partial Public Class ComPorts
         Dim TempSBuffer As String, IdLeft As String
         Dim EndOfSubString As Integer
         Dim FieldCounter As Integer
-        Dim TotalNumOfFieldsToProcess As Integer
+        Dim TotalNumOfFieldsToProcess As Integer = -1
         Dim PVType As String
         Dim Delimiter As String
         Dim Total1PanelNotPresent As Boolean = False
@@ -149,6 +149,7 @@ Partial Public Class ComPorts
                                                         Total2Panel.GetInstance.txtAlarmHFL.Text = CStr(allGiDevices(MainForm.CurDevInd).StartTotal2atFlow * 100.0)
                                                     End If
                                                 End If
+                                                FieldCounter += 1
 
                                                 'Data field #4 - T1/T2 Limit reading
                                                 IdLeft = Mid(TempSBuffer, EndOfSubString + 1)
@@ -225,7 +226,7 @@ Partial Public Class ComPorts
                                                             End If
                                                         End If
                                                     End If
-
+                                                    FieldCounter += 1
                                                 Else
                                                     Console.WriteLine("Last data field is missing")
                                                 End If
@@ -320,6 +321,7 @@ Partial Public Class ComPorts
                                             Else
                                                 allGiDevices(MainForm.CurDevInd).Total2VolLimit = Val(TempSBuffer)
                                             End If
+                                            FieldCounter += 1
                                         Else
                                             Console.WriteLine("Data Field #2 is missing")
                                             Return Process_T_Message
@@ -372,6 +374,7 @@ Partial Public Class ComPorts
                                             Else
                                                 allGiDevices(MainForm.CurDevInd).Total2VolLimit = Val(TempSBuffer)
                                             End If
+                                            FieldCounter += 1
                                         Else
                                             Console.WriteLine("Data Field #2 is missing")
                                             Return Process_T_Message
@@ -552,7 +555,8 @@ Partial Public Class ComPorts
         End Select
 
         ' Each sub-command sets TotalNumOfFieldsToProcess, and FieldCounter counts the fields
-        ' actually parsed. Only a match between the two counts as success.
+        ' actually parsed. Only a match between the two counts as success; a wrong argument count,
+        ' sub-command or totalizer number leaves it at -1, which no count matches.
         If FieldCounter = TotalNumOfFieldsToProcess Then
             Process_T_Message = True
         End If

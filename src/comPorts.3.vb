@@ -111,6 +111,8 @@ Partial Public Class ComPorts
                             ' leaves TempUnits as it was.
                             rVal = Mid(Reply, ind + 1)
                             If Len(rVal) > 0 Then
+                                counter = counter + 1
+                                myCommandInfo.ValidationField = "UT"
                                 Select Case rVal
                                     Case "F"
                                         ' The labels are padded to seven characters. The stored
@@ -348,16 +350,14 @@ Partial Public Class ComPorts
                                                     If Len(History) > 0 Then
                                                         sFromEE = History
 
-                                                        If Not isOpenCfgPenel Then
-                                                            ' Only a value of 1 means latched; any other number,
-                                                            ' or text that Val reads as 0, clears the latch.
-                                                            If Val(sFromEE) = 1 Then
-                                                                allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = True
-                                                                FlowAlarmPanel.GetInstance.CheckBox3.Checked = True
-                                                            Else
-                                                                allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = False
-                                                                FlowAlarmPanel.GetInstance.CheckBox3.Checked = False
-                                                            End If
+                                                        ' Only a value of 1 means latched; any other number,
+                                                        ' or text that Val reads as 0, clears the latch.
+                                                        If Val(sFromEE) = 1 Then
+                                                            allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = True
+                                                            If Not isOpenCfgPenel Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = True
+                                                        Else
+                                                            allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = False
+                                                            If Not isOpenCfgPenel Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = False
                                                         End If
                                                         counter = counter + 1
                                                     Else
@@ -426,6 +426,7 @@ Partial Public Class ComPorts
                                 Else
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = False
                                 End If
+                                counter = counter + 1
                             Else
                                 Console.WriteLine("Argument#1 is missing")
                                 Return NoErrors
@@ -437,6 +438,9 @@ Partial Public Class ComPorts
                     Else
                         Console.WriteLine("Delimiter ':' is missing")
                         Return NoErrors
+                    End If
+                    If counter = numOfFields Then
+                        NoErrors = True
                     End If
                 End If
 
@@ -457,6 +461,7 @@ Partial Public Class ComPorts
                                 ' the text is stored as received, e.g. "FAA:5" stores "5".
                                 If Val(History) >= 0 Then
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = History
+                                    counter = counter + 1
                                 End If
 
                             Else
@@ -470,6 +475,9 @@ Partial Public Class ComPorts
                     Else
                         Console.WriteLine("Delimiter ':' is missing")
                         Return NoErrors
+                    End If
+                    If counter = numOfFields Then
+                        NoErrors = True
                     End If
                 End If
 
@@ -490,6 +498,7 @@ Partial Public Class ComPorts
                             If Len(History) > 0 Then
 
                                 allGiDevices(MainForm.CurDevInd).FlowAlarmMode = History
+                                counter = counter + 1
 
                             Else
                                 Console.WriteLine("Argument#1 is missing")
@@ -502,6 +511,9 @@ Partial Public Class ComPorts
                     Else
                         Console.WriteLine("Delimiter ':' is missing")
                         Return NoErrors
+                    End If
+                    If counter = numOfFields Then
+                        NoErrors = True
                     End If
                 End If
 
@@ -543,6 +555,7 @@ Partial Public Class ComPorts
 
                                     If Len(sFromEE) > 0 Then
                                         allGiDevices(MainForm.CurDevInd).LowFlowAlarmLimit = Val(sFromEE)
+                                        counter = counter + 1
 
                                     Else
                                         Console.WriteLine("Argument#3 is missing")
@@ -565,6 +578,10 @@ Partial Public Class ComPorts
                         Return NoErrors
                     End If
 
+                    If counter = numOfFields Then
+                        NoErrors = True
+                    End If
+                Else
                     Console.WriteLine("Wrong number of arguments")
                     Return NoErrors
                 End If

@@ -174,4 +174,46 @@ Public Class PortTests
         Return StatusLabels(f).Select(Function(l) l.Text).ToArray()
     End Function
 
+    ''' <summary>
+    ''' A complete reply to a settings command parses as a success (only a direct call reads the
+    ''' parser's result), and a status reply stores its latch although the alarm panel is closed.
+    ''' </summary>
+    <Theory>
+    <InlineData("u,t,C", "UT:C")>
+    <InlineData("fa,s", "FAS:E,V,0.5,0.1,3,1")>
+    <InlineData("fa,l,1", "FAL:1")>
+    <InlineData("fa,a,5", "FAA:5")>
+    <InlineData("fa,E", "FA:E")>
+    <InlineData("fa,c,M,120,20", "FAC:M,120,20")>
+    <InlineData("ta,s", "TAS:E,0,100,5,1")>
+    <InlineData("pa,s", "PAS:E,0,100000,5,1")>
+    <InlineData("t,1,s", "T1S:E,V,0.25,500")>
+    <InlineData("t,1,V,0.25,500", "T1V:0.25,500")>
+    <InlineData("t,1,M,0.25,500", "T1M:0.25,500")>
+    Public Sub RepliesToSettingCommandsParseAsSuccess(ByVal command As String, ByVal reply As String)
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   Assert.True(Ui.WaitFor(Function() TxQueueTailIndex = 0))
+                   Dim p = f.UserPort1
+                   allGiDevices(f.CurDevInd).FlowAlarmLatch = False
+                   allGiDevices(f.CurDevInd).TempAlarmLatch = False
+                   allGiDevices(f.CurDevInd).PresAlarmLatch = False
+                   p.GetTxCommandInfo(command)
+                   Dim ok As Boolean
+                   Select Case Split(command, ",")(0)
+                       Case "u" : ok = p.Process_U_Message(reply)
+                       Case "fa" : ok = p.Process_FA_Message(reply)
+                       Case "ta" : ok = p.Process_TA_Message(reply)
+                       Case "pa" : ok = p.Process_PA_Message(reply)
+                       Case "t" : ok = p.Process_T_Message(reply)
+                   End Select
+                   If reply Like "?AS:*" Then
+                       With allGiDevices(f.CurDevInd)
+                           Assert.True(.FlowAlarmLatch Or .TempAlarmLatch Or .PresAlarmLatch, "latch of " & reply)
+                       End With
+                   End If
+                   Assert.True(ok, command & " -> " & reply)
+               End Sub)
+    End Sub
+
 End Class
