@@ -26,9 +26,9 @@ Partial Public Class ComPorts
         PanelNotExist = SEL_Panel.panelInstance Is Nothing
         PanelNotExist4Masks = SEM_Panel.panelInstance Is Nothing
 
-        ' An unknown sub-command, or "m", "r" or "z" without a matching branch below, leaves
-        ' ExpectedCnt at 0. Cnt is then compared against 0 at the end, so such a reply returns
-        ' True without any field being parsed.
+        ' An unknown sub-command such as "z", or "r" without a record number, leaves ExpectedCnt
+        ' at 0. Cnt is then compared against 0 at the end, so such a reply returns True without
+        ' any field being parsed.
         Select Case myCommandInfo.Arguments(0)
             Case "s"
                 ExpectedCnt = 2
@@ -92,6 +92,7 @@ Partial Public Class ComPorts
                 End If
 
             Case "m"
+                ExpectedCnt = 1
                 If myCommandInfo.NumOfArg = 1 Then
                     Index = InStr(Reply, MySeparator)
                     If Index > 0 Then

@@ -132,8 +132,8 @@ Partial Public Class ComPorts
                                             allGiDevices(MainForm.CurDevInd).POActiveTime = Value
                                             If Not NoPanel Then
                                                 PulseOutput.GetInstance.txtAlarmLFL.Text = Value
-                                                i += 1
                                             End If
+                                            i += 1
                                         Else
                                             Console.WriteLine("Fourth argument is missing")
                                             Return Process_P_Message

@@ -320,7 +320,7 @@ Partial Public Class ComPorts
         If N = NumOfFields Then
             p = True
         End If
-        Return ErrorDetected
+        Return p
     End Function
 
     ''' <summary>
@@ -453,6 +453,7 @@ Partial Public Class ComPorts
                                 Return p
                             End If
                         Else  'If we request for all FFT parameters'  we will get data with no delimeter just the sample rate value
+                            NumOfFields = 1
                             ' Val ignores trailing text, so "FTS:3,abc" received in this branch
                             ' passes as 3, and the whole string "3,abc" is stored.
                             If Val(TargetLevel) >= 0 And Val(TargetLevel) <= 5 Then
@@ -630,7 +631,7 @@ Partial Public Class ComPorts
         If N = NumOfFields Then
             p = True
         End If
-        Return ErrorDetected
+        Return p
     End Function
 
 #End Region

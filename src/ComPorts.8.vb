@@ -233,7 +233,7 @@ Partial Public Class ComPorts
         End Select
 
         If i = n Then ret = True
-        Return znakDvojka
+        Return ret
 
     End Function
 
@@ -288,6 +288,7 @@ Partial Public Class ComPorts
                             If myCommandInfo.NumOfArg = 0 AndAlso Not Cal_Configuration Then
                                 GD_Panel.GetInstance.TextBox3.Text = str
                             End If
+                            i = i + 1
                             ' The remainder after the third comma is taken whole as Zc. For
                             ' "GD:1,2,3,4,5", Zc would be "4,5".
                             str = Mid(TempStr, rsp + 1)
@@ -325,7 +326,7 @@ Partial Public Class ComPorts
 
 
         If i = n Then ret = True
-        Return znakDvojka
+        Return ret
 
     End Function
 
@@ -374,7 +375,7 @@ Partial Public Class ComPorts
 
 
         If i = n Then ret = True
-        Return znakDvojka
+        Return ret
 
     End Function
 
@@ -539,7 +540,7 @@ Partial Public Class ComPorts
         End Select
 
         If i = n Then ret = True
-        Return znakDvojka
+        Return ret
 
     End Function
 
@@ -628,7 +629,7 @@ Partial Public Class ComPorts
         End If
 
         If i = n Then ret = True
-        Return znakDvojka
+        Return ret
     End Function
 
 

@@ -174,4 +174,44 @@ Public Class PortTests
         Return StatusLabels(f).Select(Function(l) l.Text).ToArray()
     End Function
 
+    ''' <summary>
+    ''' A complete reply, as the stand-in meter sends it, is parsed as complete: the parser named
+    ''' after the queued command returns True. With a task caption the reply comes while that task
+    ''' is shown, and its own controls must show the reply (the DL mode radios, the SEM mask boxes).
+    ''' </summary>
+    <Theory>
+    <InlineData("p,s", "PS:D,V,1.0,100", Nothing)>
+    <InlineData("pw,f", "PWF:8,4,12", Nothing)>
+    <InlineData("ft,a", "FTA:A,2048", Nothing)>
+    <InlineData("ft,s,3", "FTS:3", Nothing)>
+    <InlineData("cs,o", "CSO:5,2000", Nothing)>
+    <InlineData("gd", "GD:18.0,705.1,3200,0.23", Nothing)>
+    <InlineData("fd", "FD:0.998", Nothing)>
+    <InlineData("fp,s", "FPS:60.0,14.696", Nothing)>
+    <InlineData("ap", "AP:850.0,0.0,0.0", Nothing)>
+    <InlineData("sl,m,0x8005", "SLM:8005", Nothing)>
+    <InlineData("sl,m", "SLM:8005", "System Events Mask")>
+    <InlineData("dl,m", "DLM:E", "Data Logger")>
+    Public Sub RepliesToMeterCommandsParseAsComplete(ByVal command As String, ByVal reply As String, ByVal task As String)
+        Ui.Run(Sub()
+                   Dim f = Program.Main()
+                   Dim parse = Function()
+                                   f.UserPort1.GetTxCommandInfo(command)
+                                   Dim parser = GetType(ComPorts).GetMethod("Process_" & UCase(Split(command, ",")(0)) & "_Message", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                   Return CBool(parser.Invoke(f.UserPort1, {reply}))
+                               End Function
+                   If task Is Nothing Then
+                       Assert.True(Ui.WaitFor(Function() TxQueueTailIndex = 0 AndAlso Not f.tmrRxTimeOut.Enabled))
+                       Assert.True(parse(), reply)
+                   Else
+                       MeterSettings.WithTask(task, Sub(p)
+                                                        Assert.True(Ui.WaitFor(Function() TxQueueTailIndex = 0 AndAlso f.UserPort1.ReadyToTransmit))
+                                                        Assert.True(parse(), reply)
+                                                        If TypeOf p Is DataLog_Panel Then Assert.True(CType(p, DataLog_Panel).RadioButton1.Checked)
+                                                        If TypeOf p Is SEM_Panel Then Assert.Equal({True, False, True, True}, {0, 1, 2, 15}.Select(Function(i) CType(p, SEM_Panel).chkMask(i).Checked))
+                                                    End Sub)
+                   End If
+               End Sub)
+    End Sub
+
 End Class
