@@ -175,44 +175,61 @@ Public Class PortTests
     End Function
 
     ''' <summary>
-    ''' A complete reply to a settings command parses as a success (only a direct call reads the
-    ''' parser's result), and a status reply stores its latch although the alarm panel is closed.
+    ''' A complete reply, as the stand-in meter sends it, is parsed as complete: the parser named
+    ''' after the queued command returns True (only a direct call reads its result), and a status
+    ''' reply stores its latch although the alarm panel is closed. With a task caption the reply
+    ''' comes while that task is shown, and its own controls must show the reply (the DL mode
+    ''' radios, the SEM mask boxes).
     ''' </summary>
     <Theory>
-    <InlineData("u,t,C", "UT:C")>
-    <InlineData("fa,s", "FAS:E,V,0.5,0.1,3,1")>
-    <InlineData("fa,l,1", "FAL:1")>
-    <InlineData("fa,a,5", "FAA:5")>
-    <InlineData("fa,E", "FA:E")>
-    <InlineData("fa,c,M,120,20", "FAC:M,120,20")>
-    <InlineData("ta,s", "TAS:E,0,100,5,1")>
-    <InlineData("pa,s", "PAS:E,0,100000,5,1")>
-    <InlineData("t,1,s", "T1S:E,V,0.25,500")>
-    <InlineData("t,1,V,0.25,500", "T1V:0.25,500")>
-    <InlineData("t,1,M,0.25,500", "T1M:0.25,500")>
-    Public Sub RepliesToSettingCommandsParseAsSuccess(ByVal command As String, ByVal reply As String)
+    <InlineData("u,t,C", "UT:C", Nothing)>
+    <InlineData("fa,s", "FAS:E,V,0.5,0.1,3,1", Nothing)>
+    <InlineData("fa,l,1", "FAL:1", Nothing)>
+    <InlineData("fa,a,5", "FAA:5", Nothing)>
+    <InlineData("fa,E", "FA:E", Nothing)>
+    <InlineData("fa,c,M,120,20", "FAC:M,120,20", Nothing)>
+    <InlineData("ta,s", "TAS:E,0,100,5,1", Nothing)>
+    <InlineData("pa,s", "PAS:E,0,100000,5,1", Nothing)>
+    <InlineData("t,1,s", "T1S:E,V,0.25,500", Nothing)>
+    <InlineData("t,1,V,0.25,500", "T1V:0.25,500", Nothing)>
+    <InlineData("t,1,M,0.25,500", "T1M:0.25,500", Nothing)>
+    <InlineData("p,s", "PS:D,V,1.0,100", Nothing)>
+    <InlineData("pw,f", "PWF:8,4,12", Nothing)>
+    <InlineData("ft,a", "FTA:A,2048", Nothing)>
+    <InlineData("ft,s,3", "FTS:3", Nothing)>
+    <InlineData("cs,o", "CSO:5,2000", Nothing)>
+    <InlineData("gd", "GD:18.0,705.1,3200,0.23", Nothing)>
+    <InlineData("fd", "FD:0.998", Nothing)>
+    <InlineData("fp,s", "FPS:60.0,14.696", Nothing)>
+    <InlineData("ap", "AP:850.0,0.0,0.0", Nothing)>
+    <InlineData("sl,m,0x8005", "SLM:8005", Nothing)>
+    <InlineData("sl,m", "SLM:8005", "System Events Mask")>
+    <InlineData("dl,m", "DLM:E", "Data Logger")>
+    Public Sub RepliesToMeterCommandsParseAsComplete(ByVal command As String, ByVal reply As String, ByVal task As String)
         Ui.Run(Sub()
                    Dim f = Program.Main()
-                   Assert.True(Ui.WaitFor(Function() TxQueueTailIndex = 0))
-                   Dim p = f.UserPort1
-                   allGiDevices(f.CurDevInd).FlowAlarmLatch = False
-                   allGiDevices(f.CurDevInd).TempAlarmLatch = False
-                   allGiDevices(f.CurDevInd).PresAlarmLatch = False
-                   p.GetTxCommandInfo(command)
-                   Dim ok As Boolean
-                   Select Case Split(command, ",")(0)
-                       Case "u" : ok = p.Process_U_Message(reply)
-                       Case "fa" : ok = p.Process_FA_Message(reply)
-                       Case "ta" : ok = p.Process_TA_Message(reply)
-                       Case "pa" : ok = p.Process_PA_Message(reply)
-                       Case "t" : ok = p.Process_T_Message(reply)
-                   End Select
-                   If reply Like "?AS:*" Then
+                   Dim parse = Function()
+                                   f.UserPort1.GetTxCommandInfo(command)
+                                   Dim parser = GetType(ComPorts).GetMethod("Process_" & UCase(Split(command, ",")(0)) & "_Message", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                   Return CBool(parser.Invoke(f.UserPort1, {reply}))
+                               End Function
+                   If task Is Nothing Then
+                       Assert.True(Ui.WaitFor(Function() TxQueueTailIndex = 0 AndAlso Not f.tmrRxTimeOut.Enabled))
                        With allGiDevices(f.CurDevInd)
-                           Assert.True(.FlowAlarmLatch Or .TempAlarmLatch Or .PresAlarmLatch, "latch of " & reply)
+                           .FlowAlarmLatch = False
+                           .TempAlarmLatch = False
+                           .PresAlarmLatch = False
+                           Assert.True(parse(), reply)
+                           If reply Like "?AS:*" Then Assert.True(.FlowAlarmLatch Or .TempAlarmLatch Or .PresAlarmLatch, "latch of " & reply)
                        End With
+                   Else
+                       MeterSettings.WithTask(task, Sub(p)
+                                                        Assert.True(Ui.WaitFor(Function() TxQueueTailIndex = 0 AndAlso f.UserPort1.ReadyToTransmit))
+                                                        Assert.True(parse(), reply)
+                                                        If TypeOf p Is DataLog_Panel Then Assert.True(CType(p, DataLog_Panel).RadioButton1.Checked)
+                                                        If TypeOf p Is SEM_Panel Then Assert.Equal({True, False, True, True}, {0, 1, 2, 15}.Select(Function(i) CType(p, SEM_Panel).chkMask(i).Checked))
+                                                    End Sub)
                    End If
-                   Assert.True(ok, command & " -> " & reply)
                End Sub)
     End Sub
 
