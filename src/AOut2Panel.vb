@@ -64,8 +64,8 @@ Public Class AOut2Panel
             sPVcode = CStr(cmbFlowAlarmPV.SelectedIndex)
             If CheckLimits(txtAlarmHFL.Text, txtAlarmLFL.Text) Then
                 If (cmbFlowAlarmPV.SelectedIndex = 1) Then
-                    mA20Val = Format(ENGtoPFS(txtAlarmHFL.Text), "#0.0###")
-                    mA4Val = Format(ENGtoPFS(txtAlarmLFL.Text), "#0.0###")
+                    mA20Val = ENGtoPFS(txtAlarmHFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
+                    mA4Val = ENGtoPFS(txtAlarmLFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
                     ' The device gets the 4 mA value before the 20 mA value, as fractions of full
                     ' scale. "#0.0###" keeps one to four decimals, so 0.75 becomes "0.75" and 1
                     ' becomes "1.0".

@@ -65,9 +65,9 @@ Public Class FUC_Panel
 
         ' Each set is checked and sent on its own, so a range error in one set shows a message but
         ' does not stop the others. Val reads an empty box as 0 and stops at the first character
-        ' it cannot parse, yet the command carries the raw box text. For example, "12.5.3"
-        ' compares as 12.5 but is sent as typed, in the form "fp,s,12.5.3,<P>".
-        If STD_Values_Changed(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso CheckLimits(Val(TextBox1T.Text), Val(TextBox1P.Text)) Then
+        ' it cannot parse, yet the command carries the raw box text, so a set goes out only when
+        ' both its texts are numbers: "12.5.3" compares as 12.5 but is not sent.
+        If STD_Values_Changed(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso CheckLimits(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso Double.TryParse(TextBox1T.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Double.TryParse(TextBox1P.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
             ET = TextBox1T.Text
             EP = TextBox1P.Text
             ExecuteCounter = ExecuteCounter + 1
@@ -77,14 +77,14 @@ Public Class FUC_Panel
         End If
 
 
-        If NOR_Values_Changed(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso CheckNormalLimits(Val(TextBox2T.Text), Val(TextBox2P.Text)) Then
+        If NOR_Values_Changed(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso CheckNormalLimits(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso Double.TryParse(TextBox2T.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Double.TryParse(TextBox2P.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
             ET = TextBox2T.Text
             EP = TextBox2P.Text
             ExecuteCounter = ExecuteCounter + 1
             SendComandToTxQueue("fp,n" & "," & ET & "," & EP)
         End If
 
-        If Actual_Values_Changed(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso CheckLimits(Val(TextBox3T.Text), Val(TextBox3P.Text)) Then
+        If Actual_Values_Changed(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso CheckLimits(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso Double.TryParse(TextBox3T.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Double.TryParse(TextBox3P.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
             ET = TextBox3T.Text
             EP = TextBox3P.Text
             ExecuteCounter = ExecuteCounter + 1

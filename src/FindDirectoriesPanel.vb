@@ -82,7 +82,7 @@ Public Class FindDirectoriesPanel
             cmbVolUnits.SelectedItem = "%FS     "
         End If
         If cmbMassUnits.Items.Count = 0 Then
-            cmbMassUnits.Items.AddRange(New String() {"gram/sec", "gram/min", "gram/hr ", "gram/day ", "kg/sec  ", "kg/min  ", "kg/hr   ", "kg/day  ", "lb/sec  ", "lb/min  ", "lb/hr   ", "lb/day  ", "Mton/sec", "Mton/min", "Mton/hr ", "Mton/day", "Ston/sec", "Ston/min", "Ston/hr ", "Ston/day", "Lton/sec", "Lton/min", "Lton/hr ", "Lton/day"})
+            cmbMassUnits.Items.AddRange(New String() {"gram/sec", "gram/min", "gram/hr ", "gram/day", "kg/sec  ", "kg/min  ", "kg/hr   ", "kg/day  ", "lb/sec  ", "lb/min  ", "lb/hr   ", "lb/day  ", "Mton/sec", "Mton/min", "Mton/hr ", "Mton/day", "Ston/sec", "Ston/min", "Ston/hr ", "Ston/day", "Lton/sec", "Lton/min", "Lton/hr ", "Lton/day"})
         End If
         If Len(ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits) > 0 Then
             cmbMassUnits.SelectedItem = ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits

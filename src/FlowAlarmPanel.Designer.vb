@@ -206,7 +206,7 @@ Partial Class FlowAlarmPanel
         Me.lblHFU.Name = "lblHFU"
         Me.lblHFU.Size = New System.Drawing.Size(34, 13)
         Me.lblHFU.TabIndex = 15
-        Me.lblHFU.Text = "L/min"
+        Me.lblHFU.Text = "%FS"
         '
         'lblLFU
         '
@@ -215,7 +215,7 @@ Partial Class FlowAlarmPanel
         Me.lblLFU.Name = "lblLFU"
         Me.lblLFU.Size = New System.Drawing.Size(34, 13)
         Me.lblLFU.TabIndex = 16
-        Me.lblLFU.Text = "L/min"
+        Me.lblLFU.Text = "%FS"
         '
         'FlowAlarmPanel
         '

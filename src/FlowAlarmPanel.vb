@@ -117,14 +117,14 @@ Public Class FlowAlarmPanel
             If (CheckLimits(strMod, strSetHI, strSetLO)) Then
 
                 ' Volumetric limits are typed in %FS but sent as a fraction, e.g. 80 sent as 0.8.
-                ' Mass limits are sent exactly as typed. LimitsChanged divides by 100 the same
+                ' Mass limits are sent as the numbers checked. LimitsChanged divides by 100 the same
                 ' way, so both places must change together.
                 If (strMod = "V") Then
                     'for some reason vortex assumes that it comes in public SI units.........
-                    stringToSend = "fa,c," + strMod + "," + CStr(Val(strSetHI) / 100) + "," + CStr(Val(strSetLO) / 100)
+                    stringToSend = "fa,c," + strMod + "," + (Val(strSetHI) / 100).ToString(Globalization.CultureInfo.InvariantCulture) + "," + (Val(strSetLO) / 100).ToString(Globalization.CultureInfo.InvariantCulture)
                     Call ComPorts.SendComandToTxQueue(stringToSend)
                 Else
-                    stringToSend = "fa,c," + strMod + "," + strSetHI + "," + strSetLO
+                    stringToSend = "fa,c," + strMod + "," + Val(strSetHI).ToString(Globalization.CultureInfo.InvariantCulture) + "," + Val(strSetLO).ToString(Globalization.CultureInfo.InvariantCulture)
                     Call ComPorts.SendComandToTxQueue(stringToSend)
                 End If
             Else

@@ -80,7 +80,7 @@ Public Class LTCalibration
                         ' The device stores the point as a fraction of full scale: an entry of
                         ' 37.5 goes out as "mw,<loc>,0.375", and 100 goes out as "mw,108,1.0" for
                         ' row 0.
-                        coderesponse = "mw" + "," + tempInt.ToString + "," + Format(Val(txtPFS(ActiveTBIndex).Text) / 100, "#0.0#####")
+                        coderesponse = "mw" + "," + tempInt.ToString + "," + (Val(txtPFS(ActiveTBIndex).Text) / 100).ToString("#0.0#####", Globalization.CultureInfo.InvariantCulture)
                         ComPorts.SendComandToTxQueue(coderesponse)
                     End If
                 Else
@@ -101,7 +101,7 @@ Public Class LTCalibration
         Dim coderesponse As String
         If Not IsNumeric(Chr(KeyData)) And (Not KeyData = 8) And (Not KeyData = 46) Then 'backspace & .
             If KeyData = 13 Then
-                If Val(txtFreqVal(ActiveTBIndex).Text) >= 0 And Val(txtFreqVal(ActiveTBIndex).Text) <= 5000 Then
+                If Double.TryParse(txtFreqVal(ActiveTBIndex).Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtFreqVal(ActiveTBIndex).Text) >= 0 And Val(txtFreqVal(ActiveTBIndex).Text) <= 5000 Then
                     ' Frequency points sit on the odd neighbour: row 3 gives 103.
                     tempInt = 109 - (ActiveTBIndex * 2)
                     If (tempInt >= 89) And (tempInt <= 109) Then

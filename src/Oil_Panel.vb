@@ -76,9 +76,11 @@ Partial Public Class Oil_Panel
         Dim ind As Integer = 0
         ' Val reads the leading number and ignores the rest, so empty text counts as 0 and "12x"
         ' counts as 12. Nothing is sent unless some value differs from the device's stored one and
-        ' all three pass CheckLimits.
+        ' all three are numbers that pass CheckLimits.
         If (API_Values_Changed(CDbl(Val(TextBox1.Text)), CDbl(Val(TextBox2.Text)), CDbl(Val(TextBox3.Text)))) Then
-            If (CheckLimits(CDbl(Val(TextBox1.Text)), CDbl(Val(TextBox2.Text)), CDbl(Val(TextBox3.Text)))) Then
+            If Not {TextBox1, TextBox2, TextBox3}.All(Function(t) Double.TryParse(t.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing)) Then
+                MessageBox.Show("Values have to be numbers: " & TextBox1.Text & "   " & TextBox2.Text & "   " & TextBox3.Text & vbCrLf & "Please correct settings and try again!")
+            ElseIf (CheckLimits(CDbl(Val(TextBox1.Text)), CDbl(Val(TextBox2.Text)), CDbl(Val(TextBox3.Text)))) Then
 
                 ' The raw text is sent, not the parsed Double, so the device gets what was typed;
                 ' "850.50" stays "850.50".

@@ -123,7 +123,12 @@ Public Class PulseOutput
                 strNewAlarmPV = "M"
             End If
             strTemp2 = txtAlarmHFL.Text
-            ComPorts.SendComandToTxQueue("p,c," & strNewAlarmPV & "," & strTemp2)
+            If Double.TryParse(strTemp2, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
+                ComPorts.SendComandToTxQueue("p,c," & strNewAlarmPV & "," & strTemp2)
+            Else
+                MessageBox.Show("Pulse Output Units per Pulse has to be a number: " & strTemp2 & vbCrLf & _
+                                "Please correct settings and try again!")
+            End If
 
         End If
 
@@ -140,10 +145,10 @@ Public Class PulseOutput
         ' This compares text, so "0100" against a stored "100" still counts as a change.
         If (ComPorts.allGiDevices(MainForm.CurDevInd).POActiveTime <> txtAlarmLFL.Text) Then
             kk = Val(txtAlarmLFL.Text)
-            ' Val gives 0 for empty or non-numeric text, so that is rejected too. The range 10 to
-            ' 13000 is inclusive. On rejection only the active time is held back; any "p,c" or
-            ' mode command above is already queued.
-            If (kk >= 10 And kk <= 13000) Then
+            ' Only whole numbers are taken, so empty text, "9.6" or "120x" is rejected too. The
+            ' range 10 to 13000 is inclusive. On rejection only the active time is held back; any
+            ' "p,c" or mode command above is already queued.
+            If Integer.TryParse(txtAlarmLFL.Text, kk) AndAlso (kk >= 10 And kk <= 13000) Then
                 ComPorts.SendComandToTxQueue("p,t," & txtAlarmLFL.Text)
 
             Else

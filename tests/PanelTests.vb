@@ -60,6 +60,55 @@ Public Class PanelTests
         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>
+    ''' The commands that the action queues, with the UI thread in the given culture if one is
+    ''' named (de-DE writes numbers with a decimal comma); they are then sent and answered.
+    ''' </summary>
+    Private Shared Function Queued(ByVal act As Action, Optional ByVal culture As String = Nothing) As String()
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Drain()
+        If culture IsNot Nothing Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        Try
+            act()
+            Return TxQueue.Take(TxQueueTailIndex).ToArray()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+            Drain()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Types the value into the box and presses Set Values on a de-DE machine; returns the
+    ''' commands queued, then reads the meter again and sets the box's first value back.
+    ''' </summary>
+    Private Shared Function SetInGerman(ByVal p As TaskPanelBase, ByVal box As Control, ByVal value As String) As String()
+        Dim found = box.Text
+        box.Text = value
+        Dim commands = Queued(AddressOf p.ExececuteMethodButton.PerformClick, "de-DE")
+        Queued(AddressOf p.ResetValuesButton.PerformClick)
+        box.Text = found
+        Queued(AddressOf p.ExececuteMethodButton.PerformClick)
+        Return commands
+    End Function
+
+    ''' <summary>True when the action shows a message (closed here) and queues nothing.</summary>
+    Private Shared Function Refused(ByVal act As Action) As Boolean
+        Dim shown = False
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType().Name = "MessageBoxForm")
+                                   If d IsNot Nothing Then shown = True : d.Close()
+                               End Sub
+            t.Start()
+            Return Queued(act).Length = 0 AndAlso shown
+        End Using
+    End Function
+
+    ''' <summary>Presses Enter in the box.</summary>
+    Private Shared Sub PressEnter(ByVal box As Control)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
     <Fact>
     Public Sub GeneralInformationShowsTheMeter()
         Task(Of CopyFilePanel)("General Information",
@@ -103,6 +152,12 @@ Public Class PanelTests
                 Assert.Equal("0.998", p.txtFDatSTD.Text)
                 RoundTrip(Function() p.lblCSFluid.Text, Sub(x) Choose(p.ComboBox1, p.ComboBox1.Items.IndexOf(x)), "Ammonia",
                           Sub() p.lblCSFluid.Text = "", AddressOf p.ResetValuesButton.PerformClick)
+                ' A density that is empty or has two decimal points is refused, not sent.
+                Drain()
+                For Each v In {"", "0.9.1"}
+                    p.txtFDatSTD.Text = v
+                    Assert.True(Refused(Sub() PressEnter(p.txtFDatSTD)), v)
+                Next
             End Sub)
     End Sub
 
@@ -121,6 +176,9 @@ Public Class PanelTests
             Sub(p)
                 Assert.Equal("705.1", p.TextBox2.Text)
                 RoundTrip(p, p.TextBox1, "20.5")
+                ' An empty box is refused, not sent.
+                p.TextBox3.Text = ""
+                Assert.True(Refused(AddressOf p.ExececuteMethodButton.PerformClick))
             End Sub)
     End Sub
 
@@ -130,6 +188,8 @@ Public Class PanelTests
             Sub(p)
                 Assert.Equal("0.0", p.TextBox2.Text)
                 RoundTrip(p, p.TextBox1, "860.5")
+                p.TextBox1.Text = ""
+                Assert.True(Refused(AddressOf p.ExececuteMethodButton.PerformClick))
             End Sub)
     End Sub
 
@@ -139,6 +199,8 @@ Public Class PanelTests
             Sub(p)
                 Assert.Equal("Volumetric Flow", p.cmbFlowAlarmPV.Text)
                 RoundTrip(p, p.txtAlarmHFL, "80")
+                ' On a machine with a decimal comma the fraction still goes out with a point.
+                Assert.Equal({"fa,c,V,0.8,0"}, SetInGerman(p, p.txtAlarmHFL, "80"))
             End Sub)
     End Sub
 
@@ -157,6 +219,12 @@ Public Class PanelTests
             Sub(p)
                 Assert.Equal("1000", p.txtAlarmHPL.Text)
                 RoundTrip(p, p.txtAlarmHPL, "500")
+                Assert.Equal({"pa,h,3447378.5"}, SetInGerman(p, p.txtAlarmHPL, "500"))
+                ' A low limit of 0 is sent as 0.
+                p.txtAlarmLPL.Text = "100"
+                Assert.Equal({"pa,l,689475.7"}, Queued(AddressOf p.ExececuteMethodButton.PerformClick))
+                p.txtAlarmLPL.Text = "0"
+                Assert.Equal({"pa,l,0"}, Queued(AddressOf p.ExececuteMethodButton.PerformClick))
             End Sub)
     End Sub
 
@@ -210,6 +278,9 @@ Public Class PanelTests
             Sub(p)
                 Assert.Equal("5", p.txtAlarmHFL.Text)
                 RoundTrip(p, p.txtAlarmLFL, "50000")
+                ' A start at 0 %FS goes out as 0, and with a point on a de-DE machine.
+                RoundTrip(p, p.txtAlarmHFL, "0")
+                Assert.Equal({"t,2,V,0.875,100000"}, SetInGerman(p, p.txtAlarmHFL, "87.5"))
             End Sub)
     End Sub
 
@@ -219,6 +290,8 @@ Public Class PanelTests
             Sub(p)
                 Assert.Equal("100", p.txtAlarmLFL.Text)
                 RoundTrip(p, p.txtAlarmHFL, "2.5")
+                p.txtAlarmHFL.Text = ""
+                Assert.True(Refused(AddressOf p.ExececuteMethodButton.PerformClick))
             End Sub)
     End Sub
 
@@ -237,6 +310,7 @@ Public Class PanelTests
             Sub(p)
                 Assert.Equal("0.0", p.txtAlarmHFL.Text)
                 RoundTrip(p, p.txtAlarmLFL, "150.0")
+                Assert.Equal({"ao,2,1,0.0,0.5"}, SetInGerman(p, p.txtAlarmLFL, "150.0"))
             End Sub)
     End Sub
 

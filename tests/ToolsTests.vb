@@ -49,6 +49,21 @@ Public Class ToolsTests
                                If pass = 1 Then old = lt.txtFreqVal(3).Text Else Assert.Equal(CStr(Val(old) + 5), lt.txtFreqVal(3).Text)
                                lt.rdButton(3).PerformClick()
                                Assert.True(lt.txtFreqVal(3).Enabled AndAlso Not lt.txtFreqVal(4).Enabled)
+                               If pass = 1 Then
+                                   ' On a de-DE machine the %F.S. point still goes out with a decimal
+                                   ' point, and an empty frequency is refused with a message.
+                                   Dim was = Threading.Thread.CurrentThread.CurrentCulture
+                                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                                   Try
+                                       Raise(lt.txtPFS(3), "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                                   Finally
+                                       Threading.Thread.CurrentThread.CurrentCulture = was
+                                   End Try
+                                   Assert.Equal("mw,102,0.7", TxQueue(TxQueueTailIndex - 1))
+                                   lt.txtFreqVal(3).Text = ""
+                                   Assert.StartsWith("Frequency Value", Enter(lt.txtFreqVal(3)))
+                                   Assert.DoesNotContain(TxQueue.Take(TxQueueTailIndex), Function(c) c.StartsWith("mw,103"))
+                               End If
                                lt.txtFreqVal(3).Text = If(pass = 1, CStr(Val(old) + 5), old)
                                Raise(lt.txtFreqVal(3), "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
                                lt.cmbVolUnits.SelectedItem = If(pass = 1, "litr/hr ", units)
@@ -78,6 +93,22 @@ Public Class ToolsTests
     Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
         c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
     End Sub
+
+    ''' <summary>Presses Enter in the box; returns the text of a message that it shows (closed here), or Nothing.</summary>
+    Private Shared Function Enter(ByVal box As Control) As String
+        Dim text As String = Nothing
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType().Name = "MessageBoxForm")
+                                   If d Is Nothing Then Exit Sub
+                                   text = CStr(d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d))
+                                   d.Close()
+                               End Sub
+            t.Start()
+            Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        End Using
+        Return text
+    End Function
 
     ''' <summary>Opens a message box, returns its text (Mono's MessageBoxForm) and closes it.</summary>
     Private Shared Function Shown(ByVal open As Action) As String
