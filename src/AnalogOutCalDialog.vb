@@ -206,12 +206,12 @@ Public Class AnalogOutCalDialog
                 lblOffsetV1.Text = offset_string
                 ' Channel 1 uses registers 32/33 and channel 2 uses 34/35. The offset adjust boxes
                 ' write to the same offset registers, 33 and 35.
-                SendComandToTxQueue("mw,32," + lblSpanV1.Text)
+                SendComandToTxQueue("mw,32," + Out1_Scale_mA.ToString(Globalization.CultureInfo.InvariantCulture))
                 SendComandToTxQueue("mw,33," + offset_string)
             Else
                 lblSpanV2.Text = Out1_Scale_mA.ToString
                 lblOffsetV2.Text = offset_string
-                SendComandToTxQueue("mw,34," + lblSpanV2.Text)
+                SendComandToTxQueue("mw,34," + Out1_Scale_mA.ToString(Globalization.CultureInfo.InvariantCulture))
                 SendComandToTxQueue("mw,35," + offset_string)
             End If
 

@@ -12,8 +12,7 @@ Public Class CF_Export
     Public EE_Loaded As Boolean = False
 
     ''' <summary>
-    ''' Load is raised only before the form is first shown, so hiding it and showing it again does
-    ''' not start a new read.
+    ''' Load is raised on every showing, so each opening starts a new read.
     ''' </summary>
     Private Sub CF_Export_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         EE_Export_Active = True
@@ -27,6 +26,7 @@ Public Class CF_Export
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         EE_Export_Active = False
+        Timer1.Enabled = False
         Me.DialogResult = DialogResult.Cancel
     End Sub
 

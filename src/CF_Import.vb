@@ -18,6 +18,7 @@ Public Class CF_Import
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Timer1.Enabled = False
         Me.DialogResult = DialogResult.Cancel
     End Sub
 
@@ -38,6 +39,7 @@ Public Class CF_Import
         openDialog.RestoreDirectory = True
 
         If openDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Array_Loaded = False
             Try
                 myStream = openDialog.OpenFile()
                 If (myStream IsNot Nothing) Then
@@ -53,18 +55,16 @@ Public Class CF_Import
                                 ' later export use the same data.
                                 CF_Export.myValue(EE_Address) = Mid(strLine, index + 1)
                             Else
-                                ' A line with no tab is stored as ERROR and counted. The loop also
-                                ' runs once more at end of file with strLine Nothing, where InStr
-                                ' gives 0. A file with fewer than 219 lines therefore marks the
-                                ' next address ERROR, and later addresses keep their earlier
-                                ' values.
+                                ' A line with no tab is stored as ERROR and counted. Past the end
+                                ' of the file strLine is Nothing, where InStr gives 0, so a file
+                                ' with fewer than 219 lines marks every missing address ERROR.
                                 If EE_Address < 219 Then
                                     CF_Export.myValue(EE_Address) = "ERROR"
                                     FileReadError = FileReadError + 1
                                 End If
                             End If
                             EE_Address = EE_Address + 1
-                        Loop While (strLine IsNot Nothing)
+                        Loop While (strLine IsNot Nothing Or EE_Address < 219)
                     End Using
 
                     TextBox1.Text = ""
@@ -77,7 +77,8 @@ Public Class CF_Import
                         strLine_txt = i & vbTab & CF_Export.myValue(i) & vbCrLf
                         TextBox1.AppendText(strLine_txt)
                         TextBox1.ScrollToCaret()
-                        TextBox1.ForeColor = Color.Black
+                        ' The box has one text colour, so it stays red once an ERROR line is listed.
+                        If FileReadError = 0 Then TextBox1.ForeColor = Color.Black
                     Next i
 
                     If FileReadError > 0 Then
@@ -102,7 +103,9 @@ Public Class CF_Import
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        If Array_Loaded = True Then
+        ' An ERROR (a line without a tab, or one missing from the file) at an address that would
+        ' be uploaded stops the upload.
+        If Array_Loaded = True And Array.IndexOf(CF_Export.myValue, "ERROR", 20) < 0 Then
             ProgressBar1.Visible = True
             ProgressBar1.Minimum = 1
             ProgressBar1.Maximum = 198

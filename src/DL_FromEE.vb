@@ -87,7 +87,7 @@ Public Class DL_FromEE
 
     ProgressBar1.Visible = True
     ProgressBar1.Minimum = 1
-    ProgressBar1.Maximum = NumericUpDown2.Value
+    ProgressBar1.Maximum = Math.Max(1, NumericUpDown2.Value)
     ProgressBar1.Value = 1
     ProgressBar1.Step = 1
 
@@ -129,7 +129,7 @@ Public Class DL_FromEE
     If DL_Index <= CInt(NumericUpDown2.Value) Then
       ' The percentage is relative to End Ind, not to the range; with Start 100 and End 200 the
       ' first tick shows 50 %.
-      LoadingPercent = (DL_Index / NumericUpDown2.Value) * 100.0
+      LoadingPercent = (DL_Index / Math.Max(1, NumericUpDown2.Value)) * 100.0
       Label3.Text = LoadingPercent & " %"
 
       ComPorts.SendComandToTxQueue("dl,r," & CStr(DL_Index))

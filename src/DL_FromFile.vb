@@ -206,6 +206,8 @@ Public Class DL_FromFile
                                 ' below.
                                 If FileReadError > 3 Then
                                     MessageBox.Show("Not Supported format of the Data Log File: Log Data are missing!" & vbCrLf & "Select only file with .VDL extension!Click [OK] to continue.", "System Monitor")
+                                    PI_Loaded = False
+                                    Button4.Enabled = False
                                     If (fileStream IsNot Nothing) Then
                                         fileStream.Close()
                                     End If
@@ -248,9 +250,9 @@ Public Class DL_FromFile
 
                 If Len(DL_FromEE.allDLRecords(i).DL_Date) > 0 And DL_FromEE.allDLRecords(i).DL_Date <> "ERROR" And DL_FromEE.allDLRecords(i).DL_Time <> "ERROR" Then
                     ' Time comes before date, and parsing uses en-US, so the date must be in
-                    ' month/day order.
+                    ' month/day order; one that does not parse is plotted at the placeholder too.
                     my_date_string = DL_FromEE.allDLRecords(i).DL_Time & " " & DL_FromEE.allDLRecords(i).DL_Date
-                    my_Date = DateTime.Parse(my_date_string, System.Globalization.CultureInfo.CreateSpecificCulture("en-US"))
+                    If Not DateTime.TryParse(my_date_string, System.Globalization.CultureInfo.CreateSpecificCulture("en-US"), DateTimeStyles.None, my_Date) Then my_Date = New DateTime(2010, 1, 1)
                 Else
                     my_date_string = "1/1/2010 16:20:02"
                     ' A bad date or time is plotted at a fixed placeholder time instead of being dropped.

@@ -40,7 +40,9 @@ Public Class ConfigTests
 
     ''' <summary>
     ''' Import opens an .EPR file, shows it with its read-error count and uploads addresses 20 to
-    ''' 218; an export afterwards shows the imported value (toolbar buttons 8 and 9).
+    ''' 218; an export afterwards shows the imported value (toolbar buttons 8 and 9). After a file
+    ''' that changes address 20, a file with a read error there, one that ends before it or one
+    ''' that cannot be read is not uploaded; Cancel stops an upload.
     ''' </summary>
     <Fact>
     Public Sub ImportShowsTheFileAndUploadsIt()
@@ -48,15 +50,41 @@ Public Class ConfigTests
                    Dim f = Program.Main()
                    Dim before = ExportedLines(f)
                    Dim restore = Saved(f, "mr,150")
+                   Dim at20 = Ask(f, "mr,20")
                    Dim file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".epr")
+                   Dim open = Sub(import As CF_Import, content As String())
+                                  IO.File.WriteAllLines(file, content)
+                                  Dialogs.ChooseFile(file)
+                                  import.Button3.PerformClick()
+                              End Sub
                    Dim lines = before.ToArray()
                    lines(0) = "0"                      ' no tab: a read error, at an address not uploaded
                    lines(150) = "150" & vbTab & "8.25"
-                   IO.File.WriteAllLines(file, lines)
+                   Dim changed = lines.ToArray(), noTab = lines.ToArray()
+                   changed(20) = "20" & vbTab & "7"
+                   noTab(20) = "20"
+                   ' Nothing: the good file's upload, cancelled at once.
+                   For Each bad In {noTab, changed.Take(10).ToArray(), changed.Concat(changed.Take(2)).ToArray(), Nothing}
+                       PastWarning(Of CF_Import)(Sub() f.ToolStripButton9.PerformClick(),
+                                                 Sub(import)
+                                                     open(import, changed)
+                                                     If bad IsNot Nothing Then
+                                                         If bad.Length > 220 Then OkMessage() ' "Cannot read file"
+                                                         open(import, bad)
+                                                         OkMessage()
+                                                         import.Button1.PerformClick()
+                                                         Ui.Pump(1000)
+                                                     Else
+                                                         import.Button1.PerformClick()
+                                                     End If
+                                                     import.Button2.PerformClick()
+                                                 End Sub)
+                       Ui.Pump(1000)
+                       Assert.Equal(at20, Ask(f, "mr,20"))
+                   Next
                    PastWarning(Of CF_Import)(Sub() f.ToolStripButton9.PerformClick(),
                                              Sub(import)
-                                                 Dialogs.ChooseFile(file)
-                                                 import.Button3.PerformClick()
+                                                 open(import, lines)
                                                  Assert.Equal("Read Errors: 1", import.lblError.Text)
                                                  Assert.Equal("150" & vbTab & "8.25", import.TextBox1.Lines(150))
                                                  OkMessage()
@@ -111,8 +139,8 @@ Public Class ConfigTests
 
     ''' <summary>
     ''' Analog Out Calibration: each channel's calibration with the readings typed into its input
-    ''' boxes writes scale and offset; the test steps, typed currents and offset boxes reach the
-    ''' meter; Cancel leaves test mode.
+    ''' boxes writes scale and offset, also where the decimal separator is a comma; the test steps,
+    ''' typed currents and offset boxes reach the meter; Cancel leaves test mode.
     ''' </summary>
     <Fact>
     Public Sub AnalogOutCalibrationWritesScaleAndOffset()
@@ -134,9 +162,15 @@ Public Class ConfigTests
                                                                             End Sub, isInput)
                                                          End Sub, isInput)
                                           OkMessage()
-                                          If ch = 1 Then cal.btnStartCal1.PerformClick() Else cal.Button2.PerformClick()
                                           Dim group = If(ch = 1, cal.GroupBox1, cal.GroupBox2)
-                                          Assert.True(Ui.WaitFor(Function() group.Enabled, 40000))
+                                          Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                                          Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                                          Try
+                                              If ch = 1 Then cal.btnStartCal1.PerformClick() Else cal.Button2.PerformClick()
+                                              Assert.True(Ui.WaitFor(Function() group.Enabled, 40000))
+                                          Finally
+                                              Threading.Thread.CurrentThread.CurrentCulture = culture
+                                          End Try
                                           Assert.Equal("-496", If(ch = 1, cal.lblOffsetV1, cal.lblOffsetV2).Text)
                                           Assert.Equal((3600 / 15.9).ToString(), Ask(f, "mr," & (30 + 2 * ch)))
                                           Assert.Equal("-496", Ask(f, "mr," & (31 + 2 * ch)))

@@ -96,18 +96,19 @@ Public Class LogTests
         Ui.Run(Sub()
                    Dim f = Program.Main()
                    Dim file = Path.Combine(Dir, "in.vdl")
-                   IO.File.WriteAllLines(file, {"Device Info:SN1,Volumetric Flow Rate,litr/min", "01/15/2013" & vbTab & "14:30:00" & vbTab & "12.5", "01/15/2013" & vbTab & "14:30:10" & vbTab & "13.5", "12/14/2026" & vbTab & "22:56:30"})
+                   IO.File.WriteAllLines(file, {"Device Info:SN1,Volumetric Flow Rate,litr/min", "01/15/2013" & vbTab & "14:30:00" & vbTab & "12.5", "01/15/2013" & vbTab & "14:30:10" & vbTab & "13.5", "15/01/2013" & vbTab & "14:30:20" & vbTab & "14.5", "12/14/2026" & vbTab & "22:56:30"})
                    Dialogs.Handle(Sub() f.LoadFromFileToolStripMenuItem.PerformClick(),
                                   Sub(d)
                                       Dim dl = CType(d, DL_FromFile)
                                       Dialogs.ChooseFile(file)
                                       dl.Button3.PerformClick()
-                                      Assert.Equal("3", dl.Label3.Text)
+                                      Assert.Equal("4", dl.Label3.Text)
                                       Assert.Contains("14:30:10" & vbTab & "13.5", dl.TextBox1.Text)
 
+                                      ' A date not in month/day order and a line without a value plot at the placeholder time.
                                       dl.Button4.PerformClick()
-                                      Assert.Equal({12.5, 13.5, 0.0}, dl.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)))
-                                      Assert.Contains("2010", dl.Chart1.Series(0).Points(2).AxisLabel)
+                                      Assert.Equal({12.5, 13.5, 14.5, 0.0}, dl.Chart1.Series(0).Points.Select(Function(p) p.YValues(0)))
+                                      Assert.All(dl.Chart1.Series(0).Points.Skip(2), Sub(p) Assert.Contains("2010", p.AxisLabel))
                                       Assert.True(PreviewShowsPage(dl.Button1))
                                       Assert.True(PreviewShowsPage(dl.Button1))
                                       dl.Button2.PerformClick()
