@@ -85,12 +85,12 @@ Partial Public Class PresAlarmPanel
                 ' 1 PSI is 6894.757 Pa, so 100 PSI is sent as "pa,h,689475.7". The 1000 PSI cap
                 ' keeps it to seven integer digits, within the format.
                 newval_i = Val(txtAlarmHPL.Text) * 6894.757 'convert to Pa
-                newval_s = newval_i.ToString("######0.#", Globalization.CultureInfo.InvariantCulture)
+                newval_s = newval_i.ToString("#######.#;;0", Globalization.CultureInfo.InvariantCulture)
                 SendComandToTxQueue("pa,h," + newval_s)
             End If
             If Val(txtAlarmLPL.Text) <> Val(allGiDevices(MainForm.CurDevInd).LowPresAlarmLimit) Then
                 newval_i = Val(txtAlarmLPL.Text) * 6894.757 'convert to Pa
-                newval_s = newval_i.ToString("######0.#", Globalization.CultureInfo.InvariantCulture)
+                newval_s = newval_i.ToString("#######.#;;0", Globalization.CultureInfo.InvariantCulture)
                 SendComandToTxQueue("pa,l," + newval_s)
             End If
             If RadioButton1.Checked Then

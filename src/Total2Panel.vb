@@ -93,8 +93,8 @@ Partial Public Class Total2Panel
 
             Dim StartTotalCommand As String
             ' The field is in percent of full scale but is sent as a fraction with at most three
-            ' decimals, e.g. 87.5 is sent as "0.875", 87.56 as "0.876" and 0 as "0".
-            Dim StartTotalAmount As String = (Val(txtAlarmHFL.Text) / 100).ToString("#0.###", Globalization.CultureInfo.InvariantCulture)
+            ' decimals, e.g. 87.5 is sent as ".875", 87.56 as ".876" and 0 as "0".
+            Dim StartTotalAmount As String = (Val(txtAlarmHFL.Text) / 100).ToString("#.###;;0", Globalization.CultureInfo.InvariantCulture)
             Dim VolumeLimit As String = txtAlarmLFL.Text
 
             If (CheckLimits(StartTotalAmount)) Then

@@ -142,6 +142,9 @@ Public Class PanelTests
                 Assert.Equal("litr/min", p.cmbVolUnits.Text)
                 RoundTrip(Function() p.cmbPresUnits.SelectedIndex, Sub(x) p.cmbPresUnits.SelectedIndex = x, 1,
                           Sub() p.cmbPresUnits.SelectedIndex = -1, AddressOf p.ResetValuesButton.PerformClick)
+                ' gram/day, as the meter keeps it (eight characters), is found again in the list.
+                RoundTrip(Function() p.cmbMassUnits.SelectedIndex, Sub(x) p.cmbMassUnits.SelectedIndex = x, 3,
+                          Sub() p.cmbMassUnits.SelectedIndex = -1, AddressOf p.ResetValuesButton.PerformClick)
             End Sub)
     End Sub
 
@@ -280,7 +283,7 @@ Public Class PanelTests
                 RoundTrip(p, p.txtAlarmLFL, "50000")
                 ' A start at 0 %FS goes out as 0, and with a point on a de-DE machine.
                 RoundTrip(p, p.txtAlarmHFL, "0")
-                Assert.Equal({"t,2,V,0.875,100000"}, SetInGerman(p, p.txtAlarmHFL, "87.5"))
+                Assert.Equal({"t,2,V,.875,100000"}, SetInGerman(p, p.txtAlarmHFL, "87.5"))
             End Sub)
     End Sub
 

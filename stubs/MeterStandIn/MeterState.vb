@@ -14,7 +14,7 @@ Public Class MeterState
         "m^3/hr  ", "m^3/day ", "f^3/sec ", "f^3/min ", "f^3/hr  ", "f^3/day ", "gal/sec ", "gal/min ", "gal/hr  ", "gal/day ",
         "Igal/sec", "Igal/min", "Igal/hr ", "Igal/day", "MilL/sec", "MilL/min", "MilL/hr ", "MilL/day", "bbl/sec ", "bbl/min ",
         "bbl/hr  ", "bbl/day ", "VolUser "}
-    Private Shared ReadOnly MassUnits As String() = {"gram/sec", "gram/min", "gram/hr ", "gram/day ", "kg/sec  ", "kg/min  ", "kg/hr   ",
+    Private Shared ReadOnly MassUnits As String() = {"gram/sec", "gram/min", "gram/hr ", "gram/day", "kg/sec  ", "kg/min  ", "kg/hr   ",
         "kg/day  ", "lb/sec  ", "lb/min  ", "lb/hr   ", "lb/day  ", "Mton/sec", "Mton/min", "Mton/hr ", "Mton/day", "Ston/sec",
         "Ston/min", "Ston/hr ", "Ston/day", "Lton/sec", "Lton/min", "Lton/hr ", "Lton/day"}
     Private Shared ReadOnly TempUnits As String() = {"deg F  ", "deg C  ", "Kelvin ", "Rankine"}
