@@ -179,8 +179,8 @@ Partial Public Class ComPorts
                             If Len(tmpStr) > 0 Then
                                 If Not NoPanel Then
                                     PulseOutput.GetInstance.lblPoutQueue.Text = tmpStr
-                                    i += 1
                                 End If
+                                i += 1
                             Else
                                 Console.WriteLine("Data Field is missing")
                                 Return Process_P_Message

@@ -85,6 +85,14 @@ Public Class Diagnostic
     End Sub
 
     ''' <summary>
+    ''' Load runs only before the first showing, so each later showing restarts the polling that
+    ''' Button1 stopped; the tick stops it again if no read is selected.
+    ''' </summary>
+    Private Sub Diagnostic_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Me.Visible AndAlso FormCompLoaded Then Timer1.Start()
+    End Sub
+
+    ''' <summary>
     ''' Recounts the selected reads after any mask box changes and rescales the interval to match.
     ''' </summary>
     Friend Sub CheckBox_Click(ByVal sender As Object, ByVal e As EventArgs)

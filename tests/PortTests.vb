@@ -194,6 +194,7 @@ Public Class PortTests
     <InlineData("t,1,V,0.25,500", "T1V:0.25,500", Nothing)>
     <InlineData("t,1,M,0.25,500", "T1M:0.25,500", Nothing)>
     <InlineData("p,s", "PS:D,V,1.0,100", Nothing)>
+    <InlineData("p,q", "PQ:400", Nothing)>
     <InlineData("pw,f", "PWF:8,4,12", Nothing)>
     <InlineData("ft,a", "FTA:A,2048", Nothing)>
     <InlineData("ft,s,3", "FTS:3", Nothing)>
