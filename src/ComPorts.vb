@@ -514,6 +514,15 @@ Partial Public Class ComPorts
     End Function
 
     ''' <summary>
+    ''' True when the text is a number that a command can carry as it is, read the same on every
+    ''' machine: digits with an optional sign, decimal point and exponent. Empty text, a second
+    ''' decimal point or a thousands separator is not.
+    ''' </summary>
+    Friend Shared Function IsPlainNumber(ByVal text As String) As Boolean
+        Return Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing)
+    End Function
+
+    ''' <summary>
     ''' Splits a command on commas into myCommandInfo. "fa,1,2" gives Command "fa", Arguments "1"
     ''' and "2", and NumOfArg 2. "mi" gives Command "mi" and NumOfArg 0. "fa,1," gives NumOfArg 1.
     ''' Returns False only for an empty string, and then Command keeps its previous value.

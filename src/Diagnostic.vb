@@ -173,7 +173,7 @@ Public Class Diagnostic
         If IsNumeric(Chr(keyAscii)) = False And keyAscii <> 8 Then
             If keyAscii = 13 Then
                 ' The register takes counts 0 to 4095.
-                If Double.TryParse(txtDAC1.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtDAC1.Text) >= 0 And Val(txtDAC1.Text) < 4096 Then
+                If ComPorts.IsPlainNumber(txtDAC1.Text) AndAlso Val(txtDAC1.Text) >= 0 And Val(txtDAC1.Text) < 4096 Then
                     ComPorts.SendComandToTxQueue("write,0," & txtDAC1.Text)
                 Else
                     MessageBox.Show("DAC1 Value is out of the range [0-4095] counts: " & txtDAC1.Text & vbCrLf & "Please correct settings and try again!")
@@ -191,7 +191,7 @@ Public Class Diagnostic
 
         If IsNumeric(Chr(keyAscii)) = False And keyAscii <> 8 Then
             If keyAscii = 13 Then
-                If Double.TryParse(txtDAC2.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtDAC2.Text) >= 0 And Val(txtDAC2.Text) < 4096 Then
+                If ComPorts.IsPlainNumber(txtDAC2.Text) AndAlso Val(txtDAC2.Text) >= 0 And Val(txtDAC2.Text) < 4096 Then
                     ComPorts.SendComandToTxQueue("write,1," & txtDAC2.Text)
                 Else
                     MessageBox.Show("DAC2 Value is out of the range [0-4095] counts: " & txtDAC2.Text & vbCrLf & "Please correct settings and try again!")
@@ -239,7 +239,7 @@ Public Class Diagnostic
         ' be typed.
         If IsNumeric(Chr(keyAscii)) = False And keyAscii <> 8 And keyAscii <> 46 Then
             If keyAscii = 13 Then
-                If Double.TryParse(txtmACh1.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtmACh1.Text) >= 0 And Val(txtmACh1.Text) <= 24 Then
+                If ComPorts.IsPlainNumber(txtmACh1.Text) AndAlso Val(txtmACh1.Text) >= 0 And Val(txtmACh1.Text) <= 24 Then
                     ComPorts.SendComandToTxQueue("write,5," & txtmACh1.Text)
                 Else
                     MessageBox.Show("4-20 mA Channel #1 Value is out of the range [0-24.0] mA: " & txtmACh1.Text & vbCrLf & "Please correct settings and try again!")
@@ -258,7 +258,7 @@ Public Class Diagnostic
 
         If IsNumeric(Chr(keyAscii)) = False And keyAscii <> 8 And keyAscii <> 46 Then
             If keyAscii = 13 Then
-               If Double.TryParse(txtmACh2.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtmACh2.Text) >= 0 And Val(txtmACh2.Text) <= 24 Then
+               If ComPorts.IsPlainNumber(txtmACh2.Text) AndAlso Val(txtmACh2.Text) >= 0 And Val(txtmACh2.Text) <= 24 Then
                     ComPorts.SendComandToTxQueue("write,6," & txtmACh2.Text)
                 Else
                     MessageBox.Show("4-20 mA Channel #2 Value is out of the range [0-24.0] mA: " & txtmACh2.Text & vbCrLf & "Please correct settings and try again!")
@@ -278,7 +278,7 @@ Public Class Diagnostic
         If IsNumeric(Chr(keyAscii)) = False And keyAscii <> 8 Then
             If keyAscii = 13 Then
                 ' The DP channel takes counts 0 to 255.
-                If Double.TryParse(txtDPch1.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtDPch1.Text) >= 0 And Val(txtDPch1.Text) < 256 Then
+                If ComPorts.IsPlainNumber(txtDPch1.Text) AndAlso Val(txtDPch1.Text) >= 0 And Val(txtDPch1.Text) < 256 Then
                     ComPorts.SendComandToTxQueue("write,7," & txtDPch1.Text)
                 Else
                     MessageBox.Show("DP channel #1 Value is out of the range [0-255] counts: " & txtDPch1.Text & vbCrLf & "Please correct settings and try again!")
@@ -295,7 +295,7 @@ Public Class Diagnostic
 
         If IsNumeric(Chr(keyAscii)) = False And keyAscii <> 8 Then
             If keyAscii = 13 Then
-                If Double.TryParse(txtDPch2.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtDPch2.Text) >= 0 And Val(txtDPch2.Text) < 256 Then
+                If ComPorts.IsPlainNumber(txtDPch2.Text) AndAlso Val(txtDPch2.Text) >= 0 And Val(txtDPch2.Text) < 256 Then
                     ComPorts.SendComandToTxQueue("write,8," & txtDPch2.Text)
                 Else
                     MessageBox.Show("DP channel #2 Value is out of the range [0-255] counts: " & txtDPch2.Text & vbCrLf & "Please correct settings and try again!")
@@ -321,7 +321,7 @@ Public Class Diagnostic
         ' '.' is allowed here too, so the frequency may be fractional, up to 4000 Hz.
         If IsNumeric(Chr(keyAscii)) = False And keyAscii <> 8 And keyAscii <> 46 Then
             If keyAscii = 13 Then
-                If Double.TryParse(txtVortexFreq.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtVortexFreq.Text) >= 0 And Val(txtVortexFreq.Text) <= 4000 Then
+                If ComPorts.IsPlainNumber(txtVortexFreq.Text) AndAlso Val(txtVortexFreq.Text) >= 0 And Val(txtVortexFreq.Text) <= 4000 Then
                     ComPorts.SendComandToTxQueue("write,12," & txtVortexFreq.Text)
                 Else
                     MessageBox.Show("Vortex Frequency Value is out of the range [0-4000.0] Hz: " & txtVortexFreq.Text & vbCrLf & "Please correct settings and try again!")

@@ -97,7 +97,7 @@ Public Class FF_Panel
                 If Val(ComPorts.allGiDevices(MainForm.CurDevInd).FD_at_STD) <> Val(txtFDatSTD.Text) Then
                     ' Accepts 0 up to but not including 100, so 99.999 is sent and 100 is
                     ' rejected.
-                    If Double.TryParse(txtFDatSTD.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtFDatSTD.Text) >= 0 And Val(txtFDatSTD.Text) < 100 Then
+                    If ComPorts.IsPlainNumber(txtFDatSTD.Text) AndAlso Val(txtFDatSTD.Text) >= 0 And Val(txtFDatSTD.Text) < 100 Then
                         ComPorts.SendComandToTxQueue("fd," + txtFDatSTD.Text)
                     Else
                         MessageBox.Show("Fluid Density Value is out of the range [0-99.999] g/cm3: " + txtFDatSTD.Text + vbNewLine + "Please correct settings and try again!")

@@ -67,7 +67,7 @@ Public Class FUC_Panel
         ' does not stop the others. Val reads an empty box as 0 and stops at the first character
         ' it cannot parse, yet the command carries the raw box text, so a set goes out only when
         ' both its texts are numbers: "12.5.3" compares as 12.5 but is not sent.
-        If STD_Values_Changed(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso CheckLimits(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso Double.TryParse(TextBox1T.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Double.TryParse(TextBox1P.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
+        If STD_Values_Changed(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso CheckLimits(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso IsPlainNumber(TextBox1T.Text) AndAlso IsPlainNumber(TextBox1P.Text) Then
             ET = TextBox1T.Text
             EP = TextBox1P.Text
             ExecuteCounter = ExecuteCounter + 1
@@ -77,14 +77,14 @@ Public Class FUC_Panel
         End If
 
 
-        If NOR_Values_Changed(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso CheckNormalLimits(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso Double.TryParse(TextBox2T.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Double.TryParse(TextBox2P.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
+        If NOR_Values_Changed(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso CheckNormalLimits(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso IsPlainNumber(TextBox2T.Text) AndAlso IsPlainNumber(TextBox2P.Text) Then
             ET = TextBox2T.Text
             EP = TextBox2P.Text
             ExecuteCounter = ExecuteCounter + 1
             SendComandToTxQueue("fp,n" & "," & ET & "," & EP)
         End If
 
-        If Actual_Values_Changed(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso CheckLimits(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso Double.TryParse(TextBox3T.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Double.TryParse(TextBox3P.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
+        If Actual_Values_Changed(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso CheckLimits(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso IsPlainNumber(TextBox3T.Text) AndAlso IsPlainNumber(TextBox3P.Text) Then
             ET = TextBox3T.Text
             EP = TextBox3P.Text
             ExecuteCounter = ExecuteCounter + 1

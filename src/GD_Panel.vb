@@ -42,7 +42,7 @@ Public Class GD_Panel
         ' are compared after parsing, so "1.50" equals a stored "1.5" and nothing is sent. The raw
         ' text, not the parsed number, goes out in the command, so each text must be a number.
         If GD_Values_Changed(Val(TextBox1.Text), Val(TextBox2.Text), Val(TextBox3.Text), Val(TextBox4.Text)) Then
-            If Not {TextBox1, TextBox2, TextBox3, TextBox4}.All(Function(t) Double.TryParse(t.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing)) Then
+            If Not {TextBox1, TextBox2, TextBox3, TextBox4}.All(Function(t) ComPorts.IsPlainNumber(t.Text)) Then
                 MessageBox.Show("Values have to be numbers: " & TextBox1.Text & "   " & TextBox2.Text & "   " & TextBox3.Text & "   " & TextBox4.Text & vbNewLine & "Please correct settings and try again!")
             ElseIf CheckLimits(Val(TextBox1.Text), Val(TextBox2.Text), Val(TextBox3.Text), Val(TextBox4.Text)) Then
                 Dim Step1Str As String = TextBox1.Text

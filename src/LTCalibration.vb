@@ -101,7 +101,7 @@ Public Class LTCalibration
         Dim coderesponse As String
         If Not IsNumeric(Chr(KeyData)) And (Not KeyData = 8) And (Not KeyData = 46) Then 'backspace & .
             If KeyData = 13 Then
-                If Double.TryParse(txtFreqVal(ActiveTBIndex).Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) AndAlso Val(txtFreqVal(ActiveTBIndex).Text) >= 0 And Val(txtFreqVal(ActiveTBIndex).Text) <= 5000 Then
+                If ComPorts.IsPlainNumber(txtFreqVal(ActiveTBIndex).Text) AndAlso Val(txtFreqVal(ActiveTBIndex).Text) >= 0 And Val(txtFreqVal(ActiveTBIndex).Text) <= 5000 Then
                     ' Frequency points sit on the odd neighbour: row 3 gives 103.
                     tempInt = 109 - (ActiveTBIndex * 2)
                     If (tempInt >= 89) And (tempInt <= 109) Then

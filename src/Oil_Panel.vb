@@ -78,7 +78,7 @@ Partial Public Class Oil_Panel
         ' counts as 12. Nothing is sent unless some value differs from the device's stored one and
         ' all three are numbers that pass CheckLimits.
         If (API_Values_Changed(CDbl(Val(TextBox1.Text)), CDbl(Val(TextBox2.Text)), CDbl(Val(TextBox3.Text)))) Then
-            If Not {TextBox1, TextBox2, TextBox3}.All(Function(t) Double.TryParse(t.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing)) Then
+            If Not {TextBox1, TextBox2, TextBox3}.All(Function(t) ComPorts.IsPlainNumber(t.Text)) Then
                 MessageBox.Show("Values have to be numbers: " & TextBox1.Text & "   " & TextBox2.Text & "   " & TextBox3.Text & vbCrLf & "Please correct settings and try again!")
             ElseIf (CheckLimits(CDbl(Val(TextBox1.Text)), CDbl(Val(TextBox2.Text)), CDbl(Val(TextBox3.Text)))) Then
 

@@ -123,7 +123,7 @@ Public Class PulseOutput
                 strNewAlarmPV = "M"
             End If
             strTemp2 = txtAlarmHFL.Text
-            If Double.TryParse(strTemp2, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing) Then
+            If ComPorts.IsPlainNumber(strTemp2) Then
                 ComPorts.SendComandToTxQueue("p,c," & strNewAlarmPV & "," & strTemp2)
             Else
                 MessageBox.Show("Pulse Output Units per Pulse has to be a number: " & strTemp2 & vbCrLf & _
