@@ -31,22 +31,6 @@ Public Class BusTests
         g.EditingControl.Text = text
     End Sub
 
-    ''' <summary>Answers each message box shown while act runs with OK; gives how many there were.</summary>
-    Private Shared Function Messages(ByVal act As Action) As Integer
-        Dim count = 0
-        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim m = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm")
-                               If m Is Nothing Then Exit Sub
-                               count += 1
-                               m.DialogResult = DialogResult.OK
-                           End Sub
-        t.Start()
-        act()
-        t.Dispose()
-        Return count
-    End Function
-
     ''' <summary>
     ''' Tools › RS-485 Bus Configuration (toolbar and menu): a device changed (to a hex address) and
     ''' two added one after the other through the grid's new row (the first ticked PresentOnBus, the
@@ -72,13 +56,13 @@ Public Class BusTests
                                          Type(d.DataGridView1, added, "Description", "Vortex Meter #5")
                                          d.DataGridView1.Rows(added).Cells("PresentOnBus").Value = True
                                          added = d.DataGridView1.NewRowIndex
-                                         Assert.Equal(1, Messages(Sub()
+                                         Assert.Equal(1, Dialogs.Messages(Sub()
                                                                       Type(d.DataGridView1, added, "Number", "6")
                                                                       Type(d.DataGridView1, added, "Address", "15")
                                                                       d.DataGridView1.CurrentCell = d.DataGridView1.Rows(added).Cells("Description")
                                                                       Type(d.DataGridView1, added, "Address", "1D")
                                                                       Type(d.DataGridView1, added, "Description", "Vortex Meter #6")
-                                                                  End Sub))
+                                                                  End Sub).Count)
                                          d.DataGridView1.CurrentCell = d.DataGridView1.Rows(0).Cells(0)
                                          d.btnSave.PerformClick()
                                      End Sub)
@@ -100,7 +84,7 @@ Public Class BusTests
                                          For number = 7 To 66
                                              table.Rows.Add(number.ToString, (number + 57).ToString("X"), "Meter " & number, "0")
                                          Next
-                                         Assert.Equal(1, Messages(Sub() d.btnSave.PerformClick()))
+                                         Assert.Equal(1, Dialogs.Messages(Sub() d.btnSave.PerformClick()).Count)
                                          d.btnCancel.PerformClick()
                                      End Sub)
                        Assert.Equal(6, Bus().Length)

@@ -179,13 +179,13 @@ Public Class ConfigTests
                                       cal.cmdTest1.PerformClick()
                                       Assert.Equal("mA1=" & cal.txtAOut1.Text, Ask(f, "read,5"))
                                       cal.txtAOut2.Text = "12.5"
-                                      Enter(cal.txtAOut2)
+                                      PressEnter(cal.txtAOut2)
                                       Assert.Equal("mA2=12.5", Ask(f, "read,6"))
                                       cal.TextBox1.Text = "-7"
                                       cal.Button3.PerformClick()
                                       Assert.Equal("-7", Ask(f, "mr,33"))
                                       cal.TextBox2.Text = "9"
-                                      Enter(cal.TextBox2)
+                                      PressEnter(cal.TextBox2)
                                       Assert.Equal("9", Ask(f, "mr,35"))
                                       Assert.Equal("REG4=Y", Ask(f, "read,4"))
                                       cal.Button1.PerformClick()
@@ -202,10 +202,6 @@ Public Class ConfigTests
         CType(box.AcceptButton, Button).PerformClick()
     End Sub
 
-    ''' <summary>Presses Enter in a text box, as the typed-value handlers expect.</summary>
-    Private Sub Enter(ByVal box As TextBox)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
-    End Sub
 
     ''' <summary>Exports through toolbar button 8 and returns the listed lines; Cancel closes it.</summary>
     Private Function ExportedLines(ByVal f As MainForm) As String()

@@ -93,21 +93,10 @@ Public Class PanelTests
 
     ''' <summary>True when the action shows a message (closed here) and queues nothing.</summary>
     Private Shared Function Refused(ByVal act As Action) As Boolean
-        Dim shown = False
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType().Name = "MessageBoxForm")
-                                   If d IsNot Nothing Then shown = True : d.Close()
-                               End Sub
-            t.Start()
-            Return Queued(act).Length = 0 AndAlso shown
-        End Using
+        Dim commands As String() = Nothing
+        Return Dialogs.Messages(Sub() commands = Queued(act)).Count > 0 AndAlso commands.Length = 0
     End Function
 
-    ''' <summary>Presses Enter in the box.</summary>
-    Private Shared Sub PressEnter(ByVal box As Control)
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
-    End Sub
 
     <Fact>
     Public Sub GeneralInformationShowsTheMeter()

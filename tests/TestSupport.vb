@@ -61,6 +61,16 @@ Public Module Ui
         WaitFor(Function() False, ms)
     End Sub
 
+    ''' <summary>Raises a control's event as a user's click or key would (On... is protected).</summary>
+    Public Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>Presses Enter in the box, as the typed-value handlers expect.</summary>
+    Public Sub PressEnter(ByVal box As Control)
+        Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+    End Sub
+
 End Module
 
 ''' <summary>
@@ -155,6 +165,22 @@ Public Module Dialogs
     Public Sub Answer(ByVal result As DialogResult)
         OnNext(Sub(d) d.DialogResult = result)
     End Sub
+
+    ''' <summary>Runs the action, answering each message box that it shows with OK; gives their texts.</summary>
+    Public Function Messages(ByVal act As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Using t As New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim m = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm")
+                                   If m Is Nothing Then Exit Sub
+                                   texts.Add(CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m)))
+                                   m.DialogResult = DialogResult.OK
+                               End Sub
+            t.Start()
+            act()
+        End Using
+        Return texts
+    End Function
 
     ''' <summary>Types the path into the next file dialog and presses its Open or Save button.</summary>
     Public Sub ChooseFile(ByVal path As String)

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports VortexCommunicationUtility.ComPorts
 
 ''' <summary>
@@ -20,7 +19,7 @@ Public Class ToolsTests
                            Dim old = diag.lblDescr(0).Text.Substring(5), changed = CStr((Val(old) + 1) Mod 4096)
                            For Each v In {changed, old}
                                diag.txtDAC1.Text = v
-                               Raise(diag.txtDAC1, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                               PressEnter(diag.txtDAC1)
                                Assert.True(Ui.WaitFor(Function() diag.lblDescr(0).Text = "DAC1=" & v))
                            Next
                            diag.Button2.PerformClick()
@@ -55,17 +54,17 @@ Public Class ToolsTests
                                    Dim was = Threading.Thread.CurrentThread.CurrentCulture
                                    Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
                                    Try
-                                       Raise(lt.txtPFS(3), "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                                       PressEnter(lt.txtPFS(3))
                                    Finally
                                        Threading.Thread.CurrentThread.CurrentCulture = was
                                    End Try
                                    Assert.Equal("mw,102,0.7", TxQueue(TxQueueTailIndex - 1))
                                    lt.txtFreqVal(3).Text = ""
-                                   Assert.StartsWith("Frequency Value", Enter(lt.txtFreqVal(3)))
+                                   Assert.StartsWith("Frequency Value", Dialogs.Messages(Sub() PressEnter(lt.txtFreqVal(3))).FirstOrDefault())
                                    Assert.DoesNotContain(TxQueue.Take(TxQueueTailIndex), Function(c) c.StartsWith("mw,103"))
                                End If
                                lt.txtFreqVal(3).Text = If(pass = 1, CStr(Val(old) + 5), old)
-                               Raise(lt.txtFreqVal(3), "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                               PressEnter(lt.txtFreqVal(3))
                                lt.cmbVolUnits.SelectedItem = If(pass = 1, "litr/hr ", units)
                                Assert.True(Ui.WaitFor(Function() allGiDevices(f.CurDevInd).VolFlowUnits = lt.cmbVolUnits.SelectedItem.ToString))
                                lt.Button1.PerformClick()
@@ -89,35 +88,9 @@ Public Class ToolsTests
                End Sub)
     End Sub
 
-    ''' <summary>Raises a control's event as a user's click or key would (On... is protected).</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
-        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
-    End Sub
-
-    ''' <summary>Presses Enter in the box; returns the text of a message that it shows (closed here), or Nothing.</summary>
-    Private Shared Function Enter(ByVal box As Control) As String
-        Dim text As String = Nothing
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   Dim d = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.GetType().Name = "MessageBoxForm")
-                                   If d Is Nothing Then Exit Sub
-                                   text = CStr(d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d))
-                                   d.Close()
-                               End Sub
-            t.Start()
-            Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-        End Using
-        Return text
-    End Function
-
     ''' <summary>Opens a message box, returns its text (Mono's MessageBoxForm) and closes it.</summary>
     Private Shared Function Shown(ByVal open As Action) As String
-        Dim text As String = Nothing
-        Dialogs.Handle(open, Sub(d)
-                                 text = CStr(d.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d))
-                                 d.Close()
-                             End Sub)
-        Return text
+        Return Dialogs.Messages(open).FirstOrDefault()
     End Function
 
 End Class
