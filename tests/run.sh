@@ -7,9 +7,12 @@ cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 xvfb=""
 if [ -z "${DISPLAY:-}" ]; then
-  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  # -noreset: the server would otherwise reset whenever a test process leaves it, and a
+  # class that starts during the reset cannot open the display.
+  Xvfb :97 -noreset -screen 0 1280x1024x24 >/dev/null 2>&1 &
   xvfb=$!
   export DISPLAY=:97
+  for i in $(seq 50); do [ -e /tmp/.X11-unix/X97 ] && break; sleep 0.2; done
 fi
 source stubs/printer.sh start || exit 1
 trap '[ -n "$xvfb" ] && kill $xvfb 2>/dev/null; source stubs/printer.sh stop' EXIT
