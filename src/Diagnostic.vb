@@ -85,8 +85,8 @@ Public Class Diagnostic
     End Sub
 
     ''' <summary>
-    ''' Load runs only before the first showing, so each later showing restarts the polling that
-    ''' Button1 stopped; the tick stops it again if no read is selected.
+    ''' Each later showing restarts the polling that Button1 stopped, also where Load does not run
+    ''' again for it; the tick stops it again if no read is selected.
     ''' </summary>
     Private Sub Diagnostic_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         If Me.Visible AndAlso FormCompLoaded Then Timer1.Start()
