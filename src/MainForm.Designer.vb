@@ -4,7 +4,8 @@ Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
     ' Dispose, the components container and the control fields are declared in MainForm.vb
-    ' (lblRs in MainForm.3.vb), so this part holds only the layout and the marshalling delegate.
+    ' (lblRs in MainForm.PortAndMenus.vb), so this part holds only the layout and the
+    ' marshalling delegate.
 
     ''' <summary>
     ''' Used by AccessFormMarshal to run AccessForm on the UI thread through Invoke.
