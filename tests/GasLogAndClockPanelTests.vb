@@ -1,11 +1,11 @@
 Imports VortexCommunicationUtility.ComPorts
 
 ''' <summary>
-''' The five task panels of issue 7, each opened from Tools › Meter Settings against the stand-in
+''' The gas, log and clock task panels, each opened from Tools › Meter Settings against the stand-in
 ''' meter: the reads queued on Load fill the panel, "Set Values" changes the meter, and a Reset
 ''' read shows the change. Each test puts the meter's values back.
 ''' </summary>
-Public Class NewPanelTests
+Public Class GasLogAndClockPanelTests
 
     ''' <summary>Pumps until every queued command has been sent and answered.</summary>
     Private Shared Sub Drain()
