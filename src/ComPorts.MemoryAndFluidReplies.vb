@@ -258,7 +258,7 @@ Partial Public Class ComPorts
     ''' parsed before a missing token are already stored in the device record.
     ''' </summary>
     Friend Function Process_FF_Message(ByVal Reply As String) As Boolean
-        Dim sstr As String, result As Integer, ind As Integer
+        Dim sstr As String, result As Integer
         Dim delimiter As String
         Dim lpanel_ff_fl, lpanel_ff_gs, lpanel_gd As Boolean
         Dim remainder As String
@@ -423,7 +423,7 @@ Partial Public Class ComPorts
     ''' below are not split, so a single token counts as complete.
     ''' </summary>
     Friend Function Process_FC_Message(ByVal Reply As String) As Boolean
-        Dim sstr As String, result As Integer, ind As Integer
+        Dim sstr As String, result As Integer
         Dim delimiter As String
         Dim lpanel_ff_units As Boolean
         Dim length As Integer, NumOfTokens As Integer

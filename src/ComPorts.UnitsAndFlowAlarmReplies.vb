@@ -13,7 +13,6 @@ Partial Public Class ComPorts
         Dim ind As Integer
         Dim rVal As String
         Dim counter As Integer
-        Dim ErrCounter As Integer = 0
         Dim NoErrors As Boolean = False
         Dim realDelim As String
         Dim isOpenCfgPenel As Boolean = False
@@ -203,7 +202,6 @@ Partial Public Class ComPorts
         Dim History As String
         Dim ind As Integer
         Dim counter As Integer
-        Dim ErrCounter As Integer = 0
         Dim NoErrors As Boolean = False
         Dim realDelim As String
         Dim isOpenCfgPenel As Boolean = False
