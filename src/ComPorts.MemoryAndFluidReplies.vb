@@ -13,10 +13,10 @@ Partial Public Class ComPorts
         Dim result As Integer, k As Integer
         Dim ind As Integer
         Dim Complete As Boolean = False
-        Dim lpanel, lpanel_ff As Boolean
+        Dim copyFilePanelNotLoaded, lcdPanelNotLoaded As Boolean
 
-        lpanel = False
-        lpanel_ff = False
+        copyFilePanelNotLoaded = False
+        lcdPanelNotLoaded = False
 
         ' Export is tested first, so while an export is active, calibration loads and screen
         ' updates for these replies are skipped.
@@ -44,8 +44,7 @@ Partial Public Class ComPorts
                         If ind >= 0 Then
                             ' A slot whose text box is Nothing is skipped, but the progress bar
                             ' still steps.
-                            lpanel = LTCalibration.txtFreqVal(ind) Is Nothing
-                            If (lpanel = False) Then
+                            If (LTCalibration.txtFreqVal(ind) IsNot Nothing) Then
                                 LTCalibration.FValue(ind) = Reply
                                 LTCalibration.txtFreqVal(ind).Text = Reply
                             End If
@@ -64,8 +63,7 @@ Partial Public Class ComPorts
                         ' Example: 108 gives slot 0 and 88 gives 10.
                         ind = (108 - ThisIndex) / 2
                         If ind >= 0 Then
-                            lpanel_ff = LTCalibration.txtPFS(ind) Is Nothing
-                            If (lpanel_ff = False) Then
+                            If (LTCalibration.txtPFS(ind) IsNot Nothing) Then
                                 LTCalibration.PFS(ind) = Reply
                                 ' PFS is stored as the raw fraction but shown as a percentage,
                                 ' e.g. "0.125" shows as "12.5".
@@ -79,8 +77,8 @@ Partial Public Class ComPorts
         Else
             ' A panel that is not open has no instance, so GetInstance is only reached when
             ' panelInstance already exists.
-            lpanel = CopyFilePanel.panelInstance Is Nothing
-            lpanel_ff = LCD_Panel.panelInstance Is Nothing
+            copyFilePanelNotLoaded = CopyFilePanel.panelInstance Is Nothing
+            lcdPanelNotLoaded = LCD_Panel.panelInstance Is Nothing
 
             Select Case myCommandInfo.Arguments(0)
                 Case "1"  'serial number
@@ -89,7 +87,7 @@ Partial Public Class ComPorts
                     If (Len(Reply) > 5) Then
                         MainForm.ToolStripStatusLabel6.Text = "S/N: " & Reply
                         allGiDevices(MainForm.CurDevInd).SerialNumber = Reply
-                        If (lpanel = False) Then CopyFilePanel.GetInstance.lblSerialNumber.Text = allGiDevices(MainForm.CurDevInd).SerialNumber
+                        If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblSerialNumber.Text = allGiDevices(MainForm.CurDevInd).SerialNumber
 
                         If (EditConfig.ReadyToReadEE) Then EditConfig.txtBoxes(0).Text = Reply
                         Complete = True
@@ -99,7 +97,7 @@ Partial Public Class ComPorts
                 Case "2"  'model number
                     If (Len(Reply) > 5) Then
                         allGiDevices(MainForm.CurDevInd).ModelNumber = Reply
-                        If (lpanel = False) Then CopyFilePanel.GetInstance.lblModelNumber.Text = allGiDevices(MainForm.CurDevInd).ModelNumber
+                        If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblModelNumber.Text = allGiDevices(MainForm.CurDevInd).ModelNumber
                         If (EditConfig.ReadyToReadEE) Then EditConfig.txtBoxes(1).Text = allGiDevices(MainForm.CurDevInd).ModelNumber
                         Complete = True
                     Else
@@ -115,7 +113,7 @@ Partial Public Class ComPorts
                 Case "146"
                     If (Len(Reply) > 0) Then
                         allGiDevices(MainForm.CurDevInd).UserTagNumber = Reply
-                        If (lpanel = False) Then CopyFilePanel.GetInstance.lblTagNumber.Text = allGiDevices(MainForm.CurDevInd).UserTagNumber
+                        If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblTagNumber.Text = allGiDevices(MainForm.CurDevInd).UserTagNumber
                         If (EditConfig.ReadyToReadEE) Then EditConfig.txtBoxes(17).Text = Reply
                         Complete = True
                     Else
@@ -203,7 +201,7 @@ Partial Public Class ComPorts
                 Case "26"
                     If (Len(Reply) > 0) Then
                         allGiDevices(MainForm.CurDevInd).LCD_SM = Reply
-                        If (lpanel_ff = False) Then
+                        If (lcdPanelNotLoaded = False) Then
                             ' Zero means Static; any other value means Dynamic.
                             If (CInt(Val(Reply)) = 0) Then
                                 LCD_Panel.GetInstance.ComboBox1.SelectedItem = "Static"
@@ -218,7 +216,7 @@ Partial Public Class ComPorts
                 Case "28"
                     If (Len(Reply) > 0) Then
                         allGiDevices(MainForm.CurDevInd).LCD_Mask = Reply
-                        If (lpanel_ff = False) Then
+                        If (lcdPanelNotLoaded = False) Then
                             mask = CInt(Reply)
                             ' Bits 0 to 12 of the mask drive the 13 check boxes, e.g. mask 5
                             ' checks boxes 0 and 2.
@@ -239,7 +237,7 @@ Partial Public Class ComPorts
                 Case "29"
                     If (Len(Reply) > 0) Then
                         allGiDevices(MainForm.CurDevInd).LCD_ScreenTime = Reply
-                        If (lpanel_ff = False) Then
+                        If (lcdPanelNotLoaded = False) Then
                             LCD_Panel.GetInstance.NumericUpDown1.Value = CInt(Reply)
                         End If
                     Else
@@ -260,18 +258,18 @@ Partial Public Class ComPorts
     Friend Function Process_FF_Message(ByVal Reply As String) As Boolean
         Dim sstr As String, result As Integer
         Dim delimiter As String
-        Dim lpanel_ff_fl, lpanel_ff_gs, lpanel_gd As Boolean
+        Dim copyFilePanelNotLoaded, ffPanelNotLoaded, gdPanelNotLoaded As Boolean
         Dim remainder As String
         Dim length As Integer, NumOfTokens As Integer
 
         Process_FF_Message = False
 
         delimiter = ":"
-        lpanel_ff_fl = False : lpanel_ff_gs = False : lpanel_gd = False
+        copyFilePanelNotLoaded = False : ffPanelNotLoaded = False : gdPanelNotLoaded = False
 
-        lpanel_ff_fl = CopyFilePanel.panelInstance Is Nothing
-        lpanel_ff_gs = FF_Panel.panelInstance Is Nothing
-        lpanel_gd = GD_Panel.panelInstance Is Nothing
+        copyFilePanelNotLoaded = CopyFilePanel.panelInstance Is Nothing
+        ffPanelNotLoaded = FF_Panel.panelInstance Is Nothing
+        gdPanelNotLoaded = GD_Panel.panelInstance Is Nothing
 
         'feedback from the device
         '[ESC] FF : <Index1>,<Index2>,FlowingFluid [CR] 
@@ -302,7 +300,7 @@ Partial Public Class ComPorts
                             sstr = Microsoft.VisualBasic.Left(remainder, (result - 1))
                             allGiDevices(MainForm.CurDevInd).FF_Index = sstr
                             remainder = Mid(remainder, result + 1)
-                            If (lpanel_ff_gs = False) Then
+                            If (ffPanelNotLoaded = False) Then
                                 If (Val(allGiDevices(MainForm.CurDevInd).FF_Type) = 0) Then
                                     FF_Panel.GetInstance.lblSFType.Text = "Liquid"
                                     ' The fluid index is used directly as the position in the
@@ -316,7 +314,7 @@ Partial Public Class ComPorts
                             End If
 
 
-                            If (lpanel_gd = False) Then
+                            If (gdPanelNotLoaded = False) Then
                                 If (Val(allGiDevices(MainForm.CurDevInd).FF_Type) = 0) Then
                                     ' Index 4 for a liquid and 12 for a gas show the name stored
                                     ' from parameter 141. Any other index clears the box.
@@ -344,8 +342,8 @@ Partial Public Class ComPorts
                                 MainForm.ToolStripStatusLabel13.Text = "FF: " & remainder
                                 length = length + 1
 
-                                If (lpanel_ff_fl = False) Then CopyFilePanel.GetInstance.lblFlowingFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
-                                If (lpanel_ff_gs = False) Then FF_Panel.GetInstance.lblCSFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
+                                If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblFlowingFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
+                                If (ffPanelNotLoaded = False) Then FF_Panel.GetInstance.lblCSFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
                                 If (EditConfig.ReadyToReadEE) Then EditConfig.txtBoxes(7).Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
                             Else
                                 Console.WriteLine("Argument#3 is missing")
@@ -385,7 +383,7 @@ Partial Public Class ComPorts
                         sstr = Mid(remainder, result + 1)
                         If (Len(sstr) > 0) Then
                             allGiDevices(MainForm.CurDevInd).FF_Index = sstr
-                            If (lpanel_ff_gs = False) Then
+                            If (ffPanelNotLoaded = False) Then
                                 If (Val(allGiDevices(MainForm.CurDevInd).FF_Type) = 0) Then
                                     FF_Panel.GetInstance.lblSFType.Text = "Liquid"
                                     ' The reply to a set carries no name, so the label shows the
@@ -425,18 +423,18 @@ Partial Public Class ComPorts
     Friend Function Process_FC_Message(ByVal Reply As String) As Boolean
         Dim sstr As String, result As Integer
         Dim delimiter As String
-        Dim lpanel_ff_units As Boolean
+        Dim panelNotLoaded As Boolean
         Dim length As Integer, NumOfTokens As Integer
 
         Process_FC_Message = False
 
         delimiter = ":"
-        lpanel_ff_units = False
+        panelNotLoaded = False
 
 
         NumOfTokens = 1
 
-        lpanel_ff_units = FindDirectoriesPanel.panelInstance Is Nothing
+        panelNotLoaded = FindDirectoriesPanel.panelInstance Is Nothing
 
         '[ESC] FC : VFU,ARU,MFU,MVFU,MARU,MMFU,CMASK [CR] 
 
@@ -453,7 +451,7 @@ Partial Public Class ComPorts
 
                     ' The units box selects the whole condition string, so it must match one of
                     ' the box's items exactly.
-                    If (lpanel_ff_units = False) Then FindDirectoriesPanel.panelInstance.cmbVolUnitsConditions.SelectedItem = allGiDevices(MainForm.CurDevInd).FlowUnitsConditions
+                    If (panelNotLoaded = False) Then FindDirectoriesPanel.panelInstance.cmbVolUnitsConditions.SelectedItem = allGiDevices(MainForm.CurDevInd).FlowUnitsConditions
                 Else
                     Console.WriteLine("Argument#3 is missing")
                     Exit Function

@@ -15,7 +15,7 @@ Partial Public Class ComPorts
         Dim counter As Integer
         Dim NoErrors As Boolean = False
         Dim realDelim As String
-        Dim isOpenCfgPenel As Boolean = False
+        Dim panelNotLoaded As Boolean = False
         Dim numOfFields As Integer = 1
 
         realDelim = ":"
@@ -24,9 +24,9 @@ Partial Public Class ComPorts
         ' 3, tag "UV" and value "GPM".
         ind = InStr(Reply, realDelim)
 
-        ' True when no panel instance exists, so the "Not isOpenCfgPenel" checks below touch the
+        ' True when no panel instance exists, so the "Not panelNotLoaded" checks below touch the
         ' panel only while it is open.
-        isOpenCfgPenel = (FindDirectoriesPanel.panelInstance Is Nothing)
+        panelNotLoaded = (FindDirectoriesPanel.panelInstance Is Nothing)
 
         If ind > 0 Then
             sFromEE = Left(Reply, ind - 1)
@@ -49,7 +49,7 @@ Partial Public Class ComPorts
                             If DL_FromEE.DL_Active Then
                                 DL_FromEE.lblEU.Text = allGiDevices(MainForm.CurDevInd).VolFlowUnits
                             End If
-                            If Not isOpenCfgPenel Then
+                            If Not panelNotLoaded Then
                                 FindDirectoriesPanel.panelInstance.cmbVolUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).VolFlowUnits
                             End If
 
@@ -71,7 +71,7 @@ Partial Public Class ComPorts
                             If DL_FromEE.DL_Active Then
                                 DL_FromEE.lblEU.Text = allGiDevices(MainForm.CurDevInd).MassFlowUnits
                             End If
-                            If Not isOpenCfgPenel Then
+                            If Not panelNotLoaded Then
                                 FindDirectoriesPanel.panelInstance.cmbMassUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).MassFlowUnits
                             End If
 
@@ -95,7 +95,7 @@ Partial Public Class ComPorts
                                 If DL_FromEE.DL_Active Then
                                     DL_FromEE.lblEU.Text = allGiDevices(MainForm.CurDevInd).TempUnits
                                 End If
-                                If Not isOpenCfgPenel Then
+                                If Not panelNotLoaded Then
                                     FindDirectoriesPanel.panelInstance.cmbTempUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).TempUnits
                                 End If
 
@@ -124,7 +124,7 @@ Partial Public Class ComPorts
                                     Case "R"
                                         allGiDevices(MainForm.CurDevInd).TempUnits = "Rankine"
                                 End Select
-                                If Not isOpenCfgPenel Then
+                                If Not panelNotLoaded Then
                                     FindDirectoriesPanel.panelInstance.cmbTempUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).TempUnits
                                 End If
                             End If
@@ -144,7 +144,7 @@ Partial Public Class ComPorts
                             If DL_FromEE.DL_Active Then
                                 DL_FromEE.lblEU.Text = allGiDevices(MainForm.CurDevInd).PressUnits
                             End If
-                            If Not isOpenCfgPenel Then
+                            If Not panelNotLoaded Then
                                 FindDirectoriesPanel.panelInstance.cmbPresUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).PressUnits
                             End If
 
@@ -166,7 +166,7 @@ Partial Public Class ComPorts
                             counter = counter + 1
                             ' Density units do not update the data logger label, unlike the other
                             ' unit kinds.
-                            If Not isOpenCfgPenel Then
+                            If Not panelNotLoaded Then
                                 FindDirectoriesPanel.panelInstance.cmbDensUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).DensityUnits
                             End If
 
@@ -204,14 +204,14 @@ Partial Public Class ComPorts
         Dim counter As Integer
         Dim NoErrors As Boolean = False
         Dim realDelim As String
-        Dim isOpenCfgPenel As Boolean = False
+        Dim panelNotLoaded As Boolean = False
         Dim numOfFields As Integer
 
         realDelim = ":"
 
         ' Same rule as for the units panel. Panel updates below go through GetInstance once this
         ' check passes.
-        isOpenCfgPenel = (FlowAlarmPanel.panelInstance Is Nothing)
+        panelNotLoaded = (FlowAlarmPanel.panelInstance Is Nothing)
 
         ' When a case's NumOfArg does not match, parsing is skipped and NoErrors stays False.
         Select Case myCommandInfo.Arguments(0)
@@ -238,7 +238,7 @@ Partial Public Class ComPorts
                             If ind > 0 Then
                                 sFromEE = Left(History, ind - 1)
                                 allGiDevices(MainForm.CurDevInd).FlowAlarmMode = sFromEE
-                                If Not isOpenCfgPenel Then
+                                If Not panelNotLoaded Then
                                     ' Mode "E" checks RadioButton1; any other mode clears it.
                                     If sFromEE = "E" Then
                                         FlowAlarmPanel.GetInstance.RadioButton1.Checked = True
@@ -254,7 +254,7 @@ Partial Public Class ComPorts
                                 If ind > 0 Then
                                     sFromEE = Left(History, ind - 1)
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmPV = sFromEE
-                                    If Not isOpenCfgPenel Then
+                                    If Not panelNotLoaded Then
                                         Dim s As String
                                         ' Any PV code other than "V" is shown as mass flow.
                                         If sFromEE = "V" Then
@@ -273,7 +273,7 @@ Partial Public Class ComPorts
                                         ' Val reads the leading number and gives 0 for text that
                                         ' does not start with one.
                                         allGiDevices(MainForm.CurDevInd).HighFlowAlarmLimit = Val(sFromEE)
-                                        If Not isOpenCfgPenel Then
+                                        If Not panelNotLoaded Then
 
                                             ' Reads the FlowAlarmPV stored two fields earlier from
                                             ' this same reply, so PV must be parsed before the
@@ -306,7 +306,7 @@ Partial Public Class ComPorts
                                         If ind > 0 Then
                                             sFromEE = Left(History, ind - 1)
                                             allGiDevices(MainForm.CurDevInd).LowFlowAlarmLimit = Val(sFromEE)
-                                            If Not isOpenCfgPenel Then
+                                            If Not panelNotLoaded Then
                                                 ' Uses the same PV test as the high limit, so both
                                                 ' limits are shown on the same scale.
                                                 If allGiDevices(MainForm.CurDevInd).FlowAlarmPV = "V" Then
@@ -333,7 +333,7 @@ Partial Public Class ComPorts
                                                     ' The delay is kept as received text; only the panel
                                                     ' gets the numeric value.
                                                     allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = sFromEE
-                                                    If Not isOpenCfgPenel Then
+                                                    If Not panelNotLoaded Then
                                                         ' NumericUpDown.Value throws
                                                         ' ArgumentOutOfRangeException when the value lies
                                                         ' outside the control's Minimum to Maximum range.
@@ -352,10 +352,10 @@ Partial Public Class ComPorts
                                                         ' or text that Val reads as 0, clears the latch.
                                                         If Val(sFromEE) = 1 Then
                                                             allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = True
-                                                            If Not isOpenCfgPenel Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = True
+                                                            If Not panelNotLoaded Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = True
                                                         Else
                                                             allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = False
-                                                            If Not isOpenCfgPenel Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = False
+                                                            If Not panelNotLoaded Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = False
                                                         End If
                                                         counter = counter + 1
                                                     Else
