@@ -256,11 +256,11 @@ Partial Public Class ComPorts
     ''' parsed before a missing token are already stored in the device record.
     ''' </summary>
     Friend Function Process_FF_Message(ByVal Reply As String) As Boolean
-        Dim sstr As String, result As Integer
+        Dim sstr As String, delimPos As Integer
         Dim delimiter As String
         Dim copyFilePanelNotLoaded, ffPanelNotLoaded, gdPanelNotLoaded As Boolean
         Dim remainder As String
-        Dim length As Integer, NumOfTokens As Integer
+        Dim argCount As Integer, NumOfTokens As Integer
 
         Process_FF_Message = False
 
@@ -278,28 +278,28 @@ Partial Public Class ComPorts
         'FlowingFluid = Fluid Name
 
         If (myCommandInfo.NumOfArg = 0) Then
-            ' length counts the tokens found and is compared with NumOfTokens at the end.
+            ' argCount counts the tokens found and is compared with NumOfTokens at the end.
             NumOfTokens = 3
-            result = InStr(Reply, delimiter)
-            If (result > 0) Then
-                sstr = Microsoft.VisualBasic.Left(Reply, (result - 1))
+            delimPos = InStr(Reply, delimiter)
+            If (delimPos > 0) Then
+                sstr = Microsoft.VisualBasic.Left(Reply, (delimPos - 1))
                 ' The text before the first colon must be exactly "FF", so Reply must arrive
                 ' without the ESC lead byte and without spaces around the colon.
                 If (sstr = "FF") Then
-                    remainder = Mid(Reply, result + 1)
+                    remainder = Mid(Reply, delimPos + 1)
                     delimiter = ","
-                    result = InStr(remainder, delimiter)
-                    If (result > 0) Then
-                        sstr = Microsoft.VisualBasic.Left(remainder, (result - 1))
+                    delimPos = InStr(remainder, delimiter)
+                    If (delimPos > 0) Then
+                        sstr = Microsoft.VisualBasic.Left(remainder, (delimPos - 1))
                         ' Type 0 is liquid; any other value is treated as gas.
                         allGiDevices(MainForm.CurDevInd).FF_Type = sstr
-                        remainder = Mid(remainder, result + 1)
-                        length = length + 1
-                        result = InStr(remainder, delimiter)
-                        If (result > 0) Then
-                            sstr = Microsoft.VisualBasic.Left(remainder, (result - 1))
+                        remainder = Mid(remainder, delimPos + 1)
+                        argCount = argCount + 1
+                        delimPos = InStr(remainder, delimiter)
+                        If (delimPos > 0) Then
+                            sstr = Microsoft.VisualBasic.Left(remainder, (delimPos - 1))
                             allGiDevices(MainForm.CurDevInd).FF_Index = sstr
-                            remainder = Mid(remainder, result + 1)
+                            remainder = Mid(remainder, delimPos + 1)
                             If (ffPanelNotLoaded = False) Then
                                 If (Val(allGiDevices(MainForm.CurDevInd).FF_Type) = 0) Then
                                     FF_Panel.GetInstance.lblSFType.Text = "Liquid"
@@ -332,7 +332,7 @@ Partial Public Class ComPorts
                                 End If
                             End If
 
-                            length = length + 1
+                            argCount = argCount + 1
 
                             ' The name is everything after the second comma, so it can contain
                             ' commas. Example: "FF:1,12,Other" gives type "1", index "12" and name
@@ -340,7 +340,7 @@ Partial Public Class ComPorts
                             If (Len(remainder) > 0) Then
                                 allGiDevices(MainForm.CurDevInd).FlowingFluid = remainder
                                 MainForm.ToolStripStatusLabel13.Text = "FF: " & remainder
-                                length = length + 1
+                                argCount = argCount + 1
 
                                 If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblFlowingFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
                                 If (ffPanelNotLoaded = False) Then FF_Panel.GetInstance.lblCSFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
@@ -367,20 +367,20 @@ Partial Public Class ComPorts
             End If
         Else
             NumOfTokens = 2
-            result = InStr(Reply, delimiter)
-            If (result > 0) Then
-                sstr = Microsoft.VisualBasic.Left(Reply, (result - 1))
+            delimPos = InStr(Reply, delimiter)
+            If (delimPos > 0) Then
+                sstr = Microsoft.VisualBasic.Left(Reply, (delimPos - 1))
                 If (sstr = "FF") Then
-                    remainder = Mid(Reply, result + 1)
+                    remainder = Mid(Reply, delimPos + 1)
                     delimiter = ","
-                    result = InStr(remainder, delimiter)
-                    If (result > 0) Then
-                        sstr = Microsoft.VisualBasic.Left(remainder, (result - 1))
+                    delimPos = InStr(remainder, delimiter)
+                    If (delimPos > 0) Then
+                        sstr = Microsoft.VisualBasic.Left(remainder, (delimPos - 1))
                         allGiDevices(MainForm.CurDevInd).FF_Type = sstr
-                        length = length + 1
+                        argCount = argCount + 1
                         ' In the set reply, everything after the first comma is taken as the
                         ' index.
-                        sstr = Mid(remainder, result + 1)
+                        sstr = Mid(remainder, delimPos + 1)
                         If (Len(sstr) > 0) Then
                             allGiDevices(MainForm.CurDevInd).FF_Index = sstr
                             If (ffPanelNotLoaded = False) Then
@@ -394,7 +394,7 @@ Partial Public Class ComPorts
                                     FF_Panel.GetInstance.lblCSFluid.Text = FF_Panel.GetInstance.ComboBox2.SelectedItem
                                 End If
                             End If
-                            length = length + 1
+                            argCount = argCount + 1
                         Else
                             Console.WriteLine("Argument#2 is missing")
                             Exit Function
@@ -413,7 +413,7 @@ Partial Public Class ComPorts
             End If
         End If
 
-        If (length = NumOfTokens) Then Process_FF_Message = True
+        If (argCount = NumOfTokens) Then Process_FF_Message = True
 
     End Function
     ''' <summary>
@@ -421,10 +421,10 @@ Partial Public Class ComPorts
     ''' below are not split, so a single token counts as complete.
     ''' </summary>
     Friend Function Process_FC_Message(ByVal Reply As String) As Boolean
-        Dim sstr As String, result As Integer
+        Dim sstr As String, delimPos As Integer
         Dim delimiter As String
         Dim panelNotLoaded As Boolean
-        Dim length As Integer, NumOfTokens As Integer
+        Dim argCount As Integer, NumOfTokens As Integer
 
         Process_FC_Message = False
 
@@ -438,16 +438,16 @@ Partial Public Class ComPorts
 
         '[ESC] FC : VFU,ARU,MFU,MVFU,MARU,MMFU,CMASK [CR] 
 
-        result = InStr(Reply, delimiter)
-        If (result > 0) Then
-            sstr = Microsoft.VisualBasic.Left(Reply, (result - 1))
+        delimPos = InStr(Reply, delimiter)
+        If (delimPos > 0) Then
+            sstr = Microsoft.VisualBasic.Left(Reply, (delimPos - 1))
             If (sstr = "FC") Then
-                sstr = Mid(Reply, result + 1)
+                sstr = Mid(Reply, delimPos + 1)
 
                 If (Len(sstr) > 0) Then
                     allGiDevices(MainForm.CurDevInd).FlowUnitsConditions = sstr
                     MainForm.ToolStripStatusLabel14.Text = "FC: " & sstr
-                    length = length + 1
+                    argCount = argCount + 1
 
                     ' The units box selects the whole condition string, so it must match one of
                     ' the box's items exactly.
@@ -465,7 +465,7 @@ Partial Public Class ComPorts
             Exit Function
         End If
 
-        If (length = NumOfTokens) Then Process_FC_Message = True
+        If (argCount = NumOfTokens) Then Process_FC_Message = True
 
     End Function
 End Class

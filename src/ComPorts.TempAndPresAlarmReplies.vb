@@ -18,7 +18,7 @@ Partial Public Class ComPorts
         Dim passed As Boolean = False
         Dim NumGoodArg As Integer
         Dim NumOfObjects As Integer
-        Dim ArgNum As Integer
+        Dim delimPos As Integer
         Dim Delimiter As String
         Dim TAbNoPanel As Boolean
 
@@ -36,23 +36,23 @@ Partial Public Class ComPorts
                 ' high limit, delay, latch.
                 If myCommandInfo.NumOfArg = 1 Then  '"ta,s"
                     NumOfObjects = 5
-                    ' InStr is 1-based and returns 0 when the delimiter is absent, so ArgNum - 1
-                    ' is the length of the header. For "TAS:E,..." ArgNum is 4 and the header is
+                    ' InStr is 1-based and returns 0 when the delimiter is absent, so delimPos - 1
+                    ' is the length of the header. For "TAS:E,..." delimPos is 4 and the header is
                     ' "TAS".
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1)  'tmp_Str = "TAS"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1)  'tmp_Str = "TAS"
                         If tmp_Str = "TAS" Then
-                            tmpData = Mid(Reply, ArgNum + 1) 'tmpData = "ALWAYS,0000,0000,005,0"
+                            tmpData = Mid(Reply, delimPos + 1) 'tmpData = "ALWAYS,0000,0000,005,0"
                             ' The header ends with ':', but the fields after it are split on ','.
                             Delimiter = ","
-                            ArgNum = InStr(tmpData, Delimiter)
+                            delimPos = InStr(tmpData, Delimiter)
                             '----------------
-                            If ArgNum > 0 Then
+                            If delimPos > 0 Then
                                 ' Each field is stored as soon as it is read and is not undone if
                                 ' a later one is missing, so a short reply leaves the device
                                 ' partly updated.
-                                tmp_Str = Left(tmpData, ArgNum - 1)  'temp_Str="ALWAYS"
+                                tmp_Str = Left(tmpData, delimPos - 1)  'temp_Str="ALWAYS"
                                 allGiDevices(MainForm.CurDevInd).TempAlarmMode = tmp_Str
                                 If TAbNoPanel = False Then
                                     ' Only mode "E" checks RadioButton1. Every other mode text,
@@ -63,40 +63,40 @@ Partial Public Class ComPorts
                                         TempAlarmPanel.GetInstance.RadioButton1.Checked = False
                                     End If
                                 End If
-                                ' Mid from ArgNum + 1 drops the field and its comma, so each later
+                                ' Mid from delimPos + 1 drops the field and its comma, so each later
                                 ' step looks only at what remains.
-                                tmpData = Mid(tmpData, ArgNum + 1)  '"0000,0000,005,0"
+                                tmpData = Mid(tmpData, delimPos + 1)  '"0000,0000,005,0"
                                 '-----------
                                 NumGoodArg = NumGoodArg + 1
-                                ArgNum = InStr(tmpData, Delimiter)
-                                If ArgNum > 0 Then
-                                    tmp_Str = Left(tmpData, ArgNum - 1) '"0000"
+                                delimPos = InStr(tmpData, Delimiter)
+                                If delimPos > 0 Then
+                                    tmp_Str = Left(tmpData, delimPos - 1) '"0000"
                                     ' The limits are stored as the raw text, with no numeric
                                     ' check.
                                     allGiDevices(MainForm.CurDevInd).LowTempAlarmLimit = tmp_Str
                                     If TAbNoPanel = False Then
                                         TempAlarmPanel.GetInstance.txtAlarmLTL.Text = tmp_Str
                                     End If
-                                    tmpData = Mid(tmpData, ArgNum + 1)  '"0000,005,0"
+                                    tmpData = Mid(tmpData, delimPos + 1)  '"0000,005,0"
 
                                     NumGoodArg = NumGoodArg + 1
-                                    ArgNum = InStr(tmpData, Delimiter)
-                                    If ArgNum > 0 Then
-                                        tmp_Str = Left(tmpData, ArgNum - 1)  '"0000"
+                                    delimPos = InStr(tmpData, Delimiter)
+                                    If delimPos > 0 Then
+                                        tmp_Str = Left(tmpData, delimPos - 1)  '"0000"
                                         allGiDevices(MainForm.CurDevInd).HighTempAlarmLimit = tmp_Str
                                         If TAbNoPanel = False Then
                                             TempAlarmPanel.GetInstance.txtAlarmHTL.Text = tmp_Str
                                         End If
-                                        tmpData = Mid(tmpData, ArgNum + 1) '005,0"
+                                        tmpData = Mid(tmpData, delimPos + 1) '005,0"
 
                                         NumGoodArg = NumGoodArg + 1
-                                        ArgNum = InStr(tmpData, Delimiter)    '005,0"
+                                        delimPos = InStr(tmpData, Delimiter)    '005,0"
                                         ' The delay must be followed by a comma. A reply that ends
                                         ' right after the delay is reported as a missing argument.
-                                        If ArgNum > 0 Then
+                                        If delimPos > 0 Then
                                             tmpLen = Len(tmpData)
                                             If tmpLen > 0 Then
-                                                tmp_Str = Left(tmpData, ArgNum - 1) '"005"
+                                                tmp_Str = Left(tmpData, delimPos - 1) '"005"
                                                 allGiDevices(MainForm.CurDevInd).TempAlarmDelay = tmp_Str
                                                 If TAbNoPanel = False Then
                                                     ' Val reads the leading number, so "005" gives 5 and
@@ -106,7 +106,7 @@ Partial Public Class ComPorts
                                                     TempAlarmPanel.GetInstance.NumericUpDown1.Value = Val(tmp_Str)
                                                 End If
                                                 NumGoodArg = NumGoodArg + 1
-                                                tmpData = Mid(tmpData, ArgNum + 1)  '0"
+                                                tmpData = Mid(tmpData, delimPos + 1)  '0"
                                                 tmpLen = Len(tmpData)
                                                 ' The latch field is everything after the fourth
                                                 ' comma, so any extra trailing text lands here too.
@@ -162,13 +162,13 @@ Partial Public Class ComPorts
                 ' Expected reply: "TAB:" followed by the latch value.
                 If myCommandInfo.NumOfArg = 2 Then  '"ta,b,x"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1)  'tmp_Str = "TAB"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1)  'tmp_Str = "TAB"
                         If tmp_Str = "TAB" Then
                             ' No comma splitting is done here, so the whole rest of the reply is
                             ' taken as the value.
-                            tmpData = Mid(Reply, ArgNum + 1)   '0 or 1
+                            tmpData = Mid(Reply, delimPos + 1)   '0 or 1
                             tmpLen = Len(tmpData)
                             If tmpLen > 0 Then
                                 ' The latch is stored here, but no panel control is updated.
@@ -193,11 +193,11 @@ Partial Public Class ComPorts
             Case "a"
                 If myCommandInfo.NumOfArg = 2 Then  '"ta,a,x"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1) 'tmp_Str = "TAA"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1) 'tmp_Str = "TAA"
                         If tmp_Str = "TAA" Then
-                            tmpData = Mid(Reply, ArgNum + 1)     'set value
+                            tmpData = Mid(Reply, delimPos + 1)     'set value
                             tmpLen = Len(tmpData)
                             If tmpLen > 0 Then
                                 ' A negative delay is ignored without a message. Text that is not
@@ -223,11 +223,11 @@ Partial Public Class ComPorts
                 ' instrument returned, not the letter that was sent.
                 If myCommandInfo.NumOfArg = 1 Then   '"ta,E" or "ta,D"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1) 'tmp_Str = "TA"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1) 'tmp_Str = "TA"
                         If tmp_Str = "TA" Then
-                            tmpData = Mid(Reply, ArgNum + 1) 'set value
+                            tmpData = Mid(Reply, delimPos + 1) 'set value
                             tmpLen = Len(tmpData)
                             If tmpLen > 0 Then
                                 allGiDevices(MainForm.CurDevInd).TempAlarmMode = tmpData
@@ -250,12 +250,12 @@ Partial Public Class ComPorts
                 ' return False silently.
                 If myCommandInfo.NumOfArg = 2 Then   '"ta,H,x" or "ta,L,x"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1) 'tmp_Str = "TAH" or "TAL"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1) 'tmp_Str = "TAH" or "TAL"
                         ' Which limit gets written depends on the reply header, not on whether "h"
                         ' or "l" was sent. The value is stored even when it is empty.
-                        tmpData = Mid(Reply, ArgNum + 1)
+                        tmpData = Mid(Reply, delimPos + 1)
                         If tmp_Str = "TAH" Then
                             allGiDevices(MainForm.CurDevInd).HighTempAlarmLimit = tmpData
                         Else
@@ -277,11 +277,11 @@ Partial Public Class ComPorts
             Case "r"
                 If myCommandInfo.NumOfArg = 1 Then   '"ta,r"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)   'ArgNum = 3
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1) 'tmp_str="TAR"
+                    delimPos = InStr(Reply, Delimiter)   'delimPos = 4
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1) 'tmp_str="TAR"
                         If tmp_Str = "TAR" Then
-                            tmpData = Mid(Reply, ArgNum + 1) 'tmpData = "N"
+                            tmpData = Mid(Reply, delimPos + 1) 'tmpData = "N"
                             tmpLen = Len(tmpData)
                             If tmpLen > 0 Then
                                 ' A reading other than N, L, H or D is dropped without a message,
@@ -317,7 +317,7 @@ Partial Public Class ComPorts
         Dim passed As Boolean = False
         Dim NumGoodArg As Integer
         Dim NumOfObjects As Integer
-        Dim ArgNum As Integer
+        Dim delimPos As Integer
         Dim doubleHolder As Double
         Dim Delimiter As String
         Dim PAbNoPanel As Boolean
@@ -333,16 +333,16 @@ Partial Public Class ComPorts
             Case "s"
                 If myCommandInfo.NumOfArg = 1 Then  '"pa,s"
                     NumOfObjects = 5
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1)  'tmp_Str = "PAS"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1)  'tmp_Str = "PAS"
                         If tmp_Str = "PAS" Then
-                            tmpData = Mid(Reply, ArgNum + 1) 'tmpData = "ALWAYS,0000,0000,005,0"
+                            tmpData = Mid(Reply, delimPos + 1) 'tmpData = "ALWAYS,0000,0000,005,0"
                             Delimiter = ","
-                            ArgNum = InStr(tmpData, Delimiter)
+                            delimPos = InStr(tmpData, Delimiter)
                             '----------------
-                            If ArgNum > 0 Then
-                                tmp_Str = Left(tmpData, ArgNum - 1)  'temp_Str="ALWAYS"
+                            If delimPos > 0 Then
+                                tmp_Str = Left(tmpData, delimPos - 1)  'temp_Str="ALWAYS"
                                 ' The mode is stored raw. On the panel, only "E" checks
                                 ' RadioButton1.
                                 allGiDevices(MainForm.CurDevInd).PresAlarmMode = tmp_Str
@@ -353,12 +353,12 @@ Partial Public Class ComPorts
                                         PresAlarmPanel.GetInstance.RadioButton1.Checked = False
                                     End If
                                 End If
-                                tmpData = Mid(tmpData, ArgNum + 1)  '"0000,0000,005,0"
+                                tmpData = Mid(tmpData, delimPos + 1)  '"0000,0000,005,0"
                                 '-----------
                                 NumGoodArg = NumGoodArg + 1
-                                ArgNum = InStr(tmpData, Delimiter)
-                                If ArgNum > 0 Then
-                                    tmp_Str = Left(tmpData, ArgNum - 1) '"0000"
+                                delimPos = InStr(tmpData, Delimiter)
+                                If delimPos > 0 Then
+                                    tmp_Str = Left(tmpData, delimPos - 1) '"0000"
                                     ' One psi is 6894.757 Pa. For "100000", 100000 / 6894.757 =
                                     ' 14.50377, which "####.###" rounds to "14.504".
                                     doubleHolder = (Val(tmp_Str)) / 6894.757
@@ -373,28 +373,28 @@ Partial Public Class ComPorts
                                     If PAbNoPanel = False Then
                                         PresAlarmPanel.GetInstance.txtAlarmLPL.Text = oneStr
                                     End If
-                                    tmpData = Mid(tmpData, ArgNum + 1)  '"0000,005,0"
+                                    tmpData = Mid(tmpData, delimPos + 1)  '"0000,005,0"
 
                                     NumGoodArg = NumGoodArg + 1
-                                    ArgNum = InStr(tmpData, Delimiter)
-                                    If ArgNum > 0 Then
-                                        tmp_Str = Left(tmpData, ArgNum - 1)  '"0000"
+                                    delimPos = InStr(tmpData, Delimiter)
+                                    If delimPos > 0 Then
+                                        tmp_Str = Left(tmpData, delimPos - 1)  '"0000"
                                         doubleHolder = (Val(tmp_Str)) / 6894.757
                                         oneStr = Format(doubleHolder, "####.###")
                                         allGiDevices(MainForm.CurDevInd).HighPresAlarmLimit = oneStr
                                         If PAbNoPanel = False Then
                                             PresAlarmPanel.GetInstance.txtAlarmHPL.Text = oneStr
                                         End If
-                                        tmpData = Mid(tmpData, ArgNum + 1) '005,0"
+                                        tmpData = Mid(tmpData, delimPos + 1) '005,0"
 
                                         NumGoodArg = NumGoodArg + 1
-                                        ArgNum = InStr(tmpData, Delimiter)    '005,0"
-                                        If ArgNum > 0 Then
+                                        delimPos = InStr(tmpData, Delimiter)    '005,0"
+                                        If delimPos > 0 Then
                                             tmpLen = Len(tmpData)
                                             If tmpLen > 0 Then
                                                 ' The delay is not converted and is stored as the
                                                 ' raw text, like the temperature delay.
-                                                tmp_Str = Left(tmpData, ArgNum - 1) '"005"
+                                                tmp_Str = Left(tmpData, delimPos - 1) '"005"
                                                 allGiDevices(MainForm.CurDevInd).PresAlarmDelay = tmp_Str
                                                 If PAbNoPanel = False Then
                                                     ' Val gives the leading number. A value outside the
@@ -403,7 +403,7 @@ Partial Public Class ComPorts
                                                     PresAlarmPanel.GetInstance.NumericUpDown1.Value = Val(tmp_Str)
                                                 End If
                                                 NumGoodArg = NumGoodArg + 1
-                                                tmpData = Mid(tmpData, ArgNum + 1)  '0"
+                                                tmpData = Mid(tmpData, delimPos + 1)  '0"
                                                 tmpLen = Len(tmpData)
                                                 If tmpLen > 0 Then
                                                     tmp_Str = tmpData
@@ -456,13 +456,13 @@ Partial Public Class ComPorts
             Case "b"
                 If myCommandInfo.NumOfArg = 2 Then  '"pa,b,x"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1)  'tmp_Str = "PAB"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1)  'tmp_Str = "PAB"
                         If tmp_Str = "PAB" Then
                             ' The whole rest of the reply after the colon is the latch value. No
                             ' panel control is updated here.
-                            tmpData = Mid(Reply, ArgNum + 1)   '0 or 1
+                            tmpData = Mid(Reply, delimPos + 1)   '0 or 1
                             tmpLen = Len(tmpData)
                             If tmpLen > 0 Then
                                 If Val(tmpData) = 1 Then
@@ -486,11 +486,11 @@ Partial Public Class ComPorts
             Case "a"
                 If myCommandInfo.NumOfArg = 2 Then  '"pa,a,x"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1) 'tmp_Str = "PAA"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1) 'tmp_Str = "PAA"
                         If tmp_Str = "PAA" Then
-                            tmpData = Mid(Reply, ArgNum + 1)     'set value
+                            tmpData = Mid(Reply, delimPos + 1)     'set value
                             tmpLen = Len(tmpData)
                             If tmpLen > 0 Then
                                 ' A negative delay is ignored without a message. Non-numeric text
@@ -514,13 +514,13 @@ Partial Public Class ComPorts
             Case "E", "D"
                 If myCommandInfo.NumOfArg = 1 Then   '"pa,E" or "pa,D"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1) 'tmp_Str = "PA"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1) 'tmp_Str = "PA"
                         ' Both replies use the plain header "PA". The stored mode is the returned
                         ' text, not the letter that was sent.
                         If tmp_Str = "PA" Then
-                            tmpData = Mid(Reply, ArgNum + 1) 'set value
+                            tmpData = Mid(Reply, delimPos + 1) 'set value
                             tmpLen = Len(tmpData)
                             If tmpLen > 0 Then
                                 allGiDevices(MainForm.CurDevInd).PresAlarmMode = tmpData
@@ -541,12 +541,12 @@ Partial Public Class ComPorts
             Case "h", "l"
                 If myCommandInfo.NumOfArg = 2 Then   '"pa,H,x" or "pa,L,x"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1) 'tmp_Str = "PAH" or "PAL"
+                    delimPos = InStr(Reply, Delimiter)
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1) 'tmp_Str = "PAH" or "PAL"
                         ' Which limit gets written depends on the reply header, not on the letter
                         ' that was sent.
-                        tmpData = Mid(Reply, ArgNum + 1)
+                        tmpData = Mid(Reply, delimPos + 1)
                         If tmp_Str = "PAH" Then
                             ' The conversion and format match the "s" branch, so a limit set by
                             ' either route is stored in the same psi form.
@@ -572,11 +572,11 @@ Partial Public Class ComPorts
             Case "r"
                 If myCommandInfo.NumOfArg = 1 Then   '"pa,r"
                     NumOfObjects = 1
-                    ArgNum = InStr(Reply, Delimiter)   'ArgNum = 3
-                    If ArgNum > 0 Then
-                        tmp_Str = Left(Reply, ArgNum - 1) 'tmp_str="PAR"
+                    delimPos = InStr(Reply, Delimiter)   'delimPos = 4
+                    If delimPos > 0 Then
+                        tmp_Str = Left(Reply, delimPos - 1) 'tmp_str="PAR"
                         If tmp_Str = "PAR" Then
-                            tmpData = Mid(Reply, ArgNum + 1) 'tmpData = "N"
+                            tmpData = Mid(Reply, delimPos + 1) 'tmpData = "N"
                             tmpLen = Len(tmpData)
                             If tmpLen > 0 Then
                                 ' A reading other than N, L, H or D is dropped silently, and the

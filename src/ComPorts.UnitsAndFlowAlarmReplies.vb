@@ -199,7 +199,7 @@ Partial Public Class ComPorts
     ''' </summary>
     Friend Function Process_FA_Message(ByVal Reply As String) As Boolean
         Dim sFromEE As String
-        Dim History As String
+        Dim remainder As String
         Dim ind As Integer
         Dim counter As Integer
         Dim NoErrors As Boolean = False
@@ -230,13 +230,13 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FAS" Then
-                            History = Mid(Reply, ind + 1)
+                            remainder = Mid(Reply, ind + 1)
                             ' After the tag, fields are comma separated, so the delimiter switches
-                            ' here. Later InStr calls search History, not Reply.
+                            ' here. Later InStr calls search remainder, not Reply.
                             realDelim = ","
-                            ind = InStr(History, realDelim)
+                            ind = InStr(remainder, realDelim)
                             If ind > 0 Then
-                                sFromEE = Left(History, ind - 1)
+                                sFromEE = Left(remainder, ind - 1)
                                 allGiDevices(MainForm.CurDevInd).FlowAlarmMode = sFromEE
                                 If Not panelNotLoaded Then
                                     ' Mode "E" checks RadioButton1; any other mode clears it.
@@ -247,12 +247,12 @@ Partial Public Class ComPorts
                                     End If
                                 End If
 
-                                History = Mid(History, ind + 1)
+                                remainder = Mid(remainder, ind + 1)
                                 counter = counter + 1
 
-                                ind = InStr(History, realDelim)
+                                ind = InStr(remainder, realDelim)
                                 If ind > 0 Then
-                                    sFromEE = Left(History, ind - 1)
+                                    sFromEE = Left(remainder, ind - 1)
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmPV = sFromEE
                                     If Not panelNotLoaded Then
                                         Dim s As String
@@ -264,12 +264,12 @@ Partial Public Class ComPorts
                                         End If
                                         FlowAlarmPanel.GetInstance.cmbFlowAlarmPV.SelectedItem = s
                                     End If
-                                    History = Mid(History, ind + 1)
+                                    remainder = Mid(remainder, ind + 1)
                                     counter = counter + 1
 
-                                    ind = InStr(History, realDelim)
+                                    ind = InStr(remainder, realDelim)
                                     If ind > 0 Then
-                                        sFromEE = Left(History, ind - 1)
+                                        sFromEE = Left(remainder, ind - 1)
                                         ' Val reads the leading number and gives 0 for text that
                                         ' does not start with one.
                                         allGiDevices(MainForm.CurDevInd).HighFlowAlarmLimit = Val(sFromEE)
@@ -299,12 +299,12 @@ Partial Public Class ComPorts
 
                                         End If
 
-                                        History = Mid(History, ind + 1)
+                                        remainder = Mid(remainder, ind + 1)
                                         counter = counter + 1
 
-                                        ind = InStr(History, realDelim)
+                                        ind = InStr(remainder, realDelim)
                                         If ind > 0 Then
-                                            sFromEE = Left(History, ind - 1)
+                                            sFromEE = Left(remainder, ind - 1)
                                             allGiDevices(MainForm.CurDevInd).LowFlowAlarmLimit = Val(sFromEE)
                                             If Not panelNotLoaded Then
                                                 ' Uses the same PV test as the high limit, so both
@@ -322,14 +322,14 @@ Partial Public Class ComPorts
                                             End If
 
 
-                                            History = Mid(History, ind + 1)
+                                            remainder = Mid(remainder, ind + 1)
                                             counter = counter + 1
 
-                                            ind = InStr(History, realDelim)
+                                            ind = InStr(remainder, realDelim)
                                             If ind > 0 Then
-                                                If Len(History) > 0 Then
+                                                If Len(remainder) > 0 Then
 
-                                                    sFromEE = Left(History, ind - 1)
+                                                    sFromEE = Left(remainder, ind - 1)
                                                     ' The delay is kept as received text; only the panel
                                                     ' gets the numeric value.
                                                     allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = sFromEE
@@ -341,12 +341,12 @@ Partial Public Class ComPorts
                                                     End If
 
                                                     counter = counter + 1
-                                                    History = Mid(History, ind + 1)
+                                                    remainder = Mid(remainder, ind + 1)
 
                                                     ' Everything after the fifth comma is taken as the
                                                     ' latch field without further splitting.
-                                                    If Len(History) > 0 Then
-                                                        sFromEE = History
+                                                    If Len(remainder) > 0 Then
+                                                        sFromEE = remainder
 
                                                         ' Only a value of 1 means latched; any other number,
                                                         ' or text that Val reads as 0, clears the latch.
@@ -415,11 +415,11 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FAL" Then
-                            History = Mid(Reply, ind + 1)
+                            remainder = Mid(Reply, ind + 1)
 
-                            If Len(History) > 0 Then
+                            If Len(remainder) > 0 Then
 
-                                If Val(History) = 1 Then
+                                If Val(remainder) = 1 Then
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = True
                                 Else
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = False
@@ -452,13 +452,13 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FAA" Then
-                            History = Mid(Reply, ind + 1)
-                            If Len(History) > 0 Then
+                            remainder = Mid(Reply, ind + 1)
+                            If Len(remainder) > 0 Then
 
                                 ' A negative delay leaves the stored delay unchanged. Otherwise
                                 ' the text is stored as received, e.g. "FAA:5" stores "5".
-                                If Val(History) >= 0 Then
-                                    allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = History
+                                If Val(remainder) >= 0 Then
+                                    allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = remainder
                                     counter = counter + 1
                                 End If
 
@@ -492,10 +492,10 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FA" Then
-                            History = Mid(Reply, ind + 1)
-                            If Len(History) > 0 Then
+                            remainder = Mid(Reply, ind + 1)
+                            If Len(remainder) > 0 Then
 
-                                allGiDevices(MainForm.CurDevInd).FlowAlarmMode = History
+                                allGiDevices(MainForm.CurDevInd).FlowAlarmMode = remainder
                                 counter = counter + 1
 
                             Else
@@ -527,28 +527,28 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FAC" Then
-                            History = Mid(Reply, ind + 1)
+                            remainder = Mid(Reply, ind + 1)
                             realDelim = ","
 
                             ' Layout is "FAC:pv,high,low", where the low limit is the rest of the
                             ' string. Example: "FAC:M,120,20" gives PV M, high 120 and low 20.
                             ' Values are stored unscaled and no panel is updated.
-                            ind = InStr(History, realDelim)
+                            ind = InStr(remainder, realDelim)
                             If ind > 0 Then
-                                sFromEE = Left(History, ind - 1)
+                                sFromEE = Left(remainder, ind - 1)
                                 allGiDevices(MainForm.CurDevInd).FlowAlarmPV = sFromEE
 
-                                History = Mid(History, ind + 1)
+                                remainder = Mid(remainder, ind + 1)
                                 counter = counter + 1
 
-                                ind = InStr(History, realDelim)
+                                ind = InStr(remainder, realDelim)
                                 If ind > 0 Then
-                                    sFromEE = Left(History, ind - 1)
+                                    sFromEE = Left(remainder, ind - 1)
                                     allGiDevices(MainForm.CurDevInd).HighFlowAlarmLimit = Val(sFromEE)
 
                                     ' The remainder after the second comma is taken whole as the
                                     ' low limit.
-                                    sFromEE = Mid(History, ind + 1)
+                                    sFromEE = Mid(remainder, ind + 1)
                                     counter = counter + 1
 
                                     If Len(sFromEE) > 0 Then
