@@ -594,8 +594,7 @@ Partial Public Class ComPorts
         Else
             ' CInt rounds a fractional index to the nearest integer, halves to even, and
             ' myDblArray must already cover that index.
-            Dim tmpDbl As Double = Val(PFS_Value) * Val(allGiDevices(MainForm.CurDevInd).FullScaleFlow) * myDblArray(CInt(Val(allGiDevices(MainForm.CurDevInd).VolFlowEUindex)))
-            Return tmpDbl
+            Return Val(PFS_Value) * Val(allGiDevices(MainForm.CurDevInd).FullScaleFlow) * myDblArray(CInt(Val(allGiDevices(MainForm.CurDevInd).VolFlowEUindex)))
         End If
     End Function
 
