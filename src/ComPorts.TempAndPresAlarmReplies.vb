@@ -29,7 +29,7 @@ Partial Public Class ComPorts
         TAbNoPanel = (TempAlarmPanel.panelInstance Is Nothing)
 
         ' A letter not listed here, or a listed letter with another argument count, falls through
-        ' to return False without a message.
+        ' to return False; only "h" and "l" log a message for the wrong count.
         Select Case myCommandInfo.Arguments(0)
             Case "s"
                 ' Expected reply: "TAS:" followed by five comma separated fields: mode, low limit,
