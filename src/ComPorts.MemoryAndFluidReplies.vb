@@ -13,10 +13,10 @@ Partial Public Class ComPorts
         Dim result As Integer, k As Integer
         Dim ind As Integer
         Dim Complete As Boolean = False
-        Dim lpanel, lpanel_ff As Boolean
+        Dim copyFilePanelNotLoaded, lcdPanelNotLoaded As Boolean
 
-        lpanel = False
-        lpanel_ff = False
+        copyFilePanelNotLoaded = False
+        lcdPanelNotLoaded = False
 
         ' Export is tested first, so while an export is active, calibration loads and screen
         ' updates for these replies are skipped.
@@ -44,8 +44,7 @@ Partial Public Class ComPorts
                         If ind >= 0 Then
                             ' A slot whose text box is Nothing is skipped, but the progress bar
                             ' still steps.
-                            lpanel = LTCalibration.txtFreqVal(ind) Is Nothing
-                            If (lpanel = False) Then
+                            If (LTCalibration.txtFreqVal(ind) IsNot Nothing) Then
                                 LTCalibration.FValue(ind) = Reply
                                 LTCalibration.txtFreqVal(ind).Text = Reply
                             End If
@@ -64,8 +63,7 @@ Partial Public Class ComPorts
                         ' Example: 108 gives slot 0 and 88 gives 10.
                         ind = (108 - ThisIndex) / 2
                         If ind >= 0 Then
-                            lpanel_ff = LTCalibration.txtPFS(ind) Is Nothing
-                            If (lpanel_ff = False) Then
+                            If (LTCalibration.txtPFS(ind) IsNot Nothing) Then
                                 LTCalibration.PFS(ind) = Reply
                                 ' PFS is stored as the raw fraction but shown as a percentage,
                                 ' e.g. "0.125" shows as "12.5".
@@ -79,8 +77,8 @@ Partial Public Class ComPorts
         Else
             ' A panel that is not open has no instance, so GetInstance is only reached when
             ' panelInstance already exists.
-            lpanel = CopyFilePanel.panelInstance Is Nothing
-            lpanel_ff = LCD_Panel.panelInstance Is Nothing
+            copyFilePanelNotLoaded = CopyFilePanel.panelInstance Is Nothing
+            lcdPanelNotLoaded = LCD_Panel.panelInstance Is Nothing
 
             Select Case myCommandInfo.Arguments(0)
                 Case "1"  'serial number
@@ -89,7 +87,7 @@ Partial Public Class ComPorts
                     If (Len(Reply) > 5) Then
                         MainForm.ToolStripStatusLabel6.Text = "S/N: " & Reply
                         allGiDevices(MainForm.CurDevInd).SerialNumber = Reply
-                        If (lpanel = False) Then CopyFilePanel.GetInstance.lblSerialNumber.Text = allGiDevices(MainForm.CurDevInd).SerialNumber
+                        If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblSerialNumber.Text = allGiDevices(MainForm.CurDevInd).SerialNumber
 
                         If (EditConfig.ReadyToReadEE) Then EditConfig.txtBoxes(0).Text = Reply
                         Complete = True
@@ -99,7 +97,7 @@ Partial Public Class ComPorts
                 Case "2"  'model number
                     If (Len(Reply) > 5) Then
                         allGiDevices(MainForm.CurDevInd).ModelNumber = Reply
-                        If (lpanel = False) Then CopyFilePanel.GetInstance.lblModelNumber.Text = allGiDevices(MainForm.CurDevInd).ModelNumber
+                        If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblModelNumber.Text = allGiDevices(MainForm.CurDevInd).ModelNumber
                         If (EditConfig.ReadyToReadEE) Then EditConfig.txtBoxes(1).Text = allGiDevices(MainForm.CurDevInd).ModelNumber
                         Complete = True
                     Else
@@ -115,7 +113,7 @@ Partial Public Class ComPorts
                 Case "146"
                     If (Len(Reply) > 0) Then
                         allGiDevices(MainForm.CurDevInd).UserTagNumber = Reply
-                        If (lpanel = False) Then CopyFilePanel.GetInstance.lblTagNumber.Text = allGiDevices(MainForm.CurDevInd).UserTagNumber
+                        If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblTagNumber.Text = allGiDevices(MainForm.CurDevInd).UserTagNumber
                         If (EditConfig.ReadyToReadEE) Then EditConfig.txtBoxes(17).Text = Reply
                         Complete = True
                     Else
@@ -203,7 +201,7 @@ Partial Public Class ComPorts
                 Case "26"
                     If (Len(Reply) > 0) Then
                         allGiDevices(MainForm.CurDevInd).LCD_SM = Reply
-                        If (lpanel_ff = False) Then
+                        If (lcdPanelNotLoaded = False) Then
                             ' Zero means Static; any other value means Dynamic.
                             If (CInt(Val(Reply)) = 0) Then
                                 LCD_Panel.GetInstance.ComboBox1.SelectedItem = "Static"
@@ -218,7 +216,7 @@ Partial Public Class ComPorts
                 Case "28"
                     If (Len(Reply) > 0) Then
                         allGiDevices(MainForm.CurDevInd).LCD_Mask = Reply
-                        If (lpanel_ff = False) Then
+                        If (lcdPanelNotLoaded = False) Then
                             mask = CInt(Reply)
                             ' Bits 0 to 12 of the mask drive the 13 check boxes, e.g. mask 5
                             ' checks boxes 0 and 2.
@@ -239,7 +237,7 @@ Partial Public Class ComPorts
                 Case "29"
                     If (Len(Reply) > 0) Then
                         allGiDevices(MainForm.CurDevInd).LCD_ScreenTime = Reply
-                        If (lpanel_ff = False) Then
+                        If (lcdPanelNotLoaded = False) Then
                             LCD_Panel.GetInstance.NumericUpDown1.Value = CInt(Reply)
                         End If
                     Else
@@ -258,20 +256,20 @@ Partial Public Class ComPorts
     ''' parsed before a missing token are already stored in the device record.
     ''' </summary>
     Friend Function Process_FF_Message(ByVal Reply As String) As Boolean
-        Dim sstr As String, result As Integer, ind As Integer
+        Dim sstr As String, delimPos As Integer
         Dim delimiter As String
-        Dim lpanel_ff_fl, lpanel_ff_gs, lpanel_gd As Boolean
+        Dim copyFilePanelNotLoaded, ffPanelNotLoaded, gdPanelNotLoaded As Boolean
         Dim remainder As String
-        Dim length As Integer, NumOfTokens As Integer
+        Dim argCount As Integer, NumOfTokens As Integer
 
         Process_FF_Message = False
 
         delimiter = ":"
-        lpanel_ff_fl = False : lpanel_ff_gs = False : lpanel_gd = False
+        copyFilePanelNotLoaded = False : ffPanelNotLoaded = False : gdPanelNotLoaded = False
 
-        lpanel_ff_fl = CopyFilePanel.panelInstance Is Nothing
-        lpanel_ff_gs = FF_Panel.panelInstance Is Nothing
-        lpanel_gd = GD_Panel.panelInstance Is Nothing
+        copyFilePanelNotLoaded = CopyFilePanel.panelInstance Is Nothing
+        ffPanelNotLoaded = FF_Panel.panelInstance Is Nothing
+        gdPanelNotLoaded = GD_Panel.panelInstance Is Nothing
 
         'feedback from the device
         '[ESC] FF : <Index1>,<Index2>,FlowingFluid [CR] 
@@ -280,29 +278,29 @@ Partial Public Class ComPorts
         'FlowingFluid = Fluid Name
 
         If (myCommandInfo.NumOfArg = 0) Then
-            ' length counts the tokens found and is compared with NumOfTokens at the end.
+            ' argCount counts the tokens found and is compared with NumOfTokens at the end.
             NumOfTokens = 3
-            result = InStr(Reply, delimiter)
-            If (result > 0) Then
-                sstr = Microsoft.VisualBasic.Left(Reply, (result - 1))
+            delimPos = InStr(Reply, delimiter)
+            If (delimPos > 0) Then
+                sstr = Microsoft.VisualBasic.Left(Reply, (delimPos - 1))
                 ' The text before the first colon must be exactly "FF", so Reply must arrive
                 ' without the ESC lead byte and without spaces around the colon.
                 If (sstr = "FF") Then
-                    remainder = Mid(Reply, result + 1)
+                    remainder = Mid(Reply, delimPos + 1)
                     delimiter = ","
-                    result = InStr(remainder, delimiter)
-                    If (result > 0) Then
-                        sstr = Microsoft.VisualBasic.Left(remainder, (result - 1))
+                    delimPos = InStr(remainder, delimiter)
+                    If (delimPos > 0) Then
+                        sstr = Microsoft.VisualBasic.Left(remainder, (delimPos - 1))
                         ' Type 0 is liquid; any other value is treated as gas.
                         allGiDevices(MainForm.CurDevInd).FF_Type = sstr
-                        remainder = Mid(remainder, result + 1)
-                        length = length + 1
-                        result = InStr(remainder, delimiter)
-                        If (result > 0) Then
-                            sstr = Microsoft.VisualBasic.Left(remainder, (result - 1))
+                        remainder = Mid(remainder, delimPos + 1)
+                        argCount = argCount + 1
+                        delimPos = InStr(remainder, delimiter)
+                        If (delimPos > 0) Then
+                            sstr = Microsoft.VisualBasic.Left(remainder, (delimPos - 1))
                             allGiDevices(MainForm.CurDevInd).FF_Index = sstr
-                            remainder = Mid(remainder, result + 1)
-                            If (lpanel_ff_gs = False) Then
+                            remainder = Mid(remainder, delimPos + 1)
+                            If (ffPanelNotLoaded = False) Then
                                 If (Val(allGiDevices(MainForm.CurDevInd).FF_Type) = 0) Then
                                     FF_Panel.GetInstance.lblSFType.Text = "Liquid"
                                     ' The fluid index is used directly as the position in the
@@ -316,7 +314,7 @@ Partial Public Class ComPorts
                             End If
 
 
-                            If (lpanel_gd = False) Then
+                            If (gdPanelNotLoaded = False) Then
                                 If (Val(allGiDevices(MainForm.CurDevInd).FF_Type) = 0) Then
                                     ' Index 4 for a liquid and 12 for a gas show the name stored
                                     ' from parameter 141. Any other index clears the box.
@@ -334,7 +332,7 @@ Partial Public Class ComPorts
                                 End If
                             End If
 
-                            length = length + 1
+                            argCount = argCount + 1
 
                             ' The name is everything after the second comma, so it can contain
                             ' commas. Example: "FF:1,12,Other" gives type "1", index "12" and name
@@ -342,10 +340,10 @@ Partial Public Class ComPorts
                             If (Len(remainder) > 0) Then
                                 allGiDevices(MainForm.CurDevInd).FlowingFluid = remainder
                                 MainForm.ToolStripStatusLabel13.Text = "FF: " & remainder
-                                length = length + 1
+                                argCount = argCount + 1
 
-                                If (lpanel_ff_fl = False) Then CopyFilePanel.GetInstance.lblFlowingFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
-                                If (lpanel_ff_gs = False) Then FF_Panel.GetInstance.lblCSFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
+                                If (copyFilePanelNotLoaded = False) Then CopyFilePanel.GetInstance.lblFlowingFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
+                                If (ffPanelNotLoaded = False) Then FF_Panel.GetInstance.lblCSFluid.Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
                                 If (EditConfig.ReadyToReadEE) Then EditConfig.txtBoxes(7).Text = allGiDevices(MainForm.CurDevInd).FlowingFluid
                             Else
                                 Console.WriteLine("Argument#3 is missing")
@@ -369,23 +367,23 @@ Partial Public Class ComPorts
             End If
         Else
             NumOfTokens = 2
-            result = InStr(Reply, delimiter)
-            If (result > 0) Then
-                sstr = Microsoft.VisualBasic.Left(Reply, (result - 1))
+            delimPos = InStr(Reply, delimiter)
+            If (delimPos > 0) Then
+                sstr = Microsoft.VisualBasic.Left(Reply, (delimPos - 1))
                 If (sstr = "FF") Then
-                    remainder = Mid(Reply, result + 1)
+                    remainder = Mid(Reply, delimPos + 1)
                     delimiter = ","
-                    result = InStr(remainder, delimiter)
-                    If (result > 0) Then
-                        sstr = Microsoft.VisualBasic.Left(remainder, (result - 1))
+                    delimPos = InStr(remainder, delimiter)
+                    If (delimPos > 0) Then
+                        sstr = Microsoft.VisualBasic.Left(remainder, (delimPos - 1))
                         allGiDevices(MainForm.CurDevInd).FF_Type = sstr
-                        length = length + 1
+                        argCount = argCount + 1
                         ' In the set reply, everything after the first comma is taken as the
                         ' index.
-                        sstr = Mid(remainder, result + 1)
+                        sstr = Mid(remainder, delimPos + 1)
                         If (Len(sstr) > 0) Then
                             allGiDevices(MainForm.CurDevInd).FF_Index = sstr
-                            If (lpanel_ff_gs = False) Then
+                            If (ffPanelNotLoaded = False) Then
                                 If (Val(allGiDevices(MainForm.CurDevInd).FF_Type) = 0) Then
                                     FF_Panel.GetInstance.lblSFType.Text = "Liquid"
                                     ' The reply to a set carries no name, so the label shows the
@@ -396,7 +394,7 @@ Partial Public Class ComPorts
                                     FF_Panel.GetInstance.lblCSFluid.Text = FF_Panel.GetInstance.ComboBox2.SelectedItem
                                 End If
                             End If
-                            length = length + 1
+                            argCount = argCount + 1
                         Else
                             Console.WriteLine("Argument#2 is missing")
                             Exit Function
@@ -415,7 +413,7 @@ Partial Public Class ComPorts
             End If
         End If
 
-        If (length = NumOfTokens) Then Process_FF_Message = True
+        If (argCount = NumOfTokens) Then Process_FF_Message = True
 
     End Function
     ''' <summary>
@@ -423,37 +421,37 @@ Partial Public Class ComPorts
     ''' below are not split, so a single token counts as complete.
     ''' </summary>
     Friend Function Process_FC_Message(ByVal Reply As String) As Boolean
-        Dim sstr As String, result As Integer, ind As Integer
+        Dim sstr As String, delimPos As Integer
         Dim delimiter As String
-        Dim lpanel_ff_units As Boolean
-        Dim length As Integer, NumOfTokens As Integer
+        Dim panelNotLoaded As Boolean
+        Dim argCount As Integer, NumOfTokens As Integer
 
         Process_FC_Message = False
 
         delimiter = ":"
-        lpanel_ff_units = False
+        panelNotLoaded = False
 
 
         NumOfTokens = 1
 
-        lpanel_ff_units = FindDirectoriesPanel.panelInstance Is Nothing
+        panelNotLoaded = FindDirectoriesPanel.panelInstance Is Nothing
 
         '[ESC] FC : VFU,ARU,MFU,MVFU,MARU,MMFU,CMASK [CR] 
 
-        result = InStr(Reply, delimiter)
-        If (result > 0) Then
-            sstr = Microsoft.VisualBasic.Left(Reply, (result - 1))
+        delimPos = InStr(Reply, delimiter)
+        If (delimPos > 0) Then
+            sstr = Microsoft.VisualBasic.Left(Reply, (delimPos - 1))
             If (sstr = "FC") Then
-                sstr = Mid(Reply, result + 1)
+                sstr = Mid(Reply, delimPos + 1)
 
                 If (Len(sstr) > 0) Then
                     allGiDevices(MainForm.CurDevInd).FlowUnitsConditions = sstr
                     MainForm.ToolStripStatusLabel14.Text = "FC: " & sstr
-                    length = length + 1
+                    argCount = argCount + 1
 
                     ' The units box selects the whole condition string, so it must match one of
                     ' the box's items exactly.
-                    If (lpanel_ff_units = False) Then FindDirectoriesPanel.panelInstance.cmbVolUnitsConditions.SelectedItem = allGiDevices(MainForm.CurDevInd).FlowUnitsConditions
+                    If (panelNotLoaded = False) Then FindDirectoriesPanel.panelInstance.cmbVolUnitsConditions.SelectedItem = allGiDevices(MainForm.CurDevInd).FlowUnitsConditions
                 Else
                     Console.WriteLine("Argument#3 is missing")
                     Exit Function
@@ -467,7 +465,7 @@ Partial Public Class ComPorts
             Exit Function
         End If
 
-        If (length = NumOfTokens) Then Process_FC_Message = True
+        If (argCount = NumOfTokens) Then Process_FC_Message = True
 
     End Function
 End Class

@@ -13,10 +13,9 @@ Partial Public Class ComPorts
         Dim ind As Integer
         Dim rVal As String
         Dim counter As Integer
-        Dim ErrCounter As Integer = 0
         Dim NoErrors As Boolean = False
         Dim realDelim As String
-        Dim isOpenCfgPenel As Boolean = False
+        Dim panelNotLoaded As Boolean = False
         Dim numOfFields As Integer = 1
 
         realDelim = ":"
@@ -25,9 +24,9 @@ Partial Public Class ComPorts
         ' 3, tag "UV" and value "GPM".
         ind = InStr(Reply, realDelim)
 
-        ' True when no panel instance exists, so the "Not isOpenCfgPenel" checks below touch the
+        ' True when no panel instance exists, so the "Not panelNotLoaded" checks below touch the
         ' panel only while it is open.
-        isOpenCfgPenel = (FindDirectoriesPanel.panelInstance Is Nothing)
+        panelNotLoaded = (FindDirectoriesPanel.panelInstance Is Nothing)
 
         If ind > 0 Then
             sFromEE = Left(Reply, ind - 1)
@@ -50,7 +49,7 @@ Partial Public Class ComPorts
                             If DL_FromEE.DL_Active Then
                                 DL_FromEE.lblEU.Text = allGiDevices(MainForm.CurDevInd).VolFlowUnits
                             End If
-                            If Not isOpenCfgPenel Then
+                            If Not panelNotLoaded Then
                                 FindDirectoriesPanel.panelInstance.cmbVolUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).VolFlowUnits
                             End If
 
@@ -72,7 +71,7 @@ Partial Public Class ComPorts
                             If DL_FromEE.DL_Active Then
                                 DL_FromEE.lblEU.Text = allGiDevices(MainForm.CurDevInd).MassFlowUnits
                             End If
-                            If Not isOpenCfgPenel Then
+                            If Not panelNotLoaded Then
                                 FindDirectoriesPanel.panelInstance.cmbMassUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).MassFlowUnits
                             End If
 
@@ -96,7 +95,7 @@ Partial Public Class ComPorts
                                 If DL_FromEE.DL_Active Then
                                     DL_FromEE.lblEU.Text = allGiDevices(MainForm.CurDevInd).TempUnits
                                 End If
-                                If Not isOpenCfgPenel Then
+                                If Not panelNotLoaded Then
                                     FindDirectoriesPanel.panelInstance.cmbTempUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).TempUnits
                                 End If
 
@@ -125,7 +124,7 @@ Partial Public Class ComPorts
                                     Case "R"
                                         allGiDevices(MainForm.CurDevInd).TempUnits = "Rankine"
                                 End Select
-                                If Not isOpenCfgPenel Then
+                                If Not panelNotLoaded Then
                                     FindDirectoriesPanel.panelInstance.cmbTempUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).TempUnits
                                 End If
                             End If
@@ -145,7 +144,7 @@ Partial Public Class ComPorts
                             If DL_FromEE.DL_Active Then
                                 DL_FromEE.lblEU.Text = allGiDevices(MainForm.CurDevInd).PressUnits
                             End If
-                            If Not isOpenCfgPenel Then
+                            If Not panelNotLoaded Then
                                 FindDirectoriesPanel.panelInstance.cmbPresUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).PressUnits
                             End If
 
@@ -167,7 +166,7 @@ Partial Public Class ComPorts
                             counter = counter + 1
                             ' Density units do not update the data logger label, unlike the other
                             ' unit kinds.
-                            If Not isOpenCfgPenel Then
+                            If Not panelNotLoaded Then
                                 FindDirectoriesPanel.panelInstance.cmbDensUnits.SelectedItem = allGiDevices(MainForm.CurDevInd).DensityUnits
                             End If
 
@@ -200,20 +199,19 @@ Partial Public Class ComPorts
     ''' </summary>
     Friend Function Process_FA_Message(ByVal Reply As String) As Boolean
         Dim sFromEE As String
-        Dim History As String
+        Dim remainder As String
         Dim ind As Integer
         Dim counter As Integer
-        Dim ErrCounter As Integer = 0
         Dim NoErrors As Boolean = False
         Dim realDelim As String
-        Dim isOpenCfgPenel As Boolean = False
+        Dim panelNotLoaded As Boolean = False
         Dim numOfFields As Integer
 
         realDelim = ":"
 
         ' Same rule as for the units panel. Panel updates below go through GetInstance once this
         ' check passes.
-        isOpenCfgPenel = (FlowAlarmPanel.panelInstance Is Nothing)
+        panelNotLoaded = (FlowAlarmPanel.panelInstance Is Nothing)
 
         ' When a case's NumOfArg does not match, parsing is skipped and NoErrors stays False.
         Select Case myCommandInfo.Arguments(0)
@@ -232,15 +230,15 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FAS" Then
-                            History = Mid(Reply, ind + 1)
+                            remainder = Mid(Reply, ind + 1)
                             ' After the tag, fields are comma separated, so the delimiter switches
-                            ' here. Later InStr calls search History, not Reply.
+                            ' here. Later InStr calls search remainder, not Reply.
                             realDelim = ","
-                            ind = InStr(History, realDelim)
+                            ind = InStr(remainder, realDelim)
                             If ind > 0 Then
-                                sFromEE = Left(History, ind - 1)
+                                sFromEE = Left(remainder, ind - 1)
                                 allGiDevices(MainForm.CurDevInd).FlowAlarmMode = sFromEE
-                                If Not isOpenCfgPenel Then
+                                If Not panelNotLoaded Then
                                     ' Mode "E" checks RadioButton1; any other mode clears it.
                                     If sFromEE = "E" Then
                                         FlowAlarmPanel.GetInstance.RadioButton1.Checked = True
@@ -249,14 +247,14 @@ Partial Public Class ComPorts
                                     End If
                                 End If
 
-                                History = Mid(History, ind + 1)
+                                remainder = Mid(remainder, ind + 1)
                                 counter = counter + 1
 
-                                ind = InStr(History, realDelim)
+                                ind = InStr(remainder, realDelim)
                                 If ind > 0 Then
-                                    sFromEE = Left(History, ind - 1)
+                                    sFromEE = Left(remainder, ind - 1)
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmPV = sFromEE
-                                    If Not isOpenCfgPenel Then
+                                    If Not panelNotLoaded Then
                                         Dim s As String
                                         ' Any PV code other than "V" is shown as mass flow.
                                         If sFromEE = "V" Then
@@ -266,16 +264,16 @@ Partial Public Class ComPorts
                                         End If
                                         FlowAlarmPanel.GetInstance.cmbFlowAlarmPV.SelectedItem = s
                                     End If
-                                    History = Mid(History, ind + 1)
+                                    remainder = Mid(remainder, ind + 1)
                                     counter = counter + 1
 
-                                    ind = InStr(History, realDelim)
+                                    ind = InStr(remainder, realDelim)
                                     If ind > 0 Then
-                                        sFromEE = Left(History, ind - 1)
+                                        sFromEE = Left(remainder, ind - 1)
                                         ' Val reads the leading number and gives 0 for text that
                                         ' does not start with one.
                                         allGiDevices(MainForm.CurDevInd).HighFlowAlarmLimit = Val(sFromEE)
-                                        If Not isOpenCfgPenel Then
+                                        If Not panelNotLoaded Then
 
                                             ' Reads the FlowAlarmPV stored two fields earlier from
                                             ' this same reply, so PV must be parsed before the
@@ -301,14 +299,14 @@ Partial Public Class ComPorts
 
                                         End If
 
-                                        History = Mid(History, ind + 1)
+                                        remainder = Mid(remainder, ind + 1)
                                         counter = counter + 1
 
-                                        ind = InStr(History, realDelim)
+                                        ind = InStr(remainder, realDelim)
                                         If ind > 0 Then
-                                            sFromEE = Left(History, ind - 1)
+                                            sFromEE = Left(remainder, ind - 1)
                                             allGiDevices(MainForm.CurDevInd).LowFlowAlarmLimit = Val(sFromEE)
-                                            If Not isOpenCfgPenel Then
+                                            If Not panelNotLoaded Then
                                                 ' Uses the same PV test as the high limit, so both
                                                 ' limits are shown on the same scale.
                                                 If allGiDevices(MainForm.CurDevInd).FlowAlarmPV = "V" Then
@@ -324,18 +322,18 @@ Partial Public Class ComPorts
                                             End If
 
 
-                                            History = Mid(History, ind + 1)
+                                            remainder = Mid(remainder, ind + 1)
                                             counter = counter + 1
 
-                                            ind = InStr(History, realDelim)
+                                            ind = InStr(remainder, realDelim)
                                             If ind > 0 Then
-                                                If Len(History) > 0 Then
+                                                If Len(remainder) > 0 Then
 
-                                                    sFromEE = Left(History, ind - 1)
+                                                    sFromEE = Left(remainder, ind - 1)
                                                     ' The delay is kept as received text; only the panel
                                                     ' gets the numeric value.
                                                     allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = sFromEE
-                                                    If Not isOpenCfgPenel Then
+                                                    If Not panelNotLoaded Then
                                                         ' NumericUpDown.Value throws
                                                         ' ArgumentOutOfRangeException when the value lies
                                                         ' outside the control's Minimum to Maximum range.
@@ -343,21 +341,21 @@ Partial Public Class ComPorts
                                                     End If
 
                                                     counter = counter + 1
-                                                    History = Mid(History, ind + 1)
+                                                    remainder = Mid(remainder, ind + 1)
 
                                                     ' Everything after the fifth comma is taken as the
                                                     ' latch field without further splitting.
-                                                    If Len(History) > 0 Then
-                                                        sFromEE = History
+                                                    If Len(remainder) > 0 Then
+                                                        sFromEE = remainder
 
                                                         ' Only a value of 1 means latched; any other number,
                                                         ' or text that Val reads as 0, clears the latch.
                                                         If Val(sFromEE) = 1 Then
                                                             allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = True
-                                                            If Not isOpenCfgPenel Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = True
+                                                            If Not panelNotLoaded Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = True
                                                         Else
                                                             allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = False
-                                                            If Not isOpenCfgPenel Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = False
+                                                            If Not panelNotLoaded Then FlowAlarmPanel.GetInstance.CheckBox3.Checked = False
                                                         End If
                                                         counter = counter + 1
                                                     Else
@@ -417,11 +415,11 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FAL" Then
-                            History = Mid(Reply, ind + 1)
+                            remainder = Mid(Reply, ind + 1)
 
-                            If Len(History) > 0 Then
+                            If Len(remainder) > 0 Then
 
-                                If Val(History) = 1 Then
+                                If Val(remainder) = 1 Then
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = True
                                 Else
                                     allGiDevices(MainForm.CurDevInd).FlowAlarmLatch = False
@@ -454,13 +452,13 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FAA" Then
-                            History = Mid(Reply, ind + 1)
-                            If Len(History) > 0 Then
+                            remainder = Mid(Reply, ind + 1)
+                            If Len(remainder) > 0 Then
 
                                 ' A negative delay leaves the stored delay unchanged. Otherwise
                                 ' the text is stored as received, e.g. "FAA:5" stores "5".
-                                If Val(History) >= 0 Then
-                                    allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = History
+                                If Val(remainder) >= 0 Then
+                                    allGiDevices(MainForm.CurDevInd).FlowAlarmDelay = remainder
                                     counter = counter + 1
                                 End If
 
@@ -494,10 +492,10 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FA" Then
-                            History = Mid(Reply, ind + 1)
-                            If Len(History) > 0 Then
+                            remainder = Mid(Reply, ind + 1)
+                            If Len(remainder) > 0 Then
 
-                                allGiDevices(MainForm.CurDevInd).FlowAlarmMode = History
+                                allGiDevices(MainForm.CurDevInd).FlowAlarmMode = remainder
                                 counter = counter + 1
 
                             Else
@@ -529,28 +527,28 @@ Partial Public Class ComPorts
                         sFromEE = Left(Reply, ind - 1)
 
                         If sFromEE = "FAC" Then
-                            History = Mid(Reply, ind + 1)
+                            remainder = Mid(Reply, ind + 1)
                             realDelim = ","
 
                             ' Layout is "FAC:pv,high,low", where the low limit is the rest of the
                             ' string. Example: "FAC:M,120,20" gives PV M, high 120 and low 20.
                             ' Values are stored unscaled and no panel is updated.
-                            ind = InStr(History, realDelim)
+                            ind = InStr(remainder, realDelim)
                             If ind > 0 Then
-                                sFromEE = Left(History, ind - 1)
+                                sFromEE = Left(remainder, ind - 1)
                                 allGiDevices(MainForm.CurDevInd).FlowAlarmPV = sFromEE
 
-                                History = Mid(History, ind + 1)
+                                remainder = Mid(remainder, ind + 1)
                                 counter = counter + 1
 
-                                ind = InStr(History, realDelim)
+                                ind = InStr(remainder, realDelim)
                                 If ind > 0 Then
-                                    sFromEE = Left(History, ind - 1)
+                                    sFromEE = Left(remainder, ind - 1)
                                     allGiDevices(MainForm.CurDevInd).HighFlowAlarmLimit = Val(sFromEE)
 
                                     ' The remainder after the second comma is taken whole as the
                                     ' low limit.
-                                    sFromEE = Mid(History, ind + 1)
+                                    sFromEE = Mid(remainder, ind + 1)
                                     counter = counter + 1
 
                                     If Len(sFromEE) > 0 Then
