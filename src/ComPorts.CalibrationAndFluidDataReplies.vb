@@ -19,16 +19,16 @@ Partial Public Class ComPorts
         Dim rsp As Integer
         Dim i As Integer, n As Integer
         Dim ret As Boolean = False
-        Dim delimiter As String, znakDvojka As Boolean
-        Dim Cal_Configuration As Boolean
+        Dim delimiter As String
+        Dim panelNotLoaded As Boolean
 
         delimiter = ":"
-        Cal_Configuration = False
+        panelNotLoaded = False
 
 
         ' True when the calibration panel is not open. Its text boxes are then left alone, while
         ' the device record and the edit form are still updated.
-        Cal_Configuration = (CalibrationPanel.panelInstance Is Nothing)
+        panelNotLoaded = (CalibrationPanel.panelInstance Is Nothing)
 
         '--------------------------------------------------------------
         Select Case myCommandInfo.Arguments(0)
@@ -55,7 +55,7 @@ Partial Public Class ComPorts
                             ' The panels are refreshed only when the command had exactly one
                             ' argument. Otherwise the value is only stored in the device record.
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then CalibrationPanel.GetInstance.txtLFcutOff.Text = str
+                                If Not panelNotLoaded Then CalibrationPanel.GetInstance.txtLFcutOff.Text = str
                                 ' The edit form is filled only while ReadyToReadEE is set. Each
                                 ' field has its own fixed box index.
                                 If EditConfig.ReadyToReadEE Then EditConfig.txtBoxes(9).Text = str
@@ -67,7 +67,7 @@ Partial Public Class ComPorts
                             If Len(str) > 0 Then
                                 allGiDevices(MainForm.CurDevInd).HighFreqCutOff = str
                                 If myCommandInfo.NumOfArg = 1 Then
-                                    If Not Cal_Configuration Then CalibrationPanel.GetInstance.txtHFcutOff.Text = str
+                                    If Not panelNotLoaded Then CalibrationPanel.GetInstance.txtHFcutOff.Text = str
                                     If EditConfig.ReadyToReadEE Then EditConfig.txtBoxes(10).Text = str
                                 End If
                                 i = i + 1
@@ -98,7 +98,7 @@ Partial Public Class ComPorts
                         If Len(TempStr) > 0 Then
                             allGiDevices(MainForm.CurDevInd).MeterSize = TempStr
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then CalibrationPanel.GetInstance.txtMSpID.Text = TempStr
+                                If Not panelNotLoaded Then CalibrationPanel.GetInstance.txtMSpID.Text = TempStr
                             End If
                             i = i + 1
                         Else
@@ -124,7 +124,7 @@ Partial Public Class ComPorts
                         If Len(TempStr) > 0 Then
                             allGiDevices(MainForm.CurDevInd).FullScaleFlow = TempStr
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then CalibrationPanel.GetInstance.txtFSrange.Text = TempStr
+                                If Not panelNotLoaded Then CalibrationPanel.GetInstance.txtFSrange.Text = TempStr
                             End If
                             i = i + 1
                         Else
@@ -150,7 +150,7 @@ Partial Public Class ComPorts
                         If Len(TempStr) > 0 Then
                             allGiDevices(MainForm.CurDevInd).CalibrationFactor = TempStr
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then CalibrationPanel.GetInstance.txtCalFactor.Text = TempStr
+                                If Not panelNotLoaded Then CalibrationPanel.GetInstance.txtCalFactor.Text = TempStr
                                 If EditConfig.ReadyToReadEE Then EditConfig.txtBoxes(5).Text = allGiDevices(MainForm.CurDevInd).CalibrationFactor
                             End If
                             i = i + 1
@@ -177,7 +177,7 @@ Partial Public Class ComPorts
                         If Len(TempStr) > 0 Then
                             allGiDevices(MainForm.CurDevInd).LowFlowCutOff = TempStr
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then CalibrationPanel.GetInstance.txtLowFlowCO.Text = TempStr
+                                If Not panelNotLoaded Then CalibrationPanel.GetInstance.txtLowFlowCO.Text = TempStr
                             End If
                             i = i + 1
                         Else
@@ -207,7 +207,7 @@ Partial Public Class ComPorts
                             ' any other count only "Z" is accepted, which resets the label to
                             ' "0.0", and any other reply returns early.
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then CalibrationPanel.GetInstance.lblCalTimer.Text = TempStr
+                                If Not panelNotLoaded Then CalibrationPanel.GetInstance.lblCalTimer.Text = TempStr
                             Else
                                 If TempStr = "Z" Then
                                     CalibrationPanel.GetInstance.lblCalTimer.Text = "0.0"
@@ -243,14 +243,14 @@ Partial Public Class ComPorts
         Dim i As Integer, rsp As Integer
         Dim str As String, TempStr As String
         Dim ret As Boolean = False   'it is true if all data are correctly received
-        Dim delimiter As String, znakDvojka As Boolean      'so called contr.bit    is true if it is not calibration routine this are the ordonary data
-        Dim Cal_Configuration As Boolean
+        Dim delimiter As String
+        Dim panelNotLoaded As Boolean
 
         delimiter = ":"
-        Cal_Configuration = False
+        panelNotLoaded = False
 
         ' True when GD_Panel is not open. The values are then only stored.
-        Cal_Configuration = (GD_Panel.panelInstance Is Nothing)
+        panelNotLoaded = (GD_Panel.panelInstance Is Nothing)
         '---------------------------------------------------------------------------------
         Dim n As Integer = 4               'Number of expected parametars
         rsp = InStr(Reply, delimiter)
@@ -267,7 +267,7 @@ Partial Public Class ComPorts
                     allGiDevices(MainForm.CurDevInd).GD_MolWaight = str
                     ' Panel updates here require zero arguments, unlike CS and FP, which require
                     ' one.
-                    If myCommandInfo.NumOfArg = 0 AndAlso Not Cal_Configuration Then
+                    If myCommandInfo.NumOfArg = 0 AndAlso Not panelNotLoaded Then
                         GD_Panel.GetInstance.TextBox1.Text = str
                     End If
                     TempStr = Mid(TempStr, rsp + 1) 'deo sa informacijama koje citamo u narednom delu
@@ -276,7 +276,7 @@ Partial Public Class ComPorts
                     If rsp > 0 Then
                         str = Left(TempStr, rsp - 1)
                         allGiDevices(MainForm.CurDevInd).GD_CritTempF = str
-                        If myCommandInfo.NumOfArg = 0 AndAlso Not Cal_Configuration Then
+                        If myCommandInfo.NumOfArg = 0 AndAlso Not panelNotLoaded Then
                             GD_Panel.GetInstance.TextBox2.Text = str
                         End If
                         i = i + 1
@@ -285,7 +285,7 @@ Partial Public Class ComPorts
                         If rsp > 0 Then
                             str = Left(TempStr, rsp - 1)
                             allGiDevices(MainForm.CurDevInd).GD_CritPresPSIA = str
-                            If myCommandInfo.NumOfArg = 0 AndAlso Not Cal_Configuration Then
+                            If myCommandInfo.NumOfArg = 0 AndAlso Not panelNotLoaded Then
                                 GD_Panel.GetInstance.TextBox3.Text = str
                             End If
                             i = i + 1
@@ -299,7 +299,7 @@ Partial Public Class ComPorts
 
                         If Len(str) > 0 Then
                             allGiDevices(MainForm.CurDevInd).GD_CritCompZc = str
-                            If myCommandInfo.NumOfArg = 0 AndAlso Not Cal_Configuration Then
+                            If myCommandInfo.NumOfArg = 0 AndAlso Not panelNotLoaded Then
                                 GD_Panel.GetInstance.TextBox4.Text = str
                             End If
                             i = i + 1
@@ -336,15 +336,15 @@ Partial Public Class ComPorts
         Dim rsp As Integer
         Dim i As Integer, n As Integer
         Dim ret As Boolean = False
-        Dim delimiter As String, znakDvojka As Boolean
-        Dim Cal_Configuration As Boolean
+        Dim delimiter As String
+        Dim panelNotLoaded As Boolean
 
         delimiter = ":"
-        Cal_Configuration = False
+        panelNotLoaded = False
 
         ' True when FF_Panel is not open. The value is then only stored in the device record and
         ' the edit form.
-        Cal_Configuration = (FF_Panel.panelInstance Is Nothing)
+        panelNotLoaded = (FF_Panel.panelInstance Is Nothing)
 
         '--------------------------------------------------------------
         n = 1
@@ -356,7 +356,7 @@ Partial Public Class ComPorts
                 If Len(str) > 0 Then
                     allGiDevices(MainForm.CurDevInd).FD_at_STD = str
                     If myCommandInfo.NumOfArg = 0 Then
-                        If Not Cal_Configuration Then FF_Panel.GetInstance.txtFDatSTD.Text = str
+                        If Not panelNotLoaded Then FF_Panel.GetInstance.txtFDatSTD.Text = str
                         If EditConfig.ReadyToReadEE Then EditConfig.txtBoxes(6).Text = allGiDevices(MainForm.CurDevInd).FD_at_STD
                     End If
                     i = i + 1
@@ -385,15 +385,15 @@ Partial Public Class ComPorts
         Dim rsp As Integer
         Dim i As Integer, n As Integer
         Dim ret As Boolean = False
-        Dim delimiter As String, znakDvojka As Boolean
-        Dim Cal_Configuration As Boolean
+        Dim delimiter As String
+        Dim panelNotLoaded As Boolean
 
         delimiter = ":"
-        Cal_Configuration = False
+        panelNotLoaded = False
 
 
         ' True when FUC_Panel is not open. The panel boxes are then skipped.
-        Cal_Configuration = (FUC_Panel.panelInstance Is Nothing)
+        panelNotLoaded = (FUC_Panel.panelInstance Is Nothing)
 
         '--------------------------------------------------------------
         Select Case myCommandInfo.Arguments(0)
@@ -411,7 +411,7 @@ Partial Public Class ComPorts
                             allGiDevices(MainForm.CurDevInd).STD_T = str
 
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then FUC_Panel.GetInstance.TextBox1T.Text = str
+                                If Not panelNotLoaded Then FUC_Panel.GetInstance.TextBox1T.Text = str
                             End If
                         Else
                             Console.WriteLine("Data Field #1 is missing")
@@ -428,7 +428,7 @@ Partial Public Class ComPorts
                             allGiDevices(MainForm.CurDevInd).STD_P = str
 
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then FUC_Panel.GetInstance.TextBox1P.Text = str
+                                If Not panelNotLoaded Then FUC_Panel.GetInstance.TextBox1P.Text = str
                             End If
                             i = i + 1
                         Else
@@ -459,7 +459,7 @@ Partial Public Class ComPorts
                             allGiDevices(MainForm.CurDevInd).Normal_T = str
 
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then FUC_Panel.GetInstance.TextBox2T.Text = str
+                                If Not panelNotLoaded Then FUC_Panel.GetInstance.TextBox2T.Text = str
                             End If
                             i = i + 1
 
@@ -468,7 +468,7 @@ Partial Public Class ComPorts
                                 allGiDevices(MainForm.CurDevInd).Normal_P = str
 
                                 If myCommandInfo.NumOfArg = 1 Then
-                                    If Not Cal_Configuration Then FUC_Panel.GetInstance.TextBox2P.Text = str
+                                    If Not panelNotLoaded Then FUC_Panel.GetInstance.TextBox2P.Text = str
                                 End If
                                 i = i + 1
                             Else
@@ -503,7 +503,7 @@ Partial Public Class ComPorts
                             allGiDevices(MainForm.CurDevInd).Actual_T = str
 
                             If myCommandInfo.NumOfArg = 1 Then
-                                If Not Cal_Configuration Then FUC_Panel.GetInstance.TextBox3T.Text = str
+                                If Not panelNotLoaded Then FUC_Panel.GetInstance.TextBox3T.Text = str
                                 ' Only the actual temperature and pressure are mirrored to the
                                 ' edit form. The standard and normal pairs are not.
                                 If EditConfig.ReadyToReadEE Then EditConfig.txtBoxes(11).Text = allGiDevices(MainForm.CurDevInd).Actual_T
@@ -515,7 +515,7 @@ Partial Public Class ComPorts
                                 allGiDevices(MainForm.CurDevInd).Actual_P = str
 
                                 If myCommandInfo.NumOfArg = 1 Then
-                                    If Not Cal_Configuration Then FUC_Panel.GetInstance.TextBox3P.Text = str
+                                    If Not panelNotLoaded Then FUC_Panel.GetInstance.TextBox3P.Text = str
                                     If EditConfig.ReadyToReadEE Then EditConfig.txtBoxes(12).Text = allGiDevices(MainForm.CurDevInd).Actual_P
                                 End If
                                 i = i + 1
@@ -550,14 +550,14 @@ Partial Public Class ComPorts
         Dim i As Integer, rsp As Integer
         Dim str As String, TempStr As String
         Dim ret As Boolean = False   'it is true if all data are correctly received
-        Dim delimiter As String, znakDvojka As Boolean      'so called contr.bit    is true if it is not calibration routine this are the ordonary data
+        Dim delimiter As String
 
-        Dim Cal_Configuration As Boolean
+        Dim panelNotLoaded As Boolean
 
         delimiter = ":"
-        Cal_Configuration = False
+        panelNotLoaded = False
         ' True when Oil_Panel is not open. The values are then only stored.
-        Cal_Configuration = (Oil_Panel.panelInstance Is Nothing)
+        panelNotLoaded = (Oil_Panel.panelInstance Is Nothing)
 
         '---------------------------------------------------------------------------------
         Dim n As Integer = 3               'Number of expected parametars
@@ -576,7 +576,7 @@ Partial Public Class ComPorts
                     allGiDevices(MainForm.CurDevInd).API_Dens = str
                     ' Panel updates require zero arguments, as in GD and FD.
                     If myCommandInfo.NumOfArg = 0 Then
-                        If Not Cal_Configuration Then
+                        If Not panelNotLoaded Then
                             Oil_Panel.GetInstance.TextBox1.Text = str
                         End If
                     End If
@@ -589,7 +589,7 @@ Partial Public Class ComPorts
                         str = Left(TempStr, rsp - 1)
                         allGiDevices(MainForm.CurDevInd).API_K0 = str
                         If myCommandInfo.NumOfArg = 0 Then
-                            If Not Cal_Configuration Then
+                            If Not panelNotLoaded Then
                                 Oil_Panel.GetInstance.TextBox2.Text = str
                             End If
                         End If
@@ -602,7 +602,7 @@ Partial Public Class ComPorts
                         If Len(TempStr) > 0 Then
                             allGiDevices(MainForm.CurDevInd).API_K1 = TempStr
                             If myCommandInfo.NumOfArg = 0 Then
-                                If Not Cal_Configuration Then
+                                If Not panelNotLoaded Then
                                     Oil_Panel.GetInstance.TextBox3.Text = TempStr
                                 End If
                             End If
