@@ -197,7 +197,7 @@ Partial Public Class ComPorts
 
                         If EL_FromEE.EL_Active Then
                             ' Empty slots are added to the download text only while RadioButton1
-                            ' is unchecked. Filled records at 242 are always added while the
+                            ' is unchecked. Filled records are always added while the
                             ' window is active.
                             If EL_FromEE.RadioButton1.Checked = False Then
                                 EL_FromEE.allELRecords(RecIndex).EventIndex = RecIndex.ToString
