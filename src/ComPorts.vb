@@ -413,7 +413,6 @@ Partial Public Class ComPorts
         Dim index As Integer
         Dim AbortRFCommand As Boolean
 
-        Dim TxCommandVar As String = CType(ar.AsyncState, String)
         ' The cast to Remoting.Messaging.AsyncResult holds for delegate BeginInvoke on .NET
         ' Framework. Delegate BeginInvoke is not supported on .NET Core and later.
         deleg = CType(ar, System.Runtime.Remoting.Messaging.AsyncResult).AsyncDelegate
@@ -763,17 +762,17 @@ Partial Public Class ComPorts
         Dim index As Integer
         Dim ParamCounter As Integer
         Dim TotalParam As Integer = 5
-        Dim lValidPanel As Boolean
+        Dim panelNotLoaded As Boolean
         Dim str As String
 
         Process_MI_Message = False
         Delimiter = ":"
-        lValidPanel = False
-        '' Check if the panel is the right one
+        panelNotLoaded = False
+        '' True when CopyFilePanel is not open; its labels are then left alone
         If CopyFilePanel.panelInstance Is Nothing = True Then
-            lValidPanel = True
+            panelNotLoaded = True
         Else
-            lValidPanel = False
+            panelNotLoaded = False
         End If
         '''''''''''''''''''''
         ParamCounter = 0
@@ -797,7 +796,7 @@ Partial Public Class ComPorts
                     str = FSFlow.ToString("F1")
                     MainForm.ToolStripStatusLabel12.Text = "FS: " & str & " L/min"
                     ' Update the CP
-                    If lValidPanel = False Then
+                    If panelNotLoaded = False Then
                         CopyFilePanel.GetInstance.lblMeterFullScale.Text = allGiDevices(MainForm.CurDevInd).FullScaleFlow
                     End If
 
@@ -816,7 +815,7 @@ Partial Public Class ComPorts
                         'Update the status bar
                         MainForm.ToolStripStatusLabel10.Text = "Size: " & StringValue & " inch"
                         'Update the CP
-                        If lValidPanel = False Then
+                        If panelNotLoaded = False Then
                             CopyFilePanel.GetInstance.lblMeterSize.Text = allGiDevices(MainForm.CurDevInd).MeterSize
                         End If
                         'Update the EDIT CONFIGURATION
@@ -834,7 +833,7 @@ Partial Public Class ComPorts
                             'Update the status bar
                             MainForm.ToolStripStatusLabel11.Text = "T/P: " & StringValue
                             'Update the CP
-                            If lValidPanel = False Then
+                            If panelNotLoaded = False Then
                                 CopyFilePanel.GetInstance.lblTPOption.Text = allGiDevices(MainForm.CurDevInd).TPoption
                             End If
                             Remainder = Microsoft.VisualBasic.Mid(Remainder, index + 1)
