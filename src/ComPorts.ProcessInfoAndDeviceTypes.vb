@@ -14,13 +14,10 @@ Partial Public Class ComPorts
     Friend Function Process_PI_Message(ByVal Reply As String) As Boolean
         Dim argValue As String
         Dim argCount As Integer = 0, delimPos As Integer
-        Dim panelNotLoaded As Boolean
         Dim delimiter As String
         Dim result As Boolean = False
         delimiter = ","
-        panelNotLoaded = False
         Dim remaining As String
-        panelNotLoaded = CopyFilePanel.panelInstance Is Nothing
         delimPos = InStr(Reply, delimiter)
         If delimPos > 0 Then
             ' A reply starting with a comma gives delimPos = 1, so an empty string is stored for
