@@ -763,7 +763,6 @@ Partial Public Class ComPorts
         Dim ParamCounter As Integer
         Dim TotalParam As Integer = 5
         Dim panelNotLoaded As Boolean
-        Dim str As String
 
         Process_MI_Message = False
         Delimiter = ":"
@@ -793,8 +792,7 @@ Partial Public Class ComPorts
                     ' culture, so "12.34" shows as "12.3". FullScaleFlow keeps the raw string, not
                     ' the rounded value.
                     FSFlow = Val(StringValue) 'Dble conversion
-                    str = FSFlow.ToString("F1")
-                    MainForm.ToolStripStatusLabel12.Text = "FS: " & str & " L/min"
+                    MainForm.ToolStripStatusLabel12.Text = "FS: " & FSFlow.ToString("F1") & " L/min"
                     ' Update the CP
                     If panelNotLoaded = False Then
                         CopyFilePanel.GetInstance.lblMeterFullScale.Text = allGiDevices(MainForm.CurDevInd).FullScaleFlow
