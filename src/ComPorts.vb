@@ -405,19 +405,19 @@ Partial Public Class ComPorts
 
     ''' <summary>
     ''' Runs on the thread-pool thread that ran WriteToComPort. EndInvoke returns WriteToComPort's
-    ''' result and rethrows any exception it did not catch. AbortRFCommand is True only when the
+    ''' result and rethrows any exception it did not catch. WriteSucceeded is True only when the
     ''' write went out. On False the head entry stays at TxQueue(0).
     ''' </summary>
     Friend Sub WriteCompleted(ByVal ar As IAsyncResult)
         Dim deleg As WriteToComPortDelegate
         Dim index As Integer
-        Dim AbortRFCommand As Boolean
+        Dim WriteSucceeded As Boolean
 
         ' The cast to Remoting.Messaging.AsyncResult holds for delegate BeginInvoke on .NET
         ' Framework. Delegate BeginInvoke is not supported on .NET Core and later.
         deleg = CType(ar, System.Runtime.Remoting.Messaging.AsyncResult).AsyncDelegate
-        AbortRFCommand = deleg.EndInvoke(ar)
-        If AbortRFCommand = True Then
+        WriteSucceeded = deleg.EndInvoke(ar)
+        If WriteSucceeded = True Then
             ' The written text is appended to the field TxCommand. Each complete line ending in
             ' vbCr pops one queue entry, and text after the last vbCr waits for the next write.
             ' For example, "3,mi" & vbCr gives TxCommandString "3,mi" and leaves TxCommand empty.
