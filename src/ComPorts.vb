@@ -405,20 +405,19 @@ Partial Public Class ComPorts
 
     ''' <summary>
     ''' Runs on the thread-pool thread that ran WriteToComPort. EndInvoke returns WriteToComPort's
-    ''' result and rethrows any exception it did not catch. AbortRFCommand is True only when the
+    ''' result and rethrows any exception it did not catch. WriteSucceeded is True only when the
     ''' write went out. On False the head entry stays at TxQueue(0).
     ''' </summary>
     Friend Sub WriteCompleted(ByVal ar As IAsyncResult)
         Dim deleg As WriteToComPortDelegate
         Dim index As Integer
-        Dim AbortRFCommand As Boolean
+        Dim WriteSucceeded As Boolean
 
-        Dim TxCommandVar As String = CType(ar.AsyncState, String)
         ' The cast to Remoting.Messaging.AsyncResult holds for delegate BeginInvoke on .NET
         ' Framework. Delegate BeginInvoke is not supported on .NET Core and later.
         deleg = CType(ar, System.Runtime.Remoting.Messaging.AsyncResult).AsyncDelegate
-        AbortRFCommand = deleg.EndInvoke(ar)
-        If AbortRFCommand = True Then
+        WriteSucceeded = deleg.EndInvoke(ar)
+        If WriteSucceeded = True Then
             ' The written text is appended to the field TxCommand. Each complete line ending in
             ' vbCr pops one queue entry, and text after the last vbCr waits for the next write.
             ' For example, "3,mi" & vbCr gives TxCommandString "3,mi" and leaves TxCommand empty.
@@ -763,17 +762,16 @@ Partial Public Class ComPorts
         Dim index As Integer
         Dim ParamCounter As Integer
         Dim TotalParam As Integer = 5
-        Dim lValidPanel As Boolean
-        Dim str As String
+        Dim panelNotLoaded As Boolean
 
         Process_MI_Message = False
         Delimiter = ":"
-        lValidPanel = False
-        '' Check if the panel is the right one
+        panelNotLoaded = False
+        '' True when CopyFilePanel is not open; its labels are then left alone
         If CopyFilePanel.panelInstance Is Nothing = True Then
-            lValidPanel = True
+            panelNotLoaded = True
         Else
-            lValidPanel = False
+            panelNotLoaded = False
         End If
         '''''''''''''''''''''
         ParamCounter = 0
@@ -794,10 +792,9 @@ Partial Public Class ComPorts
                     ' culture, so "12.34" shows as "12.3". FullScaleFlow keeps the raw string, not
                     ' the rounded value.
                     FSFlow = Val(StringValue) 'Dble conversion
-                    str = FSFlow.ToString("F1")
-                    MainForm.ToolStripStatusLabel12.Text = "FS: " & str & " L/min"
+                    MainForm.ToolStripStatusLabel12.Text = "FS: " & FSFlow.ToString("F1") & " L/min"
                     ' Update the CP
-                    If lValidPanel = False Then
+                    If panelNotLoaded = False Then
                         CopyFilePanel.GetInstance.lblMeterFullScale.Text = allGiDevices(MainForm.CurDevInd).FullScaleFlow
                     End If
 
@@ -816,7 +813,7 @@ Partial Public Class ComPorts
                         'Update the status bar
                         MainForm.ToolStripStatusLabel10.Text = "Size: " & StringValue & " inch"
                         'Update the CP
-                        If lValidPanel = False Then
+                        If panelNotLoaded = False Then
                             CopyFilePanel.GetInstance.lblMeterSize.Text = allGiDevices(MainForm.CurDevInd).MeterSize
                         End If
                         'Update the EDIT CONFIGURATION
@@ -834,7 +831,7 @@ Partial Public Class ComPorts
                             'Update the status bar
                             MainForm.ToolStripStatusLabel11.Text = "T/P: " & StringValue
                             'Update the CP
-                            If lValidPanel = False Then
+                            If panelNotLoaded = False Then
                                 CopyFilePanel.GetInstance.lblTPOption.Text = allGiDevices(MainForm.CurDevInd).TPoption
                             End If
                             Remainder = Microsoft.VisualBasic.Mid(Remainder, index + 1)
