@@ -1,6 +1,4 @@
 Option Explicit On
-Imports System
-Imports System.Data '引入数据
 
 Public Class BusSettingsDialog
 

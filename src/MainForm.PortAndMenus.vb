@@ -2,9 +2,7 @@ Imports System.Runtime.InteropServices
 Imports System.Threading
 
 
-Imports VortexCommunicationUtility.ComPorts
 Imports System.IO
-Imports System.Data
 Imports System.Data.SqlClient
 
 Imports System.Windows.Forms.DataVisualization.Charting

@@ -1,11 +1,3 @@
-Imports VortexCommunicationUtility.ComPorts
-Imports VortexCommunicationUtility.ComPortSettingsDialog
-Imports VortexCommunicationUtility.BusScan
-Imports VortexCommunicationUtility.ComTerminalWindow
-Imports System
-Imports System.Drawing
-Imports System.Data
-Imports System.Windows.Forms
 Imports System.IO
 Imports System.Drawing.Printing
 Imports System.Runtime.InteropServices
