@@ -255,7 +255,7 @@ Partial Public Class MainForm
             ' DirectCast needs each item in cmbHandshaking to be a Handshake value. An item of any
             ' other type throws InvalidCastException.
             My.Settings.Handshaking = DirectCast(MyPortSettingsDialog.cmbHandshaking.SelectedItem, Handshake)
-            My.Settings.OpenComPortOnStartup = CType(MyPortSettingsDialog.chkOpenComPortOnStartup.Checked, Boolean)
+            My.Settings.OpenComPortOnStartup = MyPortSettingsDialog.chkOpenComPortOnStartup.Checked
             'chkCmd_Char control parameters
             My.Settings.TxRxMonitor = MyPortSettingsDialog.chkMonitor.Checked
             My.Settings.ErrorRep = MyPortSettingsDialog.chkErrorRep.Checked
@@ -266,7 +266,7 @@ Partial Public Class MainForm
             My.Settings.LogSampleInt = CInt(Val(MyPortSettingsDialog.txtLogSampleInterval.Text))
             My.Settings.RxTimeOut = CInt(Val(MyPortSettingsDialog.txtRxTimeOut.Text))
             My.Settings.PIlogMask = MyPortSettingsDialog.GetPIlogMask
-            My.Settings.PIlogHeader = CBool(MyPortSettingsDialog.CheckBox1.Checked)
+            My.Settings.PIlogHeader = MyPortSettingsDialog.CheckBox1.Checked
 
             '   Save interface type: RS-232 or HART/RS-485
             ' send commands via synchronous unique address (HART) or direct (RS-232)
