@@ -482,16 +482,16 @@ Partial Public Class MainForm
         ' to set checkbox values from saved int masked value indicating
         ' whether particular Process Interface is logged from settings
         Dim i As Byte
-        Dim B, Varies As Integer
+        Dim mask, maskedBit As Integer
         Dim count As Integer
         ' Only bits 0 to 10 map to CheckBox2 through CheckBox12. Bit 11 is handled elsewhere and
         ' bits 12 to 15 are ignored. Boxes are only ever checked here, never cleared, so a zero
         ' bit leaves a box as it was. Mask 5 (binary 101) checks CheckBox2 and CheckBox4.
         For i = 0 To 15 '16 variables (if PV variable masked value is 3, means that LSB & MSB logged
-            B = 1 << i '2 to the power of i will generate successive orders of 2 with i exponent
-            Varies = B And logMask
+            mask = 1 << i '2 to the power of i will generate successive orders of 2 with i exponent
+            maskedBit = mask And logMask
             ' Each bit is tested on its own, so any combination of variables can be logged.
-            If Varies > 0 Then
+            If maskedBit > 0 Then
                 Select Case i
                     Case 0
                         MyPortSettingsDialog.CheckBox2.Checked = True

@@ -179,40 +179,40 @@ Partial Public Class MainForm
 
     ' MAKE DATA TO DISPLAY AND PROCESS ON CONSOLE MONITOR, STRIPPING CARRIAGE RETURNS AND LINE FEEDS
     ' PARAMETERS: Data - Data that needs to be processed before displaying
-    ' BLFlag - Set to true when the last character removed was a carriage return
+    ' blFlagCR - Set to true when the last character removed was a carriage return
     ' strRxTerm - When a Carriage Return is found, clear the string
     Private Sub MakeData(ByVal Data As String)
-        Dim A As Integer
-        Dim B As Integer
-        Dim Char1 As Char
+        Dim charPos As Integer
+        Dim dataLength As Integer
+        Dim currentChar As Char
         Dim ASCIIValue As Integer
-        Dim mychar As String = ">"
+        Dim promptChar As String = ">"
 
         ' Reset on every call so a carriage return from an earlier chunk cannot complete this one.
         blFlagCR = False
         ' The ">" prompt is stripped only in RS-232 mode; on RS-485 it stays in the text.
         If RS232 Then
             Do
-                A = InStr((Data), mychar)   ' Check for prompt characters and remove them.
-                If A > 0 Then
-                    Data = Microsoft.VisualBasic.Left(Data, A - 1) & Microsoft.VisualBasic.Mid(Data, A + 1)
+                charPos = InStr((Data), promptChar)   ' Check for prompt characters and remove them.
+                If charPos > 0 Then
+                    Data = Microsoft.VisualBasic.Left(Data, charPos - 1) & Microsoft.VisualBasic.Mid(Data, charPos + 1)
                 End If
-            Loop Until A = 0    ' Keep looking until no more found.
+            Loop Until charPos = 0    ' Keep looking until no more found.
         End If
 
         Do
-            A = InStr((Data), vbLf)   ' Check for extraneous 0A's and remove them.
-            If A <> 0 Then
-                Data = Microsoft.VisualBasic.Left(Data, A - 1) & Microsoft.VisualBasic.Mid(Data, A + 1)
+            charPos = InStr((Data), vbLf)   ' Check for extraneous 0A's and remove them.
+            If charPos <> 0 Then
+                Data = Microsoft.VisualBasic.Left(Data, charPos - 1) & Microsoft.VisualBasic.Mid(Data, charPos + 1)
             End If
-        Loop Until A = 0    ' Keep looking until no more found.
+        Loop Until charPos = 0    ' Keep looking until no more found.
 
         ' All CRs are dropped, but finding any marks the reply as complete. For example "12.5" &
         ' vbCr & vbLf ends as "12.5" with blFlagCR True.
         Do
-            A = InStr((Data), vbCr)   ' Check for extraneous 0D's and remove them.
-            If A <> 0 Then
-                Data = Microsoft.VisualBasic.Left(Data, A - 1) & Microsoft.VisualBasic.Mid(Data, A + 1)
+            charPos = InStr((Data), vbCr)   ' Check for extraneous 0D's and remove them.
+            If charPos <> 0 Then
+                Data = Microsoft.VisualBasic.Left(Data, charPos - 1) & Microsoft.VisualBasic.Mid(Data, charPos + 1)
                 blFlagCR = True             ' Set flag if carriage return found
                 ' A terminator means the meter answered, so the receive timeout is stopped and the
                 ' error count goes back to zero.
@@ -222,15 +222,15 @@ Partial Public Class MainForm
                 ToolStripStatusLabel5.ForeColor = Color.Black
                 ToolStripStatusLabel5.Text = "EC:" & CommErrorCounter
             End If
-        Loop Until A = 0    ' Keep looking until no more found.
+        Loop Until charPos = 0    ' Keep looking until no more found.
 
-        B = Len(Data)      ' Calculate length of string
-        For A = B To 1 Step -1   ' from the end, so a removal shifts no character still to be read
-            Char1 = Mid(Data, A, 1)
-            ASCIIValue = Asc(Char1)
+        dataLength = Len(Data)      ' Calculate length of string
+        For charPos = dataLength To 1 Step -1   ' from the end, so a removal shifts no character still to be read
+            currentChar = Mid(Data, charPos, 1)
+            ASCIIValue = Asc(currentChar)
 
-            If (ASCIIValue > 126 Or ASCIIValue < 32) And (A <> 0) Then   ' remove all characters that are not Acii Printable
-                Data = Microsoft.VisualBasic.Left(Data, A - 1) & Microsoft.VisualBasic.Mid(Data, A + 1)
+            If (ASCIIValue > 126 Or ASCIIValue < 32) And (charPos <> 0) Then   ' remove all characters that are not Acii Printable
+                Data = Microsoft.VisualBasic.Left(Data, charPos - 1) & Microsoft.VisualBasic.Mid(Data, charPos + 1)
             End If
         Next
 
@@ -443,25 +443,24 @@ Partial Public Class MainForm
         ' A save dialog is used, so OpenFile creates the chosen file or overwrites an existing
         ' one.
         Dim myOpenFile As New SaveFileDialog
-        Dim Slash As String = "/"
 
         If AlarmLogFileOpened = False Then
             myOpenFile.Filter = "Vortex Alarm Log Files (*.VAL)|*.val|All Files (*.*)|*.*"
             myOpenFile.FilterIndex = 1
             myOpenFile.RestoreDirectory = True
 
-            Dim str1 As String
+            Dim timeStamp As String
             ' The leading underscore is added only when a serial number exists, so a name with no
             ' serial does not start with "_". For example serial "A1" gives
             ' "A1_MM-dd-yyyy_HH-mm-ss_AlarmLog".
             If Len(allGiDevices(CurDevInd).SerialNumber) > 0 Then
-                str1 = DateTime.Now.ToString("_MM-dd-yyyy_HH-mm-ss")
+                timeStamp = DateTime.Now.ToString("_MM-dd-yyyy_HH-mm-ss")
             Else
-                str1 = DateTime.Now.ToString("MM-dd-yyyy_HH-mm-ss")
+                timeStamp = DateTime.Now.ToString("MM-dd-yyyy_HH-mm-ss")
             End If
 
             ' CurDevInd must be a valid index into allGiDevices.
-            myOpenFile.FileName = allGiDevices(CurDevInd).SerialNumber & str1 + "_AlarmLog"
+            myOpenFile.FileName = allGiDevices(CurDevInd).SerialNumber & timeStamp + "_AlarmLog"
             If myOpenFile.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 Try
                     AlarmLogStream = myOpenFile.OpenFile()
@@ -501,11 +500,11 @@ Partial Public Class MainForm
     'Setup RS-485 Bus Device Address Selection 
     Friend Sub DisplayDeviceAddresses()
 
-        Dim testName As String
-        testName = "Address >= '0'"
-        Dim testOrder As String
-        testOrder = "Address ASC"
-        Dim myTestArr As DataRow()
+        Dim strFilter As String
+        strFilter = "Address >= '0'"
+        Dim sort As String
+        sort = "Address ASC"
+        Dim arrDevices As DataRow()
 
         Dim i As Integer
 
@@ -513,14 +512,14 @@ Partial Public Class MainForm
 
             ' Only rows with Address >= '0' as text, sorted by ascending address; the combo order and
             ' CurDevInd follow this sorted order, not the table order.
-            myTestArr = RS485BusTable.Select(testName, testOrder)
+            arrDevices = RS485BusTable.Select(strFilter, sort)
 
-            For i = 0 To myTestArr.GetUpperBound(0)
+            For i = 0 To arrDevices.GetUpperBound(0)
                 ' myDeviceAddresses and myDeviceName must already hold at least as many entries as
                 ' selected rows; they are not sized here.
-                myDeviceAddresses(i) = myTestArr(i).Item(1)
-                myDeviceName(i) = myTestArr(i).Item(2)
-                ToolStripComboBox1.Items.Add(CStr(myTestArr(i).Item(1)))
+                myDeviceAddresses(i) = arrDevices(i).Item(1)
+                myDeviceName(i) = arrDevices(i).Item(2)
+                ToolStripComboBox1.Items.Add(CStr(arrDevices(i).Item(1)))
             Next
 
             'Initialize ComboBox

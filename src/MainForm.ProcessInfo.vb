@@ -118,7 +118,7 @@ Partial Public Class MainForm
   Public Function GetPITable() As DataTable
     Dim dt As New DataTable
     Dim LogMaskTemp As Integer
-    Dim ImportMask As Integer
+    Dim mask As Integer
     Dim LogMaskIter As Integer
     Dim row As DataRow = Nothing
     Dim AOchannelStatus(1, 1) As String
@@ -176,8 +176,8 @@ Partial Public Class MainForm
             ' Mask bits 0–10 select the columns in the same bit order that tmrPIRecord_Tick writes
             ' values, which keeps the header aligned with the data rows. Bits 11–15 add no text.
             For LogMaskIter = 0 To 15
-              ImportMask = 1 << LogMaskIter
-              LogMaskTemp = ImportMask And savedPIlogMask
+              mask = 1 << LogMaskIter
+              LogMaskTemp = mask And savedPIlogMask
               If LogMaskTemp > 0 Then
                 Select Case LogMaskIter
                   Case 0
@@ -414,31 +414,31 @@ Partial Public Class MainForm
   End Sub
 
   Private Sub CheckAlarms()
-    Dim tempMask2 As Integer
+    Dim maskedBit As Integer
     Dim MaskIter As Byte
     Dim eventcode As Integer
     Dim evcolumn As Integer
-    Dim ImportMask As Integer
-    Dim maskConvert As Integer
+    Dim mask As Integer
+    Dim flowAlarmColumn As Integer
     Dim MaskCount As Integer
 
     ' These indices must match the column order built in GetPITable. Without T/P the columns are
     ' Vol, Mass, Tot1, Tot2, F Alarm(4), D Events(5); with T/P they are Vol, Mass, Temp, Press,
     ' Density, Tot1, Tot2, F Alarm(7), T Alarm(8), P Alarm(9), D Events(10).
     If allGiDevices(CurDevInd).TPoption = "Y" Then
-      maskConvert = 7
+      flowAlarmColumn = 7
       evcolumn = 10
     Else
-      maskConvert = 4
+      flowAlarmColumn = 4
       evcolumn = 5
     End If
 
     ' An empty reading leaves the column colour as it was on the previous tick.
     If Len(allPiDevices(CurDevInd).FlowAlarmReading) > 0 Then
       If (allPiDevices(CurDevInd).FlowAlarmReading = "L") Or (allPiDevices(CurDevInd).FlowAlarmReading = "H") Then
-        DataGridView1.Columns(maskConvert).DefaultCellStyle.ForeColor = Color.Red
+        DataGridView1.Columns(flowAlarmColumn).DefaultCellStyle.ForeColor = Color.Red
       Else
-        DataGridView1.Columns(maskConvert).DefaultCellStyle.ForeColor = Color.Black
+        DataGridView1.Columns(flowAlarmColumn).DefaultCellStyle.ForeColor = Color.Black
       End If
     End If
 
@@ -474,9 +474,9 @@ Partial Public Class MainForm
           MaskCount = 0
           ' Bits 0 to 15 are tested, so EventCodeDesc needs entries for all 16 indices.
           For MaskIter = 0 To 15
-            ImportMask = 1 << MaskIter
-            tempMask2 = ImportMask And eventcode
-            If tempMask2 > 0 Then
+            mask = 1 << MaskIter
+            maskedBit = mask And eventcode
+            If maskedBit > 0 Then
               Dim tempstr As String = MaskIter.ToString + vbTab + EventCodeDesc(MaskIter) + vbCrLf
               txtEvRegister.AppendText(tempstr)
               txtEvRegister.ScrollToCaret()
@@ -516,24 +516,24 @@ Partial Public Class MainForm
   ''' returned unchanged.
   ''' </summary>
   Public Function GetTotalUnits(ByVal Mode As String) As String
-    Dim vIndex As Integer
-    Dim vStr As String = "/"
+    Dim delimPos As Integer
+    Dim delimiter As String = "/"
     Dim ReturnStr As String
 
     'Option 1 - Volume
     If Mode = "V" Then
-      vIndex = InStr(allGiDevices(CurDevInd).VolFlowUnits, vStr)
-      If vIndex > 0 Then
-        ReturnStr = Strings.Left(allGiDevices(CurDevInd).VolFlowUnits, vIndex - 1)
+      delimPos = InStr(allGiDevices(CurDevInd).VolFlowUnits, delimiter)
+      If delimPos > 0 Then
+        ReturnStr = Strings.Left(allGiDevices(CurDevInd).VolFlowUnits, delimPos - 1)
       Else
         ReturnStr = "%*s"
       End If
 
       'Option 2 - Mass
     Else
-      vIndex = InStr(allGiDevices(CurDevInd).MassFlowUnits, vStr)
-      If vIndex > 0 Then
-        ReturnStr = Strings.Left(allGiDevices(CurDevInd).MassFlowUnits, vIndex - 1)
+      delimPos = InStr(allGiDevices(CurDevInd).MassFlowUnits, delimiter)
+      If delimPos > 0 Then
+        ReturnStr = Strings.Left(allGiDevices(CurDevInd).MassFlowUnits, delimPos - 1)
       Else
         ReturnStr = " "
       End If
@@ -555,8 +555,7 @@ Partial Public Class MainForm
   ''' </summary>
   Private Sub OpenPIdataLofFile()
     Dim SaveFileDialog1 As New SaveFileDialog
-    Dim vStr As String = "/"
-    Dim StrPart2 As String
+    Dim timeStamp As String
 
     If PILogFileOpened = False Then
       SaveFileDialog1.Filter = "Vortex PI Log Files (*.VPI)|*.vpi|All Files (*.*)|*.*"
@@ -567,12 +566,12 @@ Partial Public Class MainForm
       ' The underscore separator is added only when there is a serial number, giving names such as
       ' "12345_<timestamp>_PILog" or "<timestamp>_PILog".
       If Len(allGiDevices(CurDevInd).SerialNumber) > 0 Then
-        StrPart2 = DateTime.Now().ToString("_MM-dd-yyyy_HH-mm-ss")
+        timeStamp = DateTime.Now().ToString("_MM-dd-yyyy_HH-mm-ss")
       Else
-        StrPart2 = DateTime.Now().ToString("MM-dd-yyyy_HH-mm-ss")
+        timeStamp = DateTime.Now().ToString("MM-dd-yyyy_HH-mm-ss")
       End If
 
-      SaveFileDialog1.FileName = allGiDevices(CurDevInd).SerialNumber & StrPart2 & "_PILog"
+      SaveFileDialog1.FileName = allGiDevices(CurDevInd).SerialNumber & timeStamp & "_PILog"
       If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
         Try
           ' SaveFileDialog.OpenFile creates the file and truncates any existing file of that name.
@@ -630,7 +629,7 @@ Partial Public Class MainForm
   ''' </summary>
   Private Sub tmrPIRecord_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrPIRecord.Tick
     Dim LogMaskTemp As Integer
-    Dim ImportMask As Integer
+    Dim mask As Integer
     Dim LogMaskIter As Integer
     Dim LogCount As Integer
 
@@ -641,8 +640,8 @@ Partial Public Class MainForm
           Dim tempString As String = ""
           Dim tempString2 As String = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
           For LogMaskIter = 0 To 15
-            ImportMask = 1 << LogMaskIter
-            LogMaskTemp = ImportMask And savedPIlogMask
+            mask = 1 << LogMaskIter
+            LogMaskTemp = mask And savedPIlogMask
             If LogMaskTemp > 0 Then
               Select Case LogMaskIter
                 Case 0
