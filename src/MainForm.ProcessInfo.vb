@@ -291,12 +291,7 @@ Partial Public Class MainForm
       ' The flow alarm is logged on any change of its text, including a change to or from an empty
       ' reading.
       If FAlarmStatusHold <> allPiDevices(CurDevInd).FlowAlarmReading Then
-        Dim tempstr2 As String
-        Dim tempstr As String
-        tempstr = ""
-        tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-        tempstr2 = tempstr & " Flow Alarm: " & vbTab & allPiDevices(CurDevInd).FlowAlarmReading
-        ALsw.WriteLine(tempstr2)
+        ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Flow Alarm: " & vbTab & allPiDevices(CurDevInd).FlowAlarmReading)
         FAlarmStatusHold = allPiDevices(CurDevInd).FlowAlarmReading
       End If
       If allGiDevices(CurDevInd).TPoption = "Y" Then
@@ -305,23 +300,13 @@ Partial Public Class MainForm
           ' leaves the hold unchanged, so the next valid reading is still compared against the
           ' last logged one.
           If (allPiDevices(CurDevInd).TempAlarmReading = "N") Or (allPiDevices(CurDevInd).TempAlarmReading = "L") Or (allPiDevices(CurDevInd).TempAlarmReading = "H") Then
-            Dim tempstr2 As String
-            Dim tempstr As String
-            tempstr = ""
-            tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-            tempstr2 = tempstr & " Temp. Alarm: " & vbTab & allPiDevices(CurDevInd).TempAlarmReading
-            ALsw.WriteLine(tempstr2)
+            ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Temp. Alarm: " & vbTab & allPiDevices(CurDevInd).TempAlarmReading)
             TAlarmStatusHold = allPiDevices(CurDevInd).TempAlarmReading
           End If
         End If
         If PAlarmStatusHold <> allPiDevices(CurDevInd).PresAlarmReading Then
           If (allPiDevices(CurDevInd).PresAlarmReading = "N") Or (allPiDevices(CurDevInd).PresAlarmReading = "L") Or (allPiDevices(CurDevInd).PresAlarmReading = "H") Then
-            Dim tempstr2 As String
-            Dim tempstr As String
-            tempstr = ""
-            tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-            tempstr2 = tempstr & " Pres. Alarm: " & vbTab & allPiDevices(CurDevInd).PresAlarmReading
-            ALsw.WriteLine(tempstr2)
+            ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Pres. Alarm: " & vbTab & allPiDevices(CurDevInd).PresAlarmReading)
             PAlarmStatusHold = allPiDevices(CurDevInd).PresAlarmReading
           End If
         End If
@@ -333,12 +318,7 @@ Partial Public Class MainForm
       If allGiDevices(CurDevInd).Total1Mode = "E" Then
         If allGiDevices(CurDevInd).Total1VolLimit > 0 Then
           If Val(allPiDevices(CurDevInd).Total1Reading) >= allGiDevices(CurDevInd).Total1VolLimit And Total1HitLimit = False Then
-            Dim tempstr2 As String
-            Dim tempstr As String
-            tempstr = ""
-            tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-            tempstr2 = tempstr & " Total#1: " & vbTab & allPiDevices(CurDevInd).Total1Reading
-            ALsw.WriteLine(tempstr2)
+            ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Total#1: " & vbTab & allPiDevices(CurDevInd).Total1Reading)
             Total1HitLimit = True
           End If
           If Total1HitLimit = True Then
@@ -351,12 +331,7 @@ Partial Public Class MainForm
       If allGiDevices(CurDevInd).Total2Mode = "E" Then
         If allGiDevices(CurDevInd).Total2VolLimit > 0 Then
           If Val(allPiDevices(CurDevInd).Total2Reading) >= allGiDevices(CurDevInd).Total2VolLimit And Total2HitLimit = False Then
-            Dim tempstr2 As String
-            Dim tempstr As String
-            tempstr = ""
-            tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-            tempstr2 = tempstr & " Total#2: " & vbTab & allPiDevices(CurDevInd).Total2Reading
-            ALsw.WriteLine(tempstr2)
+            ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Total#2: " & vbTab & allPiDevices(CurDevInd).Total2Reading)
             Total2HitLimit = True
           End If
           If Total2HitLimit = True Then
@@ -477,8 +452,7 @@ Partial Public Class MainForm
             mask = 1 << MaskIter
             maskedBit = mask And eventcode
             If maskedBit > 0 Then
-              Dim tempstr As String = MaskIter.ToString + vbTab + EventCodeDesc(MaskIter) + vbCrLf
-              txtEvRegister.AppendText(tempstr)
+              txtEvRegister.AppendText(MaskIter.ToString + vbTab + EventCodeDesc(MaskIter) + vbCrLf)
               txtEvRegister.ScrollToCaret()
               MaskCount = MaskCount + 1
             End If
