@@ -88,8 +88,8 @@ Partial Public Class MainForm
       ToolStripButton8.Enabled = True
       ToolStripButton9.Enabled = True
       ToolStripButton10.Enabled = True
-      ' The start branch disabled this item unconditionally; it comes back in HART/RS-485 mode,
-      ' the mode in use now (RS232), as SetPortParameters sets it.
+      ' The start branch disabled this item unconditionally; it comes back only in HART/RS-485
+      ' mode (RS232 False), as SetPortParameters sets it.
       If Not RS232 Then
         SynchroniseAllToolStripMenuItem.Enabled = True
       End If
