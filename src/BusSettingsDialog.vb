@@ -29,7 +29,7 @@ Public Class BusSettingsDialog
 
         DataGridView1.Columns.Remove("Active") ' excludes the Active column from being displayed on the form 
         Dim DGVRow As DataGridViewRow 'declare a variable Data Grid view row 
-        Dim ColumnNumber As Integer ' declare a variable column number as an integer 
+        Dim rowIndex As Integer ' declare a variable row index as an integer 
 
         Dim DGVCheckBx As DataGridViewCheckBoxColumn = New DataGridViewCheckBoxColumn() ' This code will create a checkbox column
 
@@ -42,8 +42,8 @@ Public Class BusSettingsDialog
         DataGridView1.Columns.Add(DGVCheckBx)
 
         ActiveDeviceNumber = 0
-        ColumnNumber = 0 'Start at the first row 
-        DGVRow = DataGridView1.Rows(ColumnNumber) 'Select specified row 
+        rowIndex = 0 'Start at the first row 
+        DGVRow = DataGridView1.Rows(rowIndex) 'Select specified row 
 
         For Each dRow In MainForm.RS485BusTable.Rows 'loop for every row in the bus table 
 
@@ -57,10 +57,10 @@ Public Class BusSettingsDialog
                 ActiveDeviceNumber += 1
             End If
 
-            ColumnNumber += 1 'move to the next row 
+            rowIndex += 1 'move to the next row 
             ' The grid keeps a blank new-entry row after the bound rows, so this index still
             ' exists after the last table row.
-            DGVRow = DataGridView1.Rows(ColumnNumber)
+            DGVRow = DataGridView1.Rows(rowIndex)
 
         Next
 
@@ -486,7 +486,7 @@ Public Class BusSettingsDialog
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         Dim currentGridRow As DataGridViewRow
-        Dim currentGRID As Integer = 0
+        Dim rowIndex As Integer = 0
 
         ' Stopped first so the checkbox states are written once per Start, one second after
         ' loading.
@@ -494,7 +494,7 @@ Public Class BusSettingsDialog
 
         Try
 
-            currentGridRow = DataGridView1.Rows(currentGRID)
+            currentGridRow = DataGridView1.Rows(rowIndex)
 
             For Each dRow In MainForm.RS485BusTable.Rows 'Fore every row of data
 
@@ -510,8 +510,8 @@ Public Class BusSettingsDialog
 
                 End If
 
-                currentGRID += 1 'check next row
-                currentGridRow = DataGridView1.Rows(currentGRID) ' grab next row 
+                rowIndex += 1 'check next row
+                currentGridRow = DataGridView1.Rows(rowIndex) ' grab next row 
 
             Next
 
