@@ -116,7 +116,7 @@ Public Class BusSettingsDialog
 
         ' Address alone becomes the primary key, so two rows with the same address are rejected
         ' and reach the DataError handler.
-        Columns(0) = BusTable.Columns(1)
+        Columns(0) = BusTable.Columns(ColumnName.Address)
 
         'Add Description Column
 
@@ -443,7 +443,7 @@ Public Class BusSettingsDialog
 
 
             ' address column 
-            If CellX = 1 Then
+            If CellX = ColumnName.Address Then
 
 
                 ' The grid reuses one editing TextBox for its text columns, so the hex filter must
