@@ -1,11 +1,3 @@
-Imports VortexCommunicationUtility.ComPorts
-Imports VortexCommunicationUtility.ComPortSettingsDialog
-Imports VortexCommunicationUtility.BusScan
-Imports VortexCommunicationUtility.ComTerminalWindow
-Imports System
-Imports System.Drawing
-Imports System.Data
-Imports System.Windows.Forms
 Imports System.IO
 Imports System.Drawing.Printing
 Imports System.Runtime.InteropServices
@@ -96,8 +88,8 @@ Partial Public Class MainForm
       ToolStripButton8.Enabled = True
       ToolStripButton9.Enabled = True
       ToolStripButton10.Enabled = True
-      ' The start branch disabled this item unconditionally; it comes back in HART/RS-485 mode,
-      ' the mode in use now (RS232), as SetPortParameters sets it.
+      ' The start branch disabled this item unconditionally; it comes back only in HART/RS-485
+      ' mode (RS232 False), as SetPortParameters sets it.
       If Not RS232 Then
         SynchroniseAllToolStripMenuItem.Enabled = True
       End If
@@ -126,7 +118,7 @@ Partial Public Class MainForm
   Public Function GetPITable() As DataTable
     Dim dt As New DataTable
     Dim LogMaskTemp As Integer
-    Dim ImportMask As Integer
+    Dim mask As Integer
     Dim LogMaskIter As Integer
     Dim row As DataRow = Nothing
     Dim AOchannelStatus(1, 1) As String
@@ -184,8 +176,8 @@ Partial Public Class MainForm
             ' Mask bits 0–10 select the columns in the same bit order that tmrPIRecord_Tick writes
             ' values, which keeps the header aligned with the data rows. Bits 11–15 add no text.
             For LogMaskIter = 0 To 15
-              ImportMask = 1 << LogMaskIter
-              LogMaskTemp = ImportMask And savedPIlogMask
+              mask = 1 << LogMaskIter
+              LogMaskTemp = mask And savedPIlogMask
               If LogMaskTemp > 0 Then
                 Select Case LogMaskIter
                   Case 0
@@ -299,12 +291,7 @@ Partial Public Class MainForm
       ' The flow alarm is logged on any change of its text, including a change to or from an empty
       ' reading.
       If FAlarmStatusHold <> allPiDevices(CurDevInd).FlowAlarmReading Then
-        Dim tempstr2 As String
-        Dim tempstr As String
-        tempstr = ""
-        tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-        tempstr2 = tempstr & " Flow Alarm: " & vbTab & allPiDevices(CurDevInd).FlowAlarmReading
-        ALsw.WriteLine(tempstr2)
+        ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Flow Alarm: " & vbTab & allPiDevices(CurDevInd).FlowAlarmReading)
         FAlarmStatusHold = allPiDevices(CurDevInd).FlowAlarmReading
       End If
       If allGiDevices(CurDevInd).TPoption = "Y" Then
@@ -313,23 +300,13 @@ Partial Public Class MainForm
           ' leaves the hold unchanged, so the next valid reading is still compared against the
           ' last logged one.
           If (allPiDevices(CurDevInd).TempAlarmReading = "N") Or (allPiDevices(CurDevInd).TempAlarmReading = "L") Or (allPiDevices(CurDevInd).TempAlarmReading = "H") Then
-            Dim tempstr2 As String
-            Dim tempstr As String
-            tempstr = ""
-            tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-            tempstr2 = tempstr & " Temp. Alarm: " & vbTab & allPiDevices(CurDevInd).TempAlarmReading
-            ALsw.WriteLine(tempstr2)
+            ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Temp. Alarm: " & vbTab & allPiDevices(CurDevInd).TempAlarmReading)
             TAlarmStatusHold = allPiDevices(CurDevInd).TempAlarmReading
           End If
         End If
         If PAlarmStatusHold <> allPiDevices(CurDevInd).PresAlarmReading Then
           If (allPiDevices(CurDevInd).PresAlarmReading = "N") Or (allPiDevices(CurDevInd).PresAlarmReading = "L") Or (allPiDevices(CurDevInd).PresAlarmReading = "H") Then
-            Dim tempstr2 As String
-            Dim tempstr As String
-            tempstr = ""
-            tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-            tempstr2 = tempstr & " Pres. Alarm: " & vbTab & allPiDevices(CurDevInd).PresAlarmReading
-            ALsw.WriteLine(tempstr2)
+            ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Pres. Alarm: " & vbTab & allPiDevices(CurDevInd).PresAlarmReading)
             PAlarmStatusHold = allPiDevices(CurDevInd).PresAlarmReading
           End If
         End If
@@ -341,12 +318,7 @@ Partial Public Class MainForm
       If allGiDevices(CurDevInd).Total1Mode = "E" Then
         If allGiDevices(CurDevInd).Total1VolLimit > 0 Then
           If Val(allPiDevices(CurDevInd).Total1Reading) >= allGiDevices(CurDevInd).Total1VolLimit And Total1HitLimit = False Then
-            Dim tempstr2 As String
-            Dim tempstr As String
-            tempstr = ""
-            tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-            tempstr2 = tempstr & " Total#1: " & vbTab & allPiDevices(CurDevInd).Total1Reading
-            ALsw.WriteLine(tempstr2)
+            ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Total#1: " & vbTab & allPiDevices(CurDevInd).Total1Reading)
             Total1HitLimit = True
           End If
           If Total1HitLimit = True Then
@@ -359,12 +331,7 @@ Partial Public Class MainForm
       If allGiDevices(CurDevInd).Total2Mode = "E" Then
         If allGiDevices(CurDevInd).Total2VolLimit > 0 Then
           If Val(allPiDevices(CurDevInd).Total2Reading) >= allGiDevices(CurDevInd).Total2VolLimit And Total2HitLimit = False Then
-            Dim tempstr2 As String
-            Dim tempstr As String
-            tempstr = ""
-            tempstr = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
-            tempstr2 = tempstr & " Total#2: " & vbTab & allPiDevices(CurDevInd).Total2Reading
-            ALsw.WriteLine(tempstr2)
+            ALsw.WriteLine(DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab & " Total#2: " & vbTab & allPiDevices(CurDevInd).Total2Reading)
             Total2HitLimit = True
           End If
           If Total2HitLimit = True Then
@@ -422,31 +389,31 @@ Partial Public Class MainForm
   End Sub
 
   Private Sub CheckAlarms()
-    Dim tempMask2 As Integer
+    Dim maskedBit As Integer
     Dim MaskIter As Byte
     Dim eventcode As Integer
     Dim evcolumn As Integer
-    Dim ImportMask As Integer
-    Dim maskConvert As Integer
+    Dim mask As Integer
+    Dim flowAlarmColumn As Integer
     Dim MaskCount As Integer
 
     ' These indices must match the column order built in GetPITable. Without T/P the columns are
     ' Vol, Mass, Tot1, Tot2, F Alarm(4), D Events(5); with T/P they are Vol, Mass, Temp, Press,
     ' Density, Tot1, Tot2, F Alarm(7), T Alarm(8), P Alarm(9), D Events(10).
     If allGiDevices(CurDevInd).TPoption = "Y" Then
-      maskConvert = 7
+      flowAlarmColumn = 7
       evcolumn = 10
     Else
-      maskConvert = 4
+      flowAlarmColumn = 4
       evcolumn = 5
     End If
 
     ' An empty reading leaves the column colour as it was on the previous tick.
     If Len(allPiDevices(CurDevInd).FlowAlarmReading) > 0 Then
       If (allPiDevices(CurDevInd).FlowAlarmReading = "L") Or (allPiDevices(CurDevInd).FlowAlarmReading = "H") Then
-        DataGridView1.Columns(maskConvert).DefaultCellStyle.ForeColor = Color.Red
+        DataGridView1.Columns(flowAlarmColumn).DefaultCellStyle.ForeColor = Color.Red
       Else
-        DataGridView1.Columns(maskConvert).DefaultCellStyle.ForeColor = Color.Black
+        DataGridView1.Columns(flowAlarmColumn).DefaultCellStyle.ForeColor = Color.Black
       End If
     End If
 
@@ -482,11 +449,10 @@ Partial Public Class MainForm
           MaskCount = 0
           ' Bits 0 to 15 are tested, so EventCodeDesc needs entries for all 16 indices.
           For MaskIter = 0 To 15
-            ImportMask = 1 << MaskIter
-            tempMask2 = ImportMask And eventcode
-            If tempMask2 > 0 Then
-              Dim tempstr As String = MaskIter.ToString + vbTab + EventCodeDesc(MaskIter) + vbCrLf
-              txtEvRegister.AppendText(tempstr)
+            mask = 1 << MaskIter
+            maskedBit = mask And eventcode
+            If maskedBit > 0 Then
+              txtEvRegister.AppendText(MaskIter.ToString + vbTab + EventCodeDesc(MaskIter) + vbCrLf)
               txtEvRegister.ScrollToCaret()
               MaskCount = MaskCount + 1
             End If
@@ -524,24 +490,24 @@ Partial Public Class MainForm
   ''' returned unchanged.
   ''' </summary>
   Public Function GetTotalUnits(ByVal Mode As String) As String
-    Dim vIndex As Integer
-    Dim vStr As String = "/"
+    Dim delimPos As Integer
+    Dim delimiter As String = "/"
     Dim ReturnStr As String
 
     'Option 1 - Volume
     If Mode = "V" Then
-      vIndex = InStr(allGiDevices(CurDevInd).VolFlowUnits, vStr)
-      If vIndex > 0 Then
-        ReturnStr = Strings.Left(allGiDevices(CurDevInd).VolFlowUnits, vIndex - 1)
+      delimPos = InStr(allGiDevices(CurDevInd).VolFlowUnits, delimiter)
+      If delimPos > 0 Then
+        ReturnStr = Strings.Left(allGiDevices(CurDevInd).VolFlowUnits, delimPos - 1)
       Else
         ReturnStr = "%*s"
       End If
 
       'Option 2 - Mass
     Else
-      vIndex = InStr(allGiDevices(CurDevInd).MassFlowUnits, vStr)
-      If vIndex > 0 Then
-        ReturnStr = Strings.Left(allGiDevices(CurDevInd).MassFlowUnits, vIndex - 1)
+      delimPos = InStr(allGiDevices(CurDevInd).MassFlowUnits, delimiter)
+      If delimPos > 0 Then
+        ReturnStr = Strings.Left(allGiDevices(CurDevInd).MassFlowUnits, delimPos - 1)
       Else
         ReturnStr = " "
       End If
@@ -563,8 +529,7 @@ Partial Public Class MainForm
   ''' </summary>
   Private Sub OpenPIdataLofFile()
     Dim SaveFileDialog1 As New SaveFileDialog
-    Dim vStr As String = "/"
-    Dim StrPart2 As String
+    Dim timeStamp As String
 
     If PILogFileOpened = False Then
       SaveFileDialog1.Filter = "Vortex PI Log Files (*.VPI)|*.vpi|All Files (*.*)|*.*"
@@ -575,12 +540,12 @@ Partial Public Class MainForm
       ' The underscore separator is added only when there is a serial number, giving names such as
       ' "12345_<timestamp>_PILog" or "<timestamp>_PILog".
       If Len(allGiDevices(CurDevInd).SerialNumber) > 0 Then
-        StrPart2 = DateTime.Now().ToString("_MM-dd-yyyy_HH-mm-ss")
+        timeStamp = DateTime.Now().ToString("_MM-dd-yyyy_HH-mm-ss")
       Else
-        StrPart2 = DateTime.Now().ToString("MM-dd-yyyy_HH-mm-ss")
+        timeStamp = DateTime.Now().ToString("MM-dd-yyyy_HH-mm-ss")
       End If
 
-      SaveFileDialog1.FileName = allGiDevices(CurDevInd).SerialNumber & StrPart2 & "_PILog"
+      SaveFileDialog1.FileName = allGiDevices(CurDevInd).SerialNumber & timeStamp & "_PILog"
       If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
         Try
           ' SaveFileDialog.OpenFile creates the file and truncates any existing file of that name.
@@ -638,7 +603,7 @@ Partial Public Class MainForm
   ''' </summary>
   Private Sub tmrPIRecord_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrPIRecord.Tick
     Dim LogMaskTemp As Integer
-    Dim ImportMask As Integer
+    Dim mask As Integer
     Dim LogMaskIter As Integer
     Dim LogCount As Integer
 
@@ -649,8 +614,8 @@ Partial Public Class MainForm
           Dim tempString As String = ""
           Dim tempString2 As String = DateTime.Now().ToString("MM/dd/yyyy HH:mm:ss") & vbTab
           For LogMaskIter = 0 To 15
-            ImportMask = 1 << LogMaskIter
-            LogMaskTemp = ImportMask And savedPIlogMask
+            mask = 1 << LogMaskIter
+            LogMaskTemp = mask And savedPIlogMask
             If LogMaskTemp > 0 Then
               Select Case LogMaskIter
                 Case 0
