@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Public Class AOut2Panel
     Inherits TaskPanelBase
     Public Shared panelInstance As AOut2Panel
