@@ -83,7 +83,6 @@ Public Class AOut1Panel
     End Sub
 
     Private Sub ExececuteMethodButton_Click(sender As System.Object, e As System.EventArgs) Handles ExececuteMethodButton.Click
-        Dim strVolumetricAlarm As String
         Dim s4mA As String
         Dim s20mA As String
 
@@ -102,11 +101,9 @@ Public Class AOut1Panel
                     s20mA = Format(ENGtoPFS(txtAlarmHFL.Text), "#0.0###")
                     s4mA = Format(ENGtoPFS(txtAlarmLFL.Text), "#0.0###")
 
-                    strVolumetricAlarm = "ao,1," & alarmVar & "," & s20mA & "," & s4mA
-                    SendComandToTxQueue(strVolumetricAlarm)
+                    SendComandToTxQueue("ao,1," & alarmVar & "," & s20mA & "," & s4mA)
                 Else
-                    strVolumetricAlarm = "ao,1," & alarmVar & "," & txtAlarmHFL.Text & "," & txtAlarmLFL.Text
-                    SendComandToTxQueue(strVolumetricAlarm)
+                    SendComandToTxQueue("ao,1," & alarmVar & "," & txtAlarmHFL.Text & "," & txtAlarmLFL.Text)
                 End If
 
             End If
@@ -153,7 +150,6 @@ Public Class AOut1Panel
         ' Convert Engineering Units to Percent of Full Scale Units
         ' ------------------------------------------------------------------------
         Dim Volumetric_FullScale As Double
-        Dim enteredValue As Double
         Dim EngToPFC_return As Double
 
         ' An index of 0 means the entry is already in %FS: "50" gives 0.5.
@@ -168,8 +164,7 @@ Public Class AOut1Panel
         If Volumetric_FullScale = 0 Then
             EngToPFC_return = 0
         Else
-            enteredValue = Val(Eng_Value)
-            EngToPFC_return = enteredValue / Volumetric_FullScale
+            EngToPFC_return = Val(Eng_Value) / Volumetric_FullScale
         End If
 
         Return EngToPFC_return

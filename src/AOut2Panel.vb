@@ -108,7 +108,6 @@ Public Class AOut2Panel
         If Val(txtAlarmLFL.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).AO2Value20mA) Then LimitsChanged = True
     End Function
     Private Function ENGtoPFS(ByVal Eng_Value As String) As Double
-        Dim TempVal As Double
         ' Index 0 means the entry is already in percent, so 50 becomes 0.5.
         If Val(ComPorts.allGiDevices(MainForm.CurDevInd).VolFlowEUindex) = 0 Then
             Return (Val(Eng_Value) / 100)
@@ -120,8 +119,7 @@ Public Class AOut2Panel
             If ConvForFS = 0 Then
                 ENGtoPFS = 0
             Else
-                TempVal = Val(Eng_Value)
-                ENGtoPFS = TempVal / ConvForFS
+                ENGtoPFS = Val(Eng_Value) / ConvForFS
             End If
         End If
     End Function

@@ -53,35 +53,28 @@ Public Class CalibrationPanel
         ' Counts the commands queued so the progress bar can be sized after all the checks. It
         ' stays 0 when nothing differs from the device.
         Dim ParamCount As Integer = 0
-        Dim sToTx As String
         'Check if Low and High  Cut offs have changed 
         If (FreqCutOff_Values_Changed(Val(txtLFcutOff.Text), Val(txtHFcutOff.Text)) AndAlso CheckLimits(Val(txtLFcutOff.Text), Val(txtHFcutOff.Text))) Then
             ' Both cut-offs go out in one command even when only one changed. If CheckLimits
             ' fails, this pair is skipped, but the other changed values below are still sent.
-            sToTx = txtLFcutOff.Text
-            Dim sToTx1 As String = txtHFcutOff.Text
             ParamCount += 1
-            SendComandToTxQueue("cs,o," + sToTx + "," + sToTx1)
+            SendComandToTxQueue("cs,o," + txtLFcutOff.Text + "," + txtHFcutOff.Text)
         End If
         'Check if values have changed 
         If Val(txtMSpID.Text) <> Val(allGiDevices(MainForm.CurDevInd).MeterSize) Then
-            Dim sToTx1 As String = txtMSpID.Text
-            SendComandToTxQueue("cs,s," + sToTx1)
+            SendComandToTxQueue("cs,s," + txtMSpID.Text)
             ParamCount += 1
         End If
         If Val(txtFSrange.Text) <> Val(allGiDevices(MainForm.CurDevInd).FullScaleFlow) Then
-            sToTx = txtFSrange.Text
-            SendComandToTxQueue("cs,f," + sToTx)
+            SendComandToTxQueue("cs,f," + txtFSrange.Text)
             ParamCount += 1
         End If
         If Val(txtCalFactor.Text) <> Val(allGiDevices(MainForm.CurDevInd).CalibrationFactor) Then
-            sToTx = txtCalFactor.Text
-            SendComandToTxQueue("cs,c," + sToTx)
+            SendComandToTxQueue("cs,c," + txtCalFactor.Text)
             ParamCount += 1
         End If
         If Val(txtLowFlowCO.Text) <> Val(allGiDevices(MainForm.CurDevInd).LowFlowCutOff) Then
-            sToTx = txtLowFlowCO.Text
-            SendComandToTxQueue("cs,l," + sToTx)
+            SendComandToTxQueue("cs,l," + txtLowFlowCO.Text)
             ParamCount += 1
         End If
         If ParamCount > 0 Then
@@ -234,10 +227,8 @@ Public Class CalibrationPanel
     End Sub
 
     Private Sub cmdCTreset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCTreset.Click
-        Dim sToTx As String
-        sToTx = "cs,t,z"
         'send z value for reset 
-        SendComandToTxQueue(sToTx)
+        SendComandToTxQueue("cs,t,z")
 
     End Sub
 End Class

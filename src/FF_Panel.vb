@@ -55,12 +55,9 @@ Public Class FF_Panel
         MainForm.ProgressBar1.Value = 1
         MainForm.ProgressBar1.Step = 1
 
-        Dim ComandString As String
         ' Requests the flowing fluid and then the density, queued in that order.
-        ComandString = "ff"
-        ComPorts.SendComandToTxQueue(ComandString)
-        ComandString = "fd"
-        ComPorts.SendComandToTxQueue(ComandString)
+        ComPorts.SendComandToTxQueue("ff")
+        ComPorts.SendComandToTxQueue("fd")
     End Sub
 
     Private Sub ExececuteMethodButton_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExececuteMethodButton.Leave

@@ -260,10 +260,7 @@ Public Class FindDirectoriesPanel
         ' and Left(…, 7) gives "litr/hr", which is sent as "u,v,litr/hr".
         QuantityPosition = InStr(cmbVolUnits.SelectedItem.ToString, Qty)
         If QuantityPosition > 0 Then
-            Dim TailStr As String
-
-            TailStr = Strings.Left(cmbVolUnits.SelectedItem.ToString, QuantityPosition - 1)
-            ComPorts.SendComandToTxQueue("u,v," + TailStr)
+            ComPorts.SendComandToTxQueue("u,v," + Strings.Left(cmbVolUnits.SelectedItem.ToString, QuantityPosition - 1))
         Else
             ' Items with no space, such as "MilL/sec", fill all eight characters and are sent
             ' whole.
@@ -281,10 +278,7 @@ Public Class FindDirectoriesPanel
 
         QuantityPosition = InStr(cmbMassUnits.SelectedItem.ToString, Qty)
         If QuantityPosition > 0 Then
-            Dim TailStr As String
-
-            TailStr = Strings.Left(cmbMassUnits.SelectedItem.ToString, QuantityPosition - 1)
-            ComPorts.SendComandToTxQueue("u,m," + TailStr)
+            ComPorts.SendComandToTxQueue("u,m," + Strings.Left(cmbMassUnits.SelectedItem.ToString, QuantityPosition - 1))
         Else
             ComPorts.SendComandToTxQueue("u,m," + cmbMassUnits.SelectedItem.ToString)
         End If
@@ -322,10 +316,7 @@ Public Class FindDirectoriesPanel
         OrElse cmbPresUnits.SelectedItem.ToString = ComPorts.allGiDevices(MainForm.CurDevInd).PressUnits Then Exit Sub
         QuantityPosition = InStr(cmbPresUnits.SelectedItem.ToString, Qty)
         If QuantityPosition > 0 Then
-            Dim TailStr As String
-
-            TailStr = Strings.Left(cmbPresUnits.SelectedItem.ToString, QuantityPosition - 1)
-            ComPorts.SendComandToTxQueue("u,p," + TailStr)
+            ComPorts.SendComandToTxQueue("u,p," + Strings.Left(cmbPresUnits.SelectedItem.ToString, QuantityPosition - 1))
         Else
             ComPorts.SendComandToTxQueue("u,p," + cmbPresUnits.SelectedItem.ToString)
         End If
@@ -341,10 +332,7 @@ Public Class FindDirectoriesPanel
         OrElse cmbDensUnits.SelectedItem.ToString = ComPorts.allGiDevices(MainForm.CurDevInd).DensityUnits Then Exit Sub
         QuantityPosition = InStr(cmbDensUnits.SelectedItem.ToString, Qty)
         If QuantityPosition > 0 Then
-            Dim TailStr As String
-
-            TailStr = Strings.Left(cmbDensUnits.SelectedItem.ToString, QuantityPosition - 1)
-            ComPorts.SendComandToTxQueue("u,d," + TailStr)
+            ComPorts.SendComandToTxQueue("u,d," + Strings.Left(cmbDensUnits.SelectedItem.ToString, QuantityPosition - 1))
         Else
             ComPorts.SendComandToTxQueue("u,d," + cmbDensUnits.SelectedItem.ToString)
         End If

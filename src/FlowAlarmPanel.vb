@@ -100,7 +100,6 @@ Public Class FlowAlarmPanel
     Private Sub ExececuteMethodButton_Click(sender As Object, e As System.EventArgs) Handles ExececuteMethodButton.Click
         Dim strMod As String
         Dim strDispValue As String
-        Dim stringToSend As String
 
         ' When the limits match the device they are neither validated nor resent. Mode, delay and
         ' latch are still checked below.
@@ -121,11 +120,9 @@ Public Class FlowAlarmPanel
                 ' way, so both places must change together.
                 If (strMod = "V") Then
                     'for some reason vortex assumes that it comes in public SI units.........
-                    stringToSend = "fa,c," + strMod + "," + (Val(strSetHI) / 100).ToString(Globalization.CultureInfo.InvariantCulture) + "," + (Val(strSetLO) / 100).ToString(Globalization.CultureInfo.InvariantCulture)
-                    Call ComPorts.SendComandToTxQueue(stringToSend)
+                    Call ComPorts.SendComandToTxQueue("fa,c," + strMod + "," + (Val(strSetHI) / 100).ToString(Globalization.CultureInfo.InvariantCulture) + "," + (Val(strSetLO) / 100).ToString(Globalization.CultureInfo.InvariantCulture))
                 Else
-                    stringToSend = "fa,c," + strMod + "," + Val(strSetHI).ToString(Globalization.CultureInfo.InvariantCulture) + "," + Val(strSetLO).ToString(Globalization.CultureInfo.InvariantCulture)
-                    Call ComPorts.SendComandToTxQueue(stringToSend)
+                    Call ComPorts.SendComandToTxQueue("fa,c," + strMod + "," + Val(strSetHI).ToString(Globalization.CultureInfo.InvariantCulture) + "," + Val(strSetLO).ToString(Globalization.CultureInfo.InvariantCulture))
                 End If
             Else
                 ' Invalid limits abort the whole click, so mode, delay and latch changes are not
@@ -142,16 +139,14 @@ Public Class FlowAlarmPanel
         ' A command is queued only when the value differs from the device's stored value. Delay
         ' and latch below follow the same rule.
         If ComPorts.allGiDevices(MainForm.CurDevInd).FlowAlarmMode <> strDispValue Then
-            stringToSend = "fa," + strDispValue
-            Call ComPorts.SendComandToTxQueue(stringToSend)
+            Call ComPorts.SendComandToTxQueue("fa," + strDispValue)
 
         End If
 
         ' The control holds whole seconds from 0 to 3600.
         If CDbl(Me.NumericUpDown1.Value) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).FlowAlarmDelay) Then
 
-            stringToSend = "fa,a," + CStr(Me.NumericUpDown1.Value)
-            Call ComPorts.SendComandToTxQueue(stringToSend)
+            Call ComPorts.SendComandToTxQueue("fa,a," + CStr(Me.NumericUpDown1.Value))
 
         End If
 
@@ -164,8 +159,7 @@ Public Class FlowAlarmPanel
             Else
                 strDispValue = "0"
             End If
-            stringToSend = "fa,l," + strDispValue
-            Call ComPorts.SendComandToTxQueue(stringToSend)
+            Call ComPorts.SendComandToTxQueue("fa,l," + strDispValue)
 
         End If
 

@@ -45,12 +45,8 @@ Public Class GD_Panel
             If Not {TextBox1, TextBox2, TextBox3, TextBox4}.All(Function(t) ComPorts.IsPlainNumber(t.Text)) Then
                 MessageBox.Show("Values have to be numbers: " & TextBox1.Text & "   " & TextBox2.Text & "   " & TextBox3.Text & "   " & TextBox4.Text & vbNewLine & "Please correct settings and try again!")
             ElseIf CheckLimits(Val(TextBox1.Text), Val(TextBox2.Text), Val(TextBox3.Text), Val(TextBox4.Text)) Then
-                Dim Step1Str As String = TextBox1.Text
-                Dim Step2Str As String = TextBox2.Text
-                Dim Step3Str As String = TextBox3.Text
-                Dim Step4Str As String = TextBox4.Text
                 RS232LineNum += 1
-                ComPorts.SendComandToTxQueue("gd," & Step1Str & "," & Step2Str & "," & Step3Str & "," & Step4Str)
+                ComPorts.SendComandToTxQueue("gd," & TextBox1.Text & "," & TextBox2.Text & "," & TextBox3.Text & "," & TextBox4.Text)
             End If
         End If
         ' The name is checked and sent on its own, whether or not the four numbers changed or
@@ -58,16 +54,14 @@ Public Class GD_Panel
         If TextBox5.Text <> ComPorts.allGiDevices(MainForm.CurDevInd).Other_Fluid_Name Then
             If Val(ComPorts.allGiDevices(MainForm.CurDevInd).FF_Type) = 0 Then
                 If Val(ComPorts.allGiDevices(MainForm.CurDevInd).FF_Index) = 4 Then
-                    Dim Step16Str As String = TextBox5.Text
-                    ComPorts.SendComandToTxQueue("mw,141," & Step16Str)
+                    ComPorts.SendComandToTxQueue("mw,141," & TextBox5.Text)
                     ' The cached name is updated as soon as the command is queued, so clicking
                     ' again with the same name sends nothing.
-                    ComPorts.allGiDevices(MainForm.CurDevInd).Other_Fluid_Name = Step16Str
+                    ComPorts.allGiDevices(MainForm.CurDevInd).Other_Fluid_Name = TextBox5.Text
                 End If
             ElseIf Val(ComPorts.allGiDevices(MainForm.CurDevInd).FF_Index) = 12 Then
-                Dim Step16Str As String = TextBox5.Text
-                ComPorts.SendComandToTxQueue("mw,141," & Step16Str)
-                ComPorts.allGiDevices(MainForm.CurDevInd).Other_Fluid_Name = Step16Str
+                ComPorts.SendComandToTxQueue("mw,141," & TextBox5.Text)
+                ComPorts.allGiDevices(MainForm.CurDevInd).Other_Fluid_Name = TextBox5.Text
             End If
 
         End If
