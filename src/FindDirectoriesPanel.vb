@@ -230,15 +230,14 @@ Public Class FindDirectoriesPanel
         ComPorts.SendComandToTxQueue("u,d")
 
 
-        ' CType to Object keeps the assignment an item lookup. A value that matches no item text
-        ' exactly does not select anything.
-        cmbVolUnits.SelectedItem = CType(ComPorts.allGiDevices(MainForm.CurDevInd).VolFlowUnits, Object)
-        cmbVolUnitsConditions.SelectedItem = CType(ComPorts.allGiDevices(MainForm.CurDevInd).FlowUnitsConditions, Object)
-        cmbMassUnits.SelectedItem = CType(ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits, Object)
-        cmbTempUnits.SelectedItem = CType(ComPorts.allGiDevices(MainForm.CurDevInd).TempUnits, Object)
-        cmbPresUnits.SelectedItem = CType(ComPorts.allGiDevices(MainForm.CurDevInd).PressUnits, Object)
-        cmbDensUnits.SelectedItem = CType(ComPorts.allGiDevices(MainForm.CurDevInd).DensityUnits, Object)
-        cmbMassUnits.SelectedItem = CType(ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits, Object)
+        ' A value that matches no item text exactly does not select anything.
+        cmbVolUnits.SelectedItem = ComPorts.allGiDevices(MainForm.CurDevInd).VolFlowUnits
+        cmbVolUnitsConditions.SelectedItem = ComPorts.allGiDevices(MainForm.CurDevInd).FlowUnitsConditions
+        cmbMassUnits.SelectedItem = ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits
+        cmbTempUnits.SelectedItem = ComPorts.allGiDevices(MainForm.CurDevInd).TempUnits
+        cmbPresUnits.SelectedItem = ComPorts.allGiDevices(MainForm.CurDevInd).PressUnits
+        cmbDensUnits.SelectedItem = ComPorts.allGiDevices(MainForm.CurDevInd).DensityUnits
+        cmbMassUnits.SelectedItem = ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits
 
     End Sub
 
