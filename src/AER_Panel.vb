@@ -385,11 +385,11 @@ Public Class AER_Panel
     End Sub
 
     Private Sub cmdSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSet.Click
-        Dim tempVal As Integer
-        Dim tempStr As String
+        Dim bitValue As Integer
+        Dim argValue As String
         Dim i As Integer
-        Dim cVal As Integer = 0
-        Dim tempS As String
+        Dim maskValue As Integer = 0
+        Dim hexDigits As String
 
         ' Bit i of the mask comes from check box i, which sits in table row i, so row order must
         ' match bit order. Unchecked boxes add nothing, so all boxes clear gives 0.
@@ -397,35 +397,35 @@ Public Class AER_Panel
             If chkMask(i).Checked Then
                 ' i never exceeds 15, so the result stays within 16 bits. Boxes 0 and 3 checked
                 ' give 1 + 8 = 9.
-                tempVal = 1 << i
+                bitValue = 1 << i
             Else
-                tempVal = 0
+                bitValue = 0
             End If
-            cVal = tempVal Or cVal
+            maskValue = bitValue Or maskValue
         Next
 
 
         ' Hex gives upper-case digits with no prefix and no leading zeros: 9 becomes "9", 65535
         ' becomes "FFFF".
-        tempS = Hex(cVal)
+        hexDigits = Hex(maskValue)
 
         ' Pads the digits to four so the command always carries a 16-bit value: "9" becomes
         ' "0x0009", "1A0" becomes "0x01A0", "FFFF" stays "0xFFFF". The mask never exceeds FFFF, so
         ' the last branch never sees more than four digits.
-        If Len(tempS) = 0 Then
-            tempStr = "0x0000"
-        ElseIf Len(tempS) = 1 Then
-            tempStr = "0x000" & tempS
-        ElseIf Len(tempS) = 2 Then
-            tempStr = "0x00" & tempS
-        ElseIf Len(tempS) = 3 Then
-            tempStr = "0x0" & tempS
+        If Len(hexDigits) = 0 Then
+            argValue = "0x0000"
+        ElseIf Len(hexDigits) = 1 Then
+            argValue = "0x000" & hexDigits
+        ElseIf Len(hexDigits) = 2 Then
+            argValue = "0x00" & hexDigits
+        ElseIf Len(hexDigits) = 3 Then
+            argValue = "0x0" & hexDigits
         Else
-            tempStr = "0x" & tempS
+            argValue = "0x" & hexDigits
         End If
 
         ' Sends the mask as an argument to "dm". The bare "dm" in the read path carries no value.
-        ComPorts.SendComandToTxQueue("dm," & tempStr)
+        ComPorts.SendComandToTxQueue("dm," & argValue)
 
     End Sub
 

@@ -98,10 +98,10 @@ Public Class AOut1Panel
                 If cmbFlowAlarmPV.SelectedIndex = 1 Then
                     ' Only Volumetric Flow is sent as a fraction of full scale; "#0.0###" turns
                     ' 0.25 into "0.25" and 1 into "1.0". The other variables are sent as typed.
-                    s20mA = Format(ENGtoPFS(txtAlarmHFL.Text), "#0.0###")
-                    s4mA = Format(ENGtoPFS(txtAlarmLFL.Text), "#0.0###")
+                    s4mA = Format(ENGtoPFS(txtAlarmHFL.Text), "#0.0###")
+                    s20mA = Format(ENGtoPFS(txtAlarmLFL.Text), "#0.0###")
 
-                    SendComandToTxQueue("ao,1," & alarmVar & "," & s20mA & "," & s4mA)
+                    SendComandToTxQueue("ao,1," & alarmVar & "," & s4mA & "," & s20mA)
                 Else
                     SendComandToTxQueue("ao,1," & alarmVar & "," & txtAlarmHFL.Text & "," & txtAlarmLFL.Text)
                 End If

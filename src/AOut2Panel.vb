@@ -62,12 +62,12 @@ Public Class AOut2Panel
             sPVcode = CStr(cmbFlowAlarmPV.SelectedIndex)
             If CheckLimits(txtAlarmHFL.Text, txtAlarmLFL.Text) Then
                 If (cmbFlowAlarmPV.SelectedIndex = 1) Then
-                    mA20Val = ENGtoPFS(txtAlarmHFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
-                    mA4Val = ENGtoPFS(txtAlarmLFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
+                    mA4Val = ENGtoPFS(txtAlarmHFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
+                    mA20Val = ENGtoPFS(txtAlarmLFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
                     ' The device gets the 4 mA value before the 20 mA value, as fractions of full
                     ' scale. "#0.0###" keeps one to four decimals, so 0.75 becomes "0.75" and 1
                     ' becomes "1.0".
-                    ComPorts.SendComandToTxQueue("ao,2," + sPVcode + "," + mA20Val + "," + mA4Val)
+                    ComPorts.SendComandToTxQueue("ao,2," + sPVcode + "," + mA4Val + "," + mA20Val)
                 Else
                     ComPorts.SendComandToTxQueue("ao,2," + sPVcode + "," + txtAlarmHFL.Text + "," + txtAlarmLFL.Text)
                 End If

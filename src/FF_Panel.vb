@@ -65,21 +65,21 @@ Public Class FF_Panel
     End Sub
 
     Private Sub ComboBox1_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectionChangeCommitted
-        Dim commandString As String
+        Dim liquidCode As String
         ' The selected index, not the text, is sent as the liquid code, so reordering or inserting
         ' items in the liquid list changes what the device receives.
-        commandString = ComboBox1.SelectedIndex.ToString '"Water", "Ammonia", "Chlorine", "Oil", "Other Liquid"
+        liquidCode = ComboBox1.SelectedIndex.ToString '"Water", "Ammonia", "Chlorine", "Oil", "Other Liquid"
         'send command and request confirmation for the change
-        ComPorts.SendComandToTxQueue("ff,0," + commandString)
+        ComPorts.SendComandToTxQueue("ff,0," + liquidCode)
     End Sub
 
     Private Sub ComboBox2_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectionChangeCommitted
-        Dim commandString As String
+        Dim gasCode As String
         ' The gas code is likewise the list position, e.g. "Steam" sends "ff,1,1"; keep this list
         ' order in step with the device.
-        commandString = ComboBox2.SelectedIndex.ToString '  "Natural Gas", "Steam", "Air", "Argon", "Ammonia", "CO", "CO2" , "Helium", "Hydrogen", "Methane", "Nitrogen", "Oxygen", "Other Gas"
+        gasCode = ComboBox2.SelectedIndex.ToString '  "Natural Gas", "Steam", "Air", "Argon", "Ammonia", "CO", "CO2" , "Helium", "Hydrogen", "Methane", "Nitrogen", "Oxygen", "Other Gas"
         'send command and request confirmation for the change
-        ComPorts.SendComandToTxQueue("ff,1," + commandString)
+        ComPorts.SendComandToTxQueue("ff,1," + gasCode)
     End Sub
 
     Private Sub txtFDatSTD_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFDatSTD.KeyPress

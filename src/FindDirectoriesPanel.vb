@@ -244,22 +244,22 @@ Public Class FindDirectoriesPanel
     Private Sub cmbVolUnits_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbVolUnits.SelectedIndexChanged
         ' Parse the name to prevent garbage characters from reaching to device
 
-        Dim QuantityPosition As Integer
-        Dim Qty As String
-        Dim kk As Boolean = (panelInstance Is Nothing)
-        Qty = " "
+        Dim delimPos As Integer
+        Dim delimiter As String
+        Dim panelNotLoaded As Boolean = (panelInstance Is Nothing)
+        delimiter = " "
         ' Nothing is sent while Load is still filling and preselecting the lists, or if this panel
         ' was not created through GetInstance. Nothing is sent either when the pick equals the
         ' unit the device already reports, so setting the selection from device data does not echo
         ' a command back.
-        If SetUpCompleted = False OrElse kk = True OrElse cmbVolUnits.SelectedIndex < 0 _
+        If SetUpCompleted = False OrElse panelNotLoaded = True OrElse cmbVolUnits.SelectedIndex < 0 _
         OrElse cmbVolUnits.SelectedItem.ToString = ComPorts.allGiDevices(MainForm.CurDevInd).VolFlowUnits Then Exit Sub
 
         ' The device unit name ends at the first space. InStr is 1-based, so "litr/hr " gives 8
         ' and Left(…, 7) gives "litr/hr", which is sent as "u,v,litr/hr".
-        QuantityPosition = InStr(cmbVolUnits.SelectedItem.ToString, Qty)
-        If QuantityPosition > 0 Then
-            ComPorts.SendComandToTxQueue("u,v," + Strings.Left(cmbVolUnits.SelectedItem.ToString, QuantityPosition - 1))
+        delimPos = InStr(cmbVolUnits.SelectedItem.ToString, delimiter)
+        If delimPos > 0 Then
+            ComPorts.SendComandToTxQueue("u,v," + Strings.Left(cmbVolUnits.SelectedItem.ToString, delimPos - 1))
         Else
             ' Items with no space, such as "MilL/sec", fill all eight characters and are sent
             ' whole.
@@ -268,16 +268,16 @@ Public Class FindDirectoriesPanel
     End Sub
 
     Private Sub cmbMassUnits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMassUnits.SelectedIndexChanged
-        Dim QuantityPosition As Integer
-        Dim Qty As String
-        Dim kk As Boolean = (panelInstance Is Nothing)
-        Qty = " "
-        If SetUpCompleted = False OrElse kk = True OrElse cmbMassUnits.SelectedIndex < 0 _
+        Dim delimPos As Integer
+        Dim delimiter As String
+        Dim panelNotLoaded As Boolean = (panelInstance Is Nothing)
+        delimiter = " "
+        If SetUpCompleted = False OrElse panelNotLoaded = True OrElse cmbMassUnits.SelectedIndex < 0 _
         OrElse cmbMassUnits.SelectedItem.ToString = ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits Then Exit Sub
 
-        QuantityPosition = InStr(cmbMassUnits.SelectedItem.ToString, Qty)
-        If QuantityPosition > 0 Then
-            ComPorts.SendComandToTxQueue("u,m," + Strings.Left(cmbMassUnits.SelectedItem.ToString, QuantityPosition - 1))
+        delimPos = InStr(cmbMassUnits.SelectedItem.ToString, delimiter)
+        If delimPos > 0 Then
+            ComPorts.SendComandToTxQueue("u,m," + Strings.Left(cmbMassUnits.SelectedItem.ToString, delimPos - 1))
         Else
             ComPorts.SendComandToTxQueue("u,m," + cmbMassUnits.SelectedItem.ToString)
         End If
@@ -286,9 +286,9 @@ Public Class FindDirectoriesPanel
 
     Private Sub cmbTempUnits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTempUnits.SelectedIndexChanged
         Dim TailStr As String
-        Dim kk As Boolean = (panelInstance Is Nothing)
+        Dim panelNotLoaded As Boolean = (panelInstance Is Nothing)
         TailStr = "F"
-        If SetUpCompleted = False OrElse kk = True OrElse cmbTempUnits.SelectedIndex < 0 _
+        If SetUpCompleted = False OrElse panelNotLoaded = True OrElse cmbTempUnits.SelectedIndex < 0 _
         OrElse cmbTempUnits.SelectedItem.ToString = ComPorts.allGiDevices(MainForm.CurDevInd).TempUnits Then Exit Sub
         ' Temperature maps by index rather than trimming at the space, because "deg F  " would
         ' trim to "deg". The index order must stay in step with the item list: F, C, K, R.
@@ -307,15 +307,15 @@ Public Class FindDirectoriesPanel
     End Sub
 
     Private Sub cmbPresUnits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPresUnits.SelectedIndexChanged
-        Dim QuantityPosition As Integer
-        Dim Qty As String
-        Dim kk As Boolean = (panelInstance Is Nothing)
-        Qty = " "
-        If SetUpCompleted = False OrElse kk = True OrElse cmbPresUnits.SelectedIndex < 0 _
+        Dim delimPos As Integer
+        Dim delimiter As String
+        Dim panelNotLoaded As Boolean = (panelInstance Is Nothing)
+        delimiter = " "
+        If SetUpCompleted = False OrElse panelNotLoaded = True OrElse cmbPresUnits.SelectedIndex < 0 _
         OrElse cmbPresUnits.SelectedItem.ToString = ComPorts.allGiDevices(MainForm.CurDevInd).PressUnits Then Exit Sub
-        QuantityPosition = InStr(cmbPresUnits.SelectedItem.ToString, Qty)
-        If QuantityPosition > 0 Then
-            ComPorts.SendComandToTxQueue("u,p," + Strings.Left(cmbPresUnits.SelectedItem.ToString, QuantityPosition - 1))
+        delimPos = InStr(cmbPresUnits.SelectedItem.ToString, delimiter)
+        If delimPos > 0 Then
+            ComPorts.SendComandToTxQueue("u,p," + Strings.Left(cmbPresUnits.SelectedItem.ToString, delimPos - 1))
         Else
             ComPorts.SendComandToTxQueue("u,p," + cmbPresUnits.SelectedItem.ToString)
         End If
@@ -323,23 +323,23 @@ Public Class FindDirectoriesPanel
     End Sub
 
     Private Sub cmbDensUnits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDensUnits.SelectedIndexChanged
-        Dim QuantityPosition As Integer
-        Dim Qty As String
-        Dim kk As Boolean = (panelInstance Is Nothing)
-        Qty = " "
-        If SetUpCompleted = False OrElse kk = True OrElse cmbDensUnits.SelectedIndex < 0 _
+        Dim delimPos As Integer
+        Dim delimiter As String
+        Dim panelNotLoaded As Boolean = (panelInstance Is Nothing)
+        delimiter = " "
+        If SetUpCompleted = False OrElse panelNotLoaded = True OrElse cmbDensUnits.SelectedIndex < 0 _
         OrElse cmbDensUnits.SelectedItem.ToString = ComPorts.allGiDevices(MainForm.CurDevInd).DensityUnits Then Exit Sub
-        QuantityPosition = InStr(cmbDensUnits.SelectedItem.ToString, Qty)
-        If QuantityPosition > 0 Then
-            ComPorts.SendComandToTxQueue("u,d," + Strings.Left(cmbDensUnits.SelectedItem.ToString, QuantityPosition - 1))
+        delimPos = InStr(cmbDensUnits.SelectedItem.ToString, delimiter)
+        If delimPos > 0 Then
+            ComPorts.SendComandToTxQueue("u,d," + Strings.Left(cmbDensUnits.SelectedItem.ToString, delimPos - 1))
         Else
             ComPorts.SendComandToTxQueue("u,d," + cmbDensUnits.SelectedItem.ToString)
         End If
     End Sub
 
     Private Sub cmbVolUnitsConditions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbVolUnitsConditions.SelectedIndexChanged
-        Dim kk As Boolean = (panelInstance Is Nothing)
-        If SetUpCompleted = False OrElse kk = True OrElse cmbVolUnitsConditions.SelectedIndex < 0 _
+        Dim panelNotLoaded As Boolean = (panelInstance Is Nothing)
+        If SetUpCompleted = False OrElse panelNotLoaded = True OrElse cmbVolUnitsConditions.SelectedIndex < 0 _
             OrElse cmbVolUnitsConditions.SelectedItem.ToString = ComPorts.allGiDevices(MainForm.CurDevInd).FlowUnitsConditions Then Exit Sub
         ' Condition codes are single letters with no padding, so they are sent as they are, e.g.
         ' "fc,A".
