@@ -59,14 +59,11 @@ Public Class FUC_Panel
     End Sub
 
     Private Sub ExececuteMethodButton_Click(sender As Object, e As EventArgs) Handles ExececuteMethodButton.Click
-        Dim ExecuteCounter As Integer = 0
-
         ' Each set is checked and sent on its own, so a range error in one set shows a message but
         ' does not stop the others. Val reads an empty box as 0 and stops at the first character
         ' it cannot parse, yet the command carries the raw box text, so a set goes out only when
         ' both its texts are numbers: "12.5.3" compares as 12.5 but is not sent.
         If STD_Values_Changed(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso CheckLimits(Val(TextBox1T.Text), Val(TextBox1P.Text)) AndAlso IsPlainNumber(TextBox1T.Text) AndAlso IsPlainNumber(TextBox1P.Text) Then
-            ExecuteCounter = ExecuteCounter + 1
             SendComandToTxQueue("fp,s" & "," & TextBox1T.Text & "," & TextBox1P.Text)
 
 
@@ -74,12 +71,10 @@ Public Class FUC_Panel
 
 
         If NOR_Values_Changed(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso CheckNormalLimits(Val(TextBox2T.Text), Val(TextBox2P.Text)) AndAlso IsPlainNumber(TextBox2T.Text) AndAlso IsPlainNumber(TextBox2P.Text) Then
-            ExecuteCounter = ExecuteCounter + 1
             SendComandToTxQueue("fp,n" & "," & TextBox2T.Text & "," & TextBox2P.Text)
         End If
 
         If Actual_Values_Changed(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso CheckLimits(Val(TextBox3T.Text), Val(TextBox3P.Text)) AndAlso IsPlainNumber(TextBox3T.Text) AndAlso IsPlainNumber(TextBox3P.Text) Then
-            ExecuteCounter = ExecuteCounter + 1
             SendComandToTxQueue("fp,c" & "," & TextBox3T.Text & "," & TextBox3P.Text)
 
         End If

@@ -37,7 +37,6 @@ Public Class GD_Panel
 
 
     Private Sub ExececuteMethodButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExececuteMethodButton.Click
-        Dim RS232LineNum As Integer = 0
         ' Val reads the leading number and ignores the rest, and an empty box reads as 0. Values
         ' are compared after parsing, so "1.50" equals a stored "1.5" and nothing is sent. The raw
         ' text, not the parsed number, goes out in the command, so each text must be a number.
@@ -45,7 +44,6 @@ Public Class GD_Panel
             If Not {TextBox1, TextBox2, TextBox3, TextBox4}.All(Function(t) ComPorts.IsPlainNumber(t.Text)) Then
                 MessageBox.Show("Values have to be numbers: " & TextBox1.Text & "   " & TextBox2.Text & "   " & TextBox3.Text & "   " & TextBox4.Text & vbNewLine & "Please correct settings and try again!")
             ElseIf CheckLimits(Val(TextBox1.Text), Val(TextBox2.Text), Val(TextBox3.Text), Val(TextBox4.Text)) Then
-                RS232LineNum += 1
                 ComPorts.SendComandToTxQueue("gd," & TextBox1.Text & "," & TextBox2.Text & "," & TextBox3.Text & "," & TextBox4.Text)
             End If
         End If
