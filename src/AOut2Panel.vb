@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Public Class AOut2Panel
     Inherits TaskPanelBase
     Public Shared panelInstance As AOut2Panel
@@ -64,12 +62,12 @@ Public Class AOut2Panel
             sPVcode = CStr(cmbFlowAlarmPV.SelectedIndex)
             If CheckLimits(txtAlarmHFL.Text, txtAlarmLFL.Text) Then
                 If (cmbFlowAlarmPV.SelectedIndex = 1) Then
-                    mA20Val = ENGtoPFS(txtAlarmHFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
-                    mA4Val = ENGtoPFS(txtAlarmLFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
+                    mA4Val = ENGtoPFS(txtAlarmHFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
+                    mA20Val = ENGtoPFS(txtAlarmLFL.Text).ToString("#0.0###", Globalization.CultureInfo.InvariantCulture)
                     ' The device gets the 4 mA value before the 20 mA value, as fractions of full
                     ' scale. "#0.0###" keeps one to four decimals, so 0.75 becomes "0.75" and 1
                     ' becomes "1.0".
-                    ComPorts.SendComandToTxQueue("ao,2," + sPVcode + "," + mA20Val + "," + mA4Val)
+                    ComPorts.SendComandToTxQueue("ao,2," + sPVcode + "," + mA4Val + "," + mA20Val)
                 Else
                     ComPorts.SendComandToTxQueue("ao,2," + sPVcode + "," + txtAlarmHFL.Text + "," + txtAlarmLFL.Text)
                 End If
@@ -110,7 +108,6 @@ Public Class AOut2Panel
         If Val(txtAlarmLFL.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).AO2Value20mA) Then LimitsChanged = True
     End Function
     Private Function ENGtoPFS(ByVal Eng_Value As String) As Double
-        Dim TempVal As Double
         ' Index 0 means the entry is already in percent, so 50 becomes 0.5.
         If Val(ComPorts.allGiDevices(MainForm.CurDevInd).VolFlowEUindex) = 0 Then
             Return (Val(Eng_Value) / 100)
@@ -122,8 +119,7 @@ Public Class AOut2Panel
             If ConvForFS = 0 Then
                 ENGtoPFS = 0
             Else
-                TempVal = Val(Eng_Value)
-                ENGtoPFS = TempVal / ConvForFS
+                ENGtoPFS = Val(Eng_Value) / ConvForFS
             End If
         End If
     End Function
