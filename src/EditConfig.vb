@@ -537,13 +537,11 @@ Public Class EditConfig
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        Dim Complete As Integer
         ' Stopped first so a long step cannot overlap the next tick. It is started again only
         ' after the step is queued.
         Timer1.Stop()
 
         If StateCounter < 19 Then
-            Complete = CInt((StateCounter / 19) * 100)
             Select Case StateCounter
                 Case 0
                     ' Steps 0 and 1 carry no field values and always go before any field is
