@@ -2,7 +2,6 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports System.Reflection
-Imports Microsoft.VisualBasic
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports System.Windows.Forms.VisualStyles
 
