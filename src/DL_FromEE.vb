@@ -118,7 +118,7 @@ Public Class DL_FromEE
   Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
     Dim LoadingPercent As Integer
     Dim SeriesDate As DateTime
-    Dim dtPretander As String
+    Dim DateTimeString As String
     Dim myIndex As Integer
     Dim myEndIndex As Integer
 
@@ -157,12 +157,12 @@ Public Class DL_FromEE
 
       For myIndex = DL_Start_Index To myEndIndex Step 1
         If Len(allDLRecords(myIndex).DL_Date) > 0 Then
-          dtPretander = allDLRecords(myIndex).DL_Time & " " & allDLRecords(myIndex).DL_Date
+          DateTimeString = allDLRecords(myIndex).DL_Time & " " & allDLRecords(myIndex).DL_Date
           ' Time comes before date, and en-US fixes month/day order regardless of the machine's
           ' locale.
-          SeriesDate = DateTime.Parse(dtPretander, System.Globalization.CultureInfo.CreateSpecificCulture("en-US"))
+          SeriesDate = DateTime.Parse(DateTimeString, System.Globalization.CultureInfo.CreateSpecificCulture("en-US"))
         Else
-          dtPretander = "1/1/2010 16:20:02"
+          DateTimeString = "1/1/2010 16:20:02"
           ' Empty slots still get a row, placed at midnight 1 Jan 2010.
           SeriesDate = New DateTime(2010, 1, 1, 0, 0, 0)
         End If
@@ -200,7 +200,7 @@ Public Class DL_FromEE
     Dim myIndex As Integer
     Dim mystream As Stream
     Dim saveFileDialog1 As New SaveFileDialog()
-    Dim myString As String = "/"
+    Dim Delimiter As String = "/"
 
 
     If DL_Loaded Then
@@ -235,16 +235,16 @@ Public Class DL_FromEE
       Do
         ' InStr is 1-based and returns 0 when not found, so the loop ends after the last "/" is
         ' replaced.
-        myIndex = InStr(DateString, myString)
+        myIndex = InStr(DateString, Delimiter)
         If myIndex Then
           DateString = Microsoft.VisualBasic.Left(DateString, myIndex - 1) & "-" & Mid(DateString, myIndex + 1)
         End If
       Loop While myIndex <> 0
       Dim TimeString As String = allDLRecords(Val(NumericUpDown1.Value)).DL_Time
 
-      myString = ":"
+      Delimiter = ":"
       Do
-        myIndex = InStr(TimeString, myString)
+        myIndex = InStr(TimeString, Delimiter)
         If myIndex Then
           TimeString = Microsoft.VisualBasic.Left(TimeString, myIndex - 1) & "-" & Mid(TimeString, myIndex + 1)
         End If

@@ -56,11 +56,11 @@ Public Class DL_FromFile
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim fileStream As Stream = Nothing
         Dim openFileDialog1 As New OpenFileDialog()
-        Dim LoadCorr As Boolean = False
+        Dim HeaderRead As Boolean = False
         Dim RecOneLine As String
         Dim ReadRec As String
         Dim FldPos As Integer
-        Dim ReadInts As String
+        Dim RemainingStr As String
         Dim FindDelimiter As String = vbTab
 
         openFileDialog1.InitialDirectory = "c:\"
@@ -68,7 +68,7 @@ Public Class DL_FromFile
         openFileDialog1.FilterIndex = 1
         openFileDialog1.RestoreDirectory = True
 
-        LoadCorr = False
+        HeaderRead = False
         ' The delimiter moves from ":" to "," within the header, then to vbTab for all data lines,
         ' so this value must be set before every load.
         FindDelimiter = ":"
@@ -95,7 +95,7 @@ Public Class DL_FromFile
                             TextBox1.ScrollToCaret()
                             TextBox1.ForeColor = Color.Black
 
-                            If LoadCorr = False Then
+                            If HeaderRead = False Then
                                 ' Find Position of the first Delimiter 
                                 FldPos = InStr(RecOneLine, FindDelimiter)
 
@@ -103,36 +103,36 @@ Public Class DL_FromFile
                                     ' Only text after the colon is kept, with any leading space.
                                     ' For "X: A,B,C", DevSN becomes " A", TytleString "B" and
                                     ' UnitsString "C".
-                                    ReadInts = Mid(RecOneLine, FldPos + 1)
+                                    RemainingStr = Mid(RecOneLine, FldPos + 1)
 
                                     FindDelimiter = ","
                                     ' Find Position of the second Delimiter 
-                                    FldPos = InStr(ReadInts, FindDelimiter)
+                                    FldPos = InStr(RemainingStr, FindDelimiter)
                                     If FldPos > 0 Then
                                         ' here get the string from between first and second delimiter = device SN
-                                        DevSN = Strings.Left(ReadInts, FldPos - 1)
+                                        DevSN = Strings.Left(RemainingStr, FldPos - 1)
                                         ' then set read String ReadRec with the rest of  what  is left after the first , delimiter
-                                        ReadRec = Mid(ReadInts, FldPos + 1)
+                                        ReadRec = Mid(RemainingStr, FldPos + 1)
                                         FldPos = InStr(ReadRec, FindDelimiter)
                                         If FldPos > 0 Then
                                             TytleString = Strings.Left(ReadRec, FldPos - 1)            ' here get the Process Variable name
                                             ' Units take everything after the second comma,
                                             ' including any further commas.
-                                            ReadInts = Mid(ReadRec, FldPos + 1)                 ' here get the Units name
-                                            If Len(ReadInts) > 0 Then
-                                                UnitsString = ReadInts
+                                            RemainingStr = Mid(ReadRec, FldPos + 1)                 ' here get the Units name
+                                            If Len(RemainingStr) > 0 Then
+                                                UnitsString = RemainingStr
                                                 FindDelimiter = vbTab
-                                                LoadCorr = True
+                                                HeaderRead = True
                                             Else
                                                 UnitsString = "No Info Available"
                                                 FindDelimiter = vbTab
-                                                LoadCorr = True
+                                                HeaderRead = True
                                             End If
                                         Else
                                             TytleString = "No Info Available"
                                             UnitsString = "No Info Available"
                                             FindDelimiter = vbTab
-                                            LoadCorr = True
+                                            HeaderRead = True
                                         End If
 
                                     Else
@@ -140,7 +140,7 @@ Public Class DL_FromFile
                                         TytleString = "No Info Available"
                                         UnitsString = "No Info Available"
                                         FindDelimiter = vbTab
-                                        LoadCorr = True
+                                        HeaderRead = True
                                     End If
                                 Else
                                     Console.WriteLine("Delimiter ':' is missing")
@@ -173,9 +173,9 @@ Public Class DL_FromFile
                                         ' The value is the whole rest of the line after the second
                                         ' tab, so "d<TAB>t<TAB>12.5" gives date "d", time "t" and
                                         ' value "12.5".
-                                        ReadInts = Mid(RecOneLine, FldPos + 1)
-                                        If Len(ReadInts) > 0 Then
-                                            DL_FromEE.allDLRecords(RecInd).PV_Value = ReadInts
+                                        RemainingStr = Mid(RecOneLine, FldPos + 1)
+                                        If Len(RemainingStr) > 0 Then
+                                            DL_FromEE.allDLRecords(RecInd).PV_Value = RemainingStr
                                         Else
                                             DL_FromEE.allDLRecords(RecInd).PV_Value = "ERROR"
                                             FileReadError = FileReadError + 1
