@@ -27,7 +27,7 @@ Public Class CF_Import
         Dim openDialog As OpenFileDialog = New OpenFileDialog()
         Dim strLine As String
         Dim strTab As String = vbTab
-        Dim index As Integer
+        Dim delimPos As Integer
         Dim strLine_txt As String
         Dim i As Integer
         EE_Address = 0
@@ -49,11 +49,11 @@ Public Class CF_Import
                             ' The address comes from the line's position in the file, not from the
                             ' index written before the tab. For example, "20", tab, "3" gives
                             ' InStr 3 and Mid from 4, so the value is "3".
-                            index = InStr(strLine, strTab)
-                            If index > 0 Then
+                            delimPos = InStr(strLine, strTab)
+                            If delimPos > 0 Then
                                 ' Values go into CF_Export's array, so the upload below and a
                                 ' later export use the same data.
-                                CF_Export.myValue(EE_Address) = Mid(strLine, index + 1)
+                                CF_Export.myValue(EE_Address) = Mid(strLine, delimPos + 1)
                             Else
                                 ' A line with no tab is stored as ERROR and counted. Past the end
                                 ' of the file strLine is Nothing, where InStr gives 0, so a file

@@ -62,8 +62,8 @@ Public Class LTCalibration
     Friend Sub PFSTextBox_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         'this controls keystroke at percent full scale textbox entry
         Dim KeyData As Integer = Asc(e.KeyChar)
-        Dim coderesponse As String
-        Dim tempInt As Integer
+        Dim CommandString As String
+        Dim MemLoc As Integer
 
         '8-> backspace
         '46->.
@@ -75,13 +75,13 @@ Public Class LTCalibration
                 ' "12.5x" counts as 12.5.
                 If Val(txtPFS(ActiveTBIndex).Text) >= 0 And Val(txtPFS(ActiveTBIndex).Text) <= 100 Then
                     ' Row 3 gives 102. Rows 0 to 10 always land in 88 to 108.
-                    tempInt = 108 - (ActiveTBIndex * 2)
-                    If (tempInt >= 88) And (tempInt <= 108) Then
+                    MemLoc = 108 - (ActiveTBIndex * 2)
+                    If (MemLoc >= 88) And (MemLoc <= 108) Then
                         ' The device stores the point as a fraction of full scale: an entry of
                         ' 37.5 goes out as "mw,<loc>,0.375", and 100 goes out as "mw,108,1.0" for
                         ' row 0.
-                        coderesponse = "mw" + "," + tempInt.ToString + "," + (Val(txtPFS(ActiveTBIndex).Text) / 100).ToString("#0.0#####", Globalization.CultureInfo.InvariantCulture)
-                        ComPorts.SendComandToTxQueue(coderesponse)
+                        CommandString = "mw" + "," + MemLoc.ToString + "," + (Val(txtPFS(ActiveTBIndex).Text) / 100).ToString("#0.0#####", Globalization.CultureInfo.InvariantCulture)
+                        ComPorts.SendComandToTxQueue(CommandString)
                     End If
                 Else
                     MessageBox.Show("PFS Value is out of the range [0-100.0] %F.S.: " + txtPFS(ActiveTBIndex).Text + vbCrLf + _
@@ -97,18 +97,18 @@ Public Class LTCalibration
     Friend Sub FreqTextBox_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         'this controls keystroke at frequency value textbox entry
         Dim KeyData As Integer = Asc(e.KeyChar)
-        Dim tempInt As Integer
-        Dim coderesponse As String
+        Dim MemLoc As Integer
+        Dim CommandString As String
         If Not IsNumeric(Chr(KeyData)) And (Not KeyData = 8) And (Not KeyData = 46) Then 'backspace & .
             If KeyData = 13 Then
                 If ComPorts.IsPlainNumber(txtFreqVal(ActiveTBIndex).Text) AndAlso Val(txtFreqVal(ActiveTBIndex).Text) >= 0 And Val(txtFreqVal(ActiveTBIndex).Text) <= 5000 Then
                     ' Frequency points sit on the odd neighbour: row 3 gives 103.
-                    tempInt = 109 - (ActiveTBIndex * 2)
-                    If (tempInt >= 89) And (tempInt <= 109) Then
+                    MemLoc = 109 - (ActiveTBIndex * 2)
+                    If (MemLoc >= 89) And (MemLoc <= 109) Then
                         ' The frequency text is sent as typed, without the /100 scaling used for
                         ' %F.S.
-                        coderesponse = "mw" + "," + tempInt.ToString + "," + txtFreqVal(ActiveTBIndex).Text
-                        ComPorts.SendComandToTxQueue(coderesponse)
+                        CommandString = "mw" + "," + MemLoc.ToString + "," + txtFreqVal(ActiveTBIndex).Text
+                        ComPorts.SendComandToTxQueue(CommandString)
                     End If
                 Else
                     MessageBox.Show("Frequency Value is out of the range [0-5000.0] Hz: " + txtFreqVal(ActiveTBIndex).Text + vbCrLf + _
@@ -258,7 +258,7 @@ Public Class LTCalibration
 
     Private Sub cmbVolUnits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbVolUnits.SelectedIndexChanged
         Dim loc As Integer
-        Dim s1 As String = " "
+        Dim Delimiter As String = " "
 
 
         If cmbVolUnits.SelectedIndex < 0 Then Exit Sub
@@ -268,7 +268,7 @@ Public Class LTCalibration
 
         ' The text before the first space is sent, so "litr/hr " gives "u,v,litr/hr". Full
         ' 8-character entries like "Igal/sec" have no space and go out whole.
-        loc = InStr(cmbVolUnits.SelectedItem.ToString, s1)
+        loc = InStr(cmbVolUnits.SelectedItem.ToString, Delimiter)
         If loc > 0 Then
             Dim ResultString As String = Strings.Left(cmbVolUnits.SelectedItem.ToString, loc - 1)
             ComPorts.SendComandToTxQueue("u,v," + ResultString)
