@@ -18,7 +18,7 @@ Public Class DL_FromEE
   Friend TytleString As String = "Vol. Flow Rate"
   Friend UnitsString As String = "litr/min"
   Public Chart_Active As Boolean = False
-  Private dtTest As New DataTable
+  Private ChartTable As New DataTable
 
 #Region "Declarations"
   ''' <summary>
@@ -54,9 +54,9 @@ Public Class DL_FromEE
 
     ' Adding a column name that already exists throws, so the columns are created only when the
     ' table has none.
-    If dtTest.Columns.Count = 0 Then
-      dtTest.Columns.Add("Date/Time", GetType(String))
-      dtTest.Columns.Add("Process Variable", GetType(Double))
+    If ChartTable.Columns.Count = 0 Then
+      ChartTable.Columns.Add("Date/Time", GetType(String))
+      ChartTable.Columns.Add("Process Variable", GetType(Double))
     End If
 
     Chart1.Visible = False
@@ -149,7 +149,7 @@ Public Class DL_FromEE
       '
       ' Clear All Series Values
       '
-      dtTest.Rows.Clear()
+      ChartTable.Rows.Clear()
 
       ' DL_Index is End Ind + 1 here, so the range ends one below it; Start 0 and End 99 give 100
       ' rows.
@@ -167,7 +167,7 @@ Public Class DL_FromEE
           SeriesDate = New DateTime(2010, 1, 1, 0, 0, 0)
         End If
         ' Val returns 0 for text that does not start with a number, so such values plot as 0.
-        dtTest.Rows.Add(SeriesDate, Val(allDLRecords(myIndex).PV_Value))
+        ChartTable.Rows.Add(SeriesDate, Val(allDLRecords(myIndex).PV_Value))
       Next myIndex
       '
       ' Identify the Devicxe Tytle and Units
@@ -316,7 +316,7 @@ Public Class DL_FromEE
           .LabelBackColor = Color.White
           .LabelForeColor = Color.Purple
 
-          .Points.DataBind(dtTest.DefaultView, "Date/Time", "Process Variable", Nothing)
+          .Points.DataBind(ChartTable.DefaultView, "Date/Time", "Process Variable", Nothing)
         End With 'series(0)
         Button4.Text = "Close Chart"
         Chart_Active = True

@@ -15,18 +15,18 @@ Public Class DL_FromFile
     Friend FileReadError As Integer = 0
     Friend RecInd As Integer = 0
 
-    Dim dtTest As New DataTable
+    Dim ChartTable As New DataTable
 
     Private Sub DL_FromFile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         TextBox1.Text = ""
         Label3.Text = ""
         ' Initialize  Table
-        If dtTest.Columns.Count = 0 Then
+        If ChartTable.Columns.Count = 0 Then
             ' The guard stops a second Load from adding the columns twice. Button4_Click binds to
             ' these two column names.
-            dtTest.Columns.Add("Date/Time", GetType(String))
-            dtTest.Columns.Add("Process Variable", GetType(Double))
+            ChartTable.Columns.Add("Date/Time", GetType(String))
+            ChartTable.Columns.Add("Process Variable", GetType(Double))
         End If
 
         ' Initialize elements
@@ -51,7 +51,7 @@ Public Class DL_FromFile
 
     ''' <summary>
     ''' Reads a header line "prefix:SN,variable,units" then "date&lt;TAB&gt;time&lt;TAB&gt;value"
-    ''' lines into DL_FromEE.allDLRecords, and rebuilds dtTest for the chart.
+    ''' lines into DL_FromEE.allDLRecords, and rebuilds ChartTable for the chart.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim fileStream As Stream = Nothing
@@ -243,7 +243,7 @@ Public Class DL_FromFile
             Dim my_date_string As String
 
             ' Rows are cleared so the chart binds only the file just loaded.
-            dtTest.Rows.Clear()
+            ChartTable.Rows.Clear()
 
             For i = 0 To (RecInd - 1)
 
@@ -261,9 +261,9 @@ Public Class DL_FromFile
                 If DL_FromEE.allDLRecords(i).PV_Value <> "ERROR" Then
                     ' Val reads only the leading number with "." as the decimal mark: "12.5 L"
                     ' gives 12.5, and text with no number gives 0.
-                    dtTest.Rows.Add(my_Date, Val(DL_FromEE.allDLRecords(i).PV_Value))
+                    ChartTable.Rows.Add(my_Date, Val(DL_FromEE.allDLRecords(i).PV_Value))
                 Else
-                    dtTest.Rows.Add(my_Date, 0.0)
+                    ChartTable.Rows.Add(my_Date, 0.0)
                 End If
             Next i
 
@@ -296,7 +296,7 @@ Public Class DL_FromFile
                     .LabelBackColor = Color.White
                     .LabelForeColor = Color.Purple
 
-                    .Points.DataBind(dtTest.DefaultView, "Date/Time", "Process Variable", Nothing)
+                    .Points.DataBind(ChartTable.DefaultView, "Date/Time", "Process Variable", Nothing)
                 End With
 
                 Button4.Text = "Close Chart"
