@@ -18,7 +18,7 @@ Public Class DL_FromEE
   Friend TytleString As String = "Vol. Flow Rate"
   Friend UnitsString As String = "litr/min"
   Public Chart_Active As Boolean = False
-  Private dtTest As New DataTable
+  Private ChartTable As New DataTable
 
 #Region "Declarations"
   ''' <summary>
@@ -54,9 +54,9 @@ Public Class DL_FromEE
 
     ' Adding a column name that already exists throws, so the columns are created only when the
     ' table has none.
-    If dtTest.Columns.Count = 0 Then
-      dtTest.Columns.Add("Date/Time", GetType(String))
-      dtTest.Columns.Add("Process Variable", GetType(Double))
+    If ChartTable.Columns.Count = 0 Then
+      ChartTable.Columns.Add("Date/Time", GetType(String))
+      ChartTable.Columns.Add("Process Variable", GetType(Double))
     End If
 
     Chart1.Visible = False
@@ -118,7 +118,7 @@ Public Class DL_FromEE
   Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
     Dim LoadingPercent As Integer
     Dim SeriesDate As DateTime
-    Dim dtPretander As String
+    Dim DateTimeString As String
     Dim myIndex As Integer
     Dim myEndIndex As Integer
 
@@ -149,7 +149,7 @@ Public Class DL_FromEE
       '
       ' Clear All Series Values
       '
-      dtTest.Rows.Clear()
+      ChartTable.Rows.Clear()
 
       ' DL_Index is End Ind + 1 here, so the range ends one below it; Start 0 and End 99 give 100
       ' rows.
@@ -157,17 +157,17 @@ Public Class DL_FromEE
 
       For myIndex = DL_Start_Index To myEndIndex Step 1
         If Len(allDLRecords(myIndex).DL_Date) > 0 Then
-          dtPretander = allDLRecords(myIndex).DL_Time & " " & allDLRecords(myIndex).DL_Date
+          DateTimeString = allDLRecords(myIndex).DL_Time & " " & allDLRecords(myIndex).DL_Date
           ' Time comes before date, and en-US fixes month/day order regardless of the machine's
           ' locale.
-          SeriesDate = DateTime.Parse(dtPretander, System.Globalization.CultureInfo.CreateSpecificCulture("en-US"))
+          SeriesDate = DateTime.Parse(DateTimeString, System.Globalization.CultureInfo.CreateSpecificCulture("en-US"))
         Else
-          dtPretander = "1/1/2010 16:20:02"
+          DateTimeString = "1/1/2010 16:20:02"
           ' Empty slots still get a row, placed at midnight 1 Jan 2010.
           SeriesDate = New DateTime(2010, 1, 1, 0, 0, 0)
         End If
         ' Val returns 0 for text that does not start with a number, so such values plot as 0.
-        dtTest.Rows.Add(SeriesDate, Val(allDLRecords(myIndex).PV_Value))
+        ChartTable.Rows.Add(SeriesDate, Val(allDLRecords(myIndex).PV_Value))
       Next myIndex
       '
       ' Identify the Devicxe Tytle and Units
@@ -200,7 +200,7 @@ Public Class DL_FromEE
     Dim myIndex As Integer
     Dim mystream As Stream
     Dim saveFileDialog1 As New SaveFileDialog()
-    Dim myString As String = "/"
+    Dim Delimiter As String = "/"
 
 
     If DL_Loaded Then
@@ -235,16 +235,16 @@ Public Class DL_FromEE
       Do
         ' InStr is 1-based and returns 0 when not found, so the loop ends after the last "/" is
         ' replaced.
-        myIndex = InStr(DateString, myString)
+        myIndex = InStr(DateString, Delimiter)
         If myIndex Then
           DateString = Microsoft.VisualBasic.Left(DateString, myIndex - 1) & "-" & Mid(DateString, myIndex + 1)
         End If
       Loop While myIndex <> 0
       Dim TimeString As String = allDLRecords(Val(NumericUpDown1.Value)).DL_Time
 
-      myString = ":"
+      Delimiter = ":"
       Do
-        myIndex = InStr(TimeString, myString)
+        myIndex = InStr(TimeString, Delimiter)
         If myIndex Then
           TimeString = Microsoft.VisualBasic.Left(TimeString, myIndex - 1) & "-" & Mid(TimeString, myIndex + 1)
         End If
@@ -316,7 +316,7 @@ Public Class DL_FromEE
           .LabelBackColor = Color.White
           .LabelForeColor = Color.Purple
 
-          .Points.DataBind(dtTest.DefaultView, "Date/Time", "Process Variable", Nothing)
+          .Points.DataBind(ChartTable.DefaultView, "Date/Time", "Process Variable", Nothing)
         End With 'series(0)
         Button4.Text = "Close Chart"
         Chart_Active = True

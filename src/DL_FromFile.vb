@@ -2,7 +2,6 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Windows.Forms.DataVisualization.Charting
 Imports System.Reflection
-Imports Microsoft.VisualBasic
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports System.Windows.Forms.VisualStyles
 
@@ -16,18 +15,18 @@ Public Class DL_FromFile
     Friend FileReadError As Integer = 0
     Friend RecInd As Integer = 0
 
-    Dim dtTest As New DataTable
+    Dim ChartTable As New DataTable
 
     Private Sub DL_FromFile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         TextBox1.Text = ""
         Label3.Text = ""
         ' Initialize  Table
-        If dtTest.Columns.Count = 0 Then
+        If ChartTable.Columns.Count = 0 Then
             ' The guard stops a second Load from adding the columns twice. Button4_Click binds to
             ' these two column names.
-            dtTest.Columns.Add("Date/Time", GetType(String))
-            dtTest.Columns.Add("Process Variable", GetType(Double))
+            ChartTable.Columns.Add("Date/Time", GetType(String))
+            ChartTable.Columns.Add("Process Variable", GetType(Double))
         End If
 
         ' Initialize elements
@@ -52,16 +51,16 @@ Public Class DL_FromFile
 
     ''' <summary>
     ''' Reads a header line "prefix:SN,variable,units" then "date&lt;TAB&gt;time&lt;TAB&gt;value"
-    ''' lines into DL_FromEE.allDLRecords, and rebuilds dtTest for the chart.
+    ''' lines into DL_FromEE.allDLRecords, and rebuilds ChartTable for the chart.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim fileStream As Stream = Nothing
         Dim openFileDialog1 As New OpenFileDialog()
-        Dim LoadCorr As Boolean = False
+        Dim HeaderRead As Boolean = False
         Dim RecOneLine As String
         Dim ReadRec As String
         Dim FldPos As Integer
-        Dim ReadInts As String
+        Dim RemainingStr As String
         Dim FindDelimiter As String = vbTab
 
         openFileDialog1.InitialDirectory = "c:\"
@@ -69,7 +68,7 @@ Public Class DL_FromFile
         openFileDialog1.FilterIndex = 1
         openFileDialog1.RestoreDirectory = True
 
-        LoadCorr = False
+        HeaderRead = False
         ' The delimiter moves from ":" to "," within the header, then to vbTab for all data lines,
         ' so this value must be set before every load.
         FindDelimiter = ":"
@@ -96,7 +95,7 @@ Public Class DL_FromFile
                             TextBox1.ScrollToCaret()
                             TextBox1.ForeColor = Color.Black
 
-                            If LoadCorr = False Then
+                            If HeaderRead = False Then
                                 ' Find Position of the first Delimiter 
                                 FldPos = InStr(RecOneLine, FindDelimiter)
 
@@ -104,36 +103,36 @@ Public Class DL_FromFile
                                     ' Only text after the colon is kept, with any leading space.
                                     ' For "X: A,B,C", DevSN becomes " A", TytleString "B" and
                                     ' UnitsString "C".
-                                    ReadInts = Mid(RecOneLine, FldPos + 1)
+                                    RemainingStr = Mid(RecOneLine, FldPos + 1)
 
                                     FindDelimiter = ","
                                     ' Find Position of the second Delimiter 
-                                    FldPos = InStr(ReadInts, FindDelimiter)
+                                    FldPos = InStr(RemainingStr, FindDelimiter)
                                     If FldPos > 0 Then
                                         ' here get the string from between first and second delimiter = device SN
-                                        DevSN = Strings.Left(ReadInts, FldPos - 1)
+                                        DevSN = Strings.Left(RemainingStr, FldPos - 1)
                                         ' then set read String ReadRec with the rest of  what  is left after the first , delimiter
-                                        ReadRec = Mid(ReadInts, FldPos + 1)
+                                        ReadRec = Mid(RemainingStr, FldPos + 1)
                                         FldPos = InStr(ReadRec, FindDelimiter)
                                         If FldPos > 0 Then
                                             TytleString = Strings.Left(ReadRec, FldPos - 1)            ' here get the Process Variable name
                                             ' Units take everything after the second comma,
                                             ' including any further commas.
-                                            ReadInts = Mid(ReadRec, FldPos + 1)                 ' here get the Units name
-                                            If Len(ReadInts) > 0 Then
-                                                UnitsString = ReadInts
+                                            RemainingStr = Mid(ReadRec, FldPos + 1)                 ' here get the Units name
+                                            If Len(RemainingStr) > 0 Then
+                                                UnitsString = RemainingStr
                                                 FindDelimiter = vbTab
-                                                LoadCorr = True
+                                                HeaderRead = True
                                             Else
                                                 UnitsString = "No Info Available"
                                                 FindDelimiter = vbTab
-                                                LoadCorr = True
+                                                HeaderRead = True
                                             End If
                                         Else
                                             TytleString = "No Info Available"
                                             UnitsString = "No Info Available"
                                             FindDelimiter = vbTab
-                                            LoadCorr = True
+                                            HeaderRead = True
                                         End If
 
                                     Else
@@ -141,7 +140,7 @@ Public Class DL_FromFile
                                         TytleString = "No Info Available"
                                         UnitsString = "No Info Available"
                                         FindDelimiter = vbTab
-                                        LoadCorr = True
+                                        HeaderRead = True
                                     End If
                                 Else
                                     Console.WriteLine("Delimiter ':' is missing")
@@ -174,9 +173,9 @@ Public Class DL_FromFile
                                         ' The value is the whole rest of the line after the second
                                         ' tab, so "d<TAB>t<TAB>12.5" gives date "d", time "t" and
                                         ' value "12.5".
-                                        ReadInts = Mid(RecOneLine, FldPos + 1)
-                                        If Len(ReadInts) > 0 Then
-                                            DL_FromEE.allDLRecords(RecInd).PV_Value = ReadInts
+                                        RemainingStr = Mid(RecOneLine, FldPos + 1)
+                                        If Len(RemainingStr) > 0 Then
+                                            DL_FromEE.allDLRecords(RecInd).PV_Value = RemainingStr
                                         Else
                                             DL_FromEE.allDLRecords(RecInd).PV_Value = "ERROR"
                                             FileReadError = FileReadError + 1
@@ -244,7 +243,7 @@ Public Class DL_FromFile
             Dim my_date_string As String
 
             ' Rows are cleared so the chart binds only the file just loaded.
-            dtTest.Rows.Clear()
+            ChartTable.Rows.Clear()
 
             For i = 0 To (RecInd - 1)
 
@@ -262,9 +261,9 @@ Public Class DL_FromFile
                 If DL_FromEE.allDLRecords(i).PV_Value <> "ERROR" Then
                     ' Val reads only the leading number with "." as the decimal mark: "12.5 L"
                     ' gives 12.5, and text with no number gives 0.
-                    dtTest.Rows.Add(my_Date, Val(DL_FromEE.allDLRecords(i).PV_Value))
+                    ChartTable.Rows.Add(my_Date, Val(DL_FromEE.allDLRecords(i).PV_Value))
                 Else
-                    dtTest.Rows.Add(my_Date, 0.0)
+                    ChartTable.Rows.Add(my_Date, 0.0)
                 End If
             Next i
 
@@ -297,7 +296,7 @@ Public Class DL_FromFile
                     .LabelBackColor = Color.White
                     .LabelForeColor = Color.Purple
 
-                    .Points.DataBind(dtTest.DefaultView, "Date/Time", "Process Variable", Nothing)
+                    .Points.DataBind(ChartTable.DefaultView, "Date/Time", "Process Variable", Nothing)
                 End With
 
                 Button4.Text = "Close Chart"
