@@ -1,4 +1,3 @@
-Imports System
 Imports System.Collections.ObjectModel
 
 Public Class TempAlarmPanel
