@@ -294,26 +294,26 @@ Public Class LCD_Panel
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
-        Dim mask As Integer
-        Dim val As Integer
+        Dim orValue As Integer
+        Dim total As Integer
         Dim ii As Integer
 
-        val = 0
+        total = 0
         For ii = 0 To 12
             If chkMask(ii).Checked Then
                 ' Bit ii is set when box ii is checked. For example, boxes 0, 2 and 5 give 1 + 4 +
                 ' 32 = 37. Only bits 0 to 12 are built, so the value stays within 0 to 8191.
-                mask = 1 << ii
+                orValue = 1 << ii
 
             Else
-                mask = 0
+                orValue = 0
             End If
-            val = mask Or val
+            total = orValue Or total
         Next
 
         ' The cached mask is written when the command is queued, not when the device answers.
-        SendComandToTxQueue("mw,28," & val)
-        allGiDevices(MainForm.CurDevInd).LCD_Mask = val
+        SendComandToTxQueue("mw,28," & total)
+        allGiDevices(MainForm.CurDevInd).LCD_Mask = total
 
     End Sub
 

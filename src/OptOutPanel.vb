@@ -81,45 +81,45 @@ Partial Public Class OptOutPanel
     ''' send a command.
     ''' </summary>
     Private Sub cmbOptOut1_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbOptOut1.SelectionChangeCommitted
-        Dim st As String
+        Dim assignCode As String
         Select Case Me.cmbOptOut1.SelectedIndex
             Case 0
-                st = "D"
+                assignCode = "D"
             Case 1
-                st = "FL"
+                assignCode = "FL"
             Case 2
-                st = "FH"
+                assignCode = "FH"
             Case 3
-                st = "FR"
+                assignCode = "FR"
             Case 4
-                st = "T1"
+                assignCode = "T1"
             Case 5
-                st = "T2"
+                assignCode = "T2"
             Case 6
-                st = "TL"
+                assignCode = "TL"
             Case 7
-                st = "TH"
+                assignCode = "TH"
             Case 8
-                st = "TR"
+                assignCode = "TR"
             Case 9
-                st = "PL"
+                assignCode = "PL"
             Case 10
-                st = "PH"
+                assignCode = "PH"
             Case 11
-                st = "PR"
+                assignCode = "PR"
             Case 12
-                st = "DE"
+                assignCode = "DE"
             Case 13
-                st = "M"
+                assignCode = "M"
             Case Else
                 ' No selection (-1) or an unknown index falls back to "D", the code for Disabled.
-                st = "D"
+                assignCode = "D"
         End Select
 
         ' A command is sent only when the code differs from the device's cached value. For
         ' example, picking "High Flow Alarm" sends "o,1,FH".
-        If (ComPorts.allGiDevices(MainForm.CurDevInd).DigOptOut1 <> st) Then
-            ComPorts.SendComandToTxQueue("o,1," & st)
+        If (ComPorts.allGiDevices(MainForm.CurDevInd).DigOptOut1 <> assignCode) Then
+            ComPorts.SendComandToTxQueue("o,1," & assignCode)
         End If
     End Sub
 
@@ -127,42 +127,42 @@ Partial Public Class OptOutPanel
     ''' Mirror of output 1, addressed as "o,2,".
     ''' </summary>
     Private Sub cmbOptOut2_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbOptOut2.SelectionChangeCommitted
-        Dim st As String
+        Dim assignCode As String
         Select Case Me.cmbOptOut2.SelectedIndex
             Case 0
-                st = "D"
+                assignCode = "D"
             Case 1
-                st = "FL"
+                assignCode = "FL"
             Case 2
-                st = "FH"
+                assignCode = "FH"
             Case 3
-                st = "FR"
+                assignCode = "FR"
             Case 4
-                st = "T1"
+                assignCode = "T1"
             Case 5
-                st = "T2"
+                assignCode = "T2"
             Case 6
-                st = "TL"
+                assignCode = "TL"
             Case 7
-                st = "TH"
+                assignCode = "TH"
             Case 8
-                st = "TR"
+                assignCode = "TR"
             Case 9
-                st = "PL"
+                assignCode = "PL"
             Case 10
-                st = "PH"
+                assignCode = "PH"
             Case 11
-                st = "PR"
+                assignCode = "PR"
             Case 12
-                st = "DE"
+                assignCode = "DE"
             Case 13
-                st = "M"
+                assignCode = "M"
             Case Else
-                st = "D"
+                assignCode = "D"
         End Select
 
-        If (ComPorts.allGiDevices(MainForm.CurDevInd).DigOptOut2 <> st) Then
-            ComPorts.SendComandToTxQueue("o,2," & st)
+        If (ComPorts.allGiDevices(MainForm.CurDevInd).DigOptOut2 <> assignCode) Then
+            ComPorts.SendComandToTxQueue("o,2," & assignCode)
         End If
     End Sub
 

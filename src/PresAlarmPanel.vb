@@ -74,7 +74,7 @@ Partial Public Class PresAlarmPanel
 
     Private Sub ExececuteMethodButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExececuteMethodButton.Click
         Dim cmd As String
-        Dim newval_i As Double
+        Dim newval_d As Double
         Dim newval_s As String
         ' If the limits fail, nothing at all is sent.
         If CheckLimits(txtAlarmHPL.Text, txtAlarmLPL.Text) Then
@@ -84,13 +84,13 @@ Partial Public Class PresAlarmPanel
             If Val(txtAlarmHPL.Text) <> Val(allGiDevices(MainForm.CurDevInd).HighPresAlarmLimit) Then
                 ' 1 PSI is 6894.757 Pa, so 100 PSI is sent as "pa,h,689475.7". The 1000 PSI cap
                 ' keeps it to seven integer digits, within the format.
-                newval_i = Val(txtAlarmHPL.Text) * 6894.757 'convert to Pa
-                newval_s = newval_i.ToString("#######.#;;0", Globalization.CultureInfo.InvariantCulture)
+                newval_d = Val(txtAlarmHPL.Text) * 6894.757 'convert to Pa
+                newval_s = newval_d.ToString("#######.#;;0", Globalization.CultureInfo.InvariantCulture)
                 SendComandToTxQueue("pa,h," + newval_s)
             End If
             If Val(txtAlarmLPL.Text) <> Val(allGiDevices(MainForm.CurDevInd).LowPresAlarmLimit) Then
-                newval_i = Val(txtAlarmLPL.Text) * 6894.757 'convert to Pa
-                newval_s = newval_i.ToString("#######.#;;0", Globalization.CultureInfo.InvariantCulture)
+                newval_d = Val(txtAlarmLPL.Text) * 6894.757 'convert to Pa
+                newval_s = newval_d.ToString("#######.#;;0", Globalization.CultureInfo.InvariantCulture)
                 SendComandToTxQueue("pa,l," + newval_s)
             End If
             If RadioButton1.Checked Then

@@ -108,10 +108,10 @@ Public Class PulseOutput
     '  ------------------------------------------------------------------------------------
     Private Sub ExececuteMethodButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExececuteMethodButton.Click
 
-        Dim kk As Integer
+        Dim activeTime As Integer
         Dim M_sel As String
         Dim strNewAlarmPV As String
-        Dim strTemp2 As String
+        Dim strUnitsPerPulse As String
 
 
         ' Process variable and units per pulse travel in one "p,c" command, so a change to either
@@ -122,11 +122,11 @@ Public Class PulseOutput
             Else
                 strNewAlarmPV = "M"
             End If
-            strTemp2 = txtAlarmHFL.Text
-            If ComPorts.IsPlainNumber(strTemp2) Then
-                ComPorts.SendComandToTxQueue("p,c," & strNewAlarmPV & "," & strTemp2)
+            strUnitsPerPulse = txtAlarmHFL.Text
+            If ComPorts.IsPlainNumber(strUnitsPerPulse) Then
+                ComPorts.SendComandToTxQueue("p,c," & strNewAlarmPV & "," & strUnitsPerPulse)
             Else
-                MessageBox.Show("Pulse Output Units per Pulse has to be a number: " & strTemp2 & vbCrLf & _
+                MessageBox.Show("Pulse Output Units per Pulse has to be a number: " & strUnitsPerPulse & vbCrLf & _
                                 "Please correct settings and try again!")
             End If
 
@@ -144,11 +144,11 @@ Public Class PulseOutput
 
         ' This compares text, so "0100" against a stored "100" still counts as a change.
         If (ComPorts.allGiDevices(MainForm.CurDevInd).POActiveTime <> txtAlarmLFL.Text) Then
-            kk = Val(txtAlarmLFL.Text)
+            activeTime = Val(txtAlarmLFL.Text)
             ' Only whole numbers are taken, so empty text, "9.6" or "120x" is rejected too. The
             ' range 10 to 13000 is inclusive. On rejection only the active time is held back; any
             ' "p,c" or mode command above is already queued.
-            If Integer.TryParse(txtAlarmLFL.Text, kk) AndAlso (kk >= 10 And kk <= 13000) Then
+            If Integer.TryParse(txtAlarmLFL.Text, activeTime) AndAlso (activeTime >= 10 And activeTime <= 13000) Then
                 ComPorts.SendComandToTxQueue("p,t," & txtAlarmLFL.Text)
 
             Else
@@ -190,23 +190,23 @@ Public Class PulseOutput
     Private Sub cmbFlowAlarmPV_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbFlowAlarmPV.SelectedIndexChanged
         Dim newstr As String
         Dim index As Integer
-        Dim strTemp As String
+        Dim strFlowUnits As String
 
         If (cmbFlowAlarmPV.SelectedIndex = 0) Then
-            strTemp = ComPorts.allGiDevices(MainForm.CurDevInd).VolFlowUnits
+            strFlowUnits = ComPorts.allGiDevices(MainForm.CurDevInd).VolFlowUnits
             ' Keeps the part before the first "/", e.g. "gal/min" becomes "gal/pulse".
-            index = InStr(strTemp, "/")
+            index = InStr(strFlowUnits, "/")
             If (index > 0) Then
-                newstr = Microsoft.VisualBasic.Left(strTemp, index - 1)
+                newstr = Microsoft.VisualBasic.Left(strFlowUnits, index - 1)
                 lblHFU.Text = newstr & "/pulse"
             Else
                 lblHFU.Text = "%F.S.*s/pulse"
             End If
         Else
-            strTemp = ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits
-            index = InStr(strTemp, "/")
+            strFlowUnits = ComPorts.allGiDevices(MainForm.CurDevInd).MassFlowUnits
+            index = InStr(strFlowUnits, "/")
             If (index > 0) Then
-                newstr = Microsoft.VisualBasic.Left(strTemp, index - 1)
+                newstr = Microsoft.VisualBasic.Left(strFlowUnits, index - 1)
                 lblHFU.Text = newstr & "/pulse"
             Else
                 lblHFU.Text = "unit/pulse"

@@ -236,7 +236,7 @@ Public Class SEM_Panel
 
     Private Sub cmdSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSet.Click
         Dim i As Integer
-        Dim sDataWrite, tempStr As String
+        Dim sDataWrite, sHex As String
         Dim orValue As Integer, total As Integer
         total = 0
 
@@ -247,21 +247,21 @@ Public Class SEM_Panel
             total = orValue Or total
         Next
         ' Hex returns uppercase digits with no leading zeros, so 5 gives "5".
-        tempStr = Hex(total)
+        sHex = Hex(total)
 
         ' The value is padded to exactly four hex digits: "5" becomes "0x0005" and "8005" stays
         ' "0x8005". Since the total is at most &HFFFF, the Else branch never gets more than four
         ' digits.
-        If Len(tempStr) = 0 Then
+        If Len(sHex) = 0 Then
             sDataWrite = "0x0000"
-        ElseIf Len(tempStr) = 1 Then
-            sDataWrite = "0x000" & tempStr
-        ElseIf Len(tempStr) = 2 Then
-            sDataWrite = "0x00" & tempStr
-        ElseIf Len(tempStr) = 3 Then
-            sDataWrite = "0x0" & tempStr
+        ElseIf Len(sHex) = 1 Then
+            sDataWrite = "0x000" & sHex
+        ElseIf Len(sHex) = 2 Then
+            sDataWrite = "0x00" & sHex
+        ElseIf Len(sHex) = 3 Then
+            sDataWrite = "0x0" & sHex
         Else
-            sDataWrite = "0x" & tempStr
+            sDataWrite = "0x" & sHex
         End If
 
         ' The command sent takes the form "sl,m,0x8005".

@@ -178,29 +178,29 @@ Public Class TempAlarmPanel
     ''' </summary>
     Private Function CheckLimits(HiLimit As String, LowLimit As String) As Boolean
         Dim bRes As Boolean
-        Dim sHiLimit As Double
-        Dim sLowLimit As Double
+        Dim dHiLimit As Double
+        Dim dLowLimit As Double
 
         bRes = True
 
-        sHiLimit = Val(HiLimit)
-        sLowLimit = Val(LowLimit)
+        dHiLimit = Val(HiLimit)
+        dLowLimit = Val(LowLimit)
 
-        If sHiLimit > 260 Or sLowLimit > 260 Then
+        If dHiLimit > 260 Or dLowLimit > 260 Then
             MessageBox.Show("Temperature Alarm Limits Values more than 260 deg C: " & HiLimit & "   " & LowLimit & vbCrLf & _
                              "Please correct settings and try again!")
             bRes = False
             Return bRes
         End If
 
-        If sHiLimit < -20.1 Or sLowLimit < -20.1 Then
+        If dHiLimit < -20.1 Or dLowLimit < -20.1 Then
             MessageBox.Show("Temperature Alarm Limits Values less than -20.1 deg C: " & HiLimit & "   " & LowLimit & vbCrLf & _
                               "Please correct settings and try again!")
             bRes = False
             Return bRes
         End If
 
-        If sLowLimit >= sHiLimit Then
+        If dLowLimit >= dHiLimit Then
             MessageBox.Show("Value of the High Alarm Limit has to be more than Values of the Low Alarm Limit: " & HiLimit & "   " & LowLimit & vbCrLf & _
                               "Please correct settings and try again!")
             bRes = False
