@@ -77,10 +77,10 @@ Partial Public Class Oil_Panel
         ' Val reads the leading number and ignores the rest, so empty text counts as 0 and "12x"
         ' counts as 12. Nothing is sent unless some value differs from the device's stored one and
         ' all three are numbers that pass CheckLimits.
-        If (API_Values_Changed(CDbl(Val(TextBox1.Text)), CDbl(Val(TextBox2.Text)), CDbl(Val(TextBox3.Text)))) Then
+        If (API_Values_Changed(Val(TextBox1.Text), Val(TextBox2.Text), Val(TextBox3.Text))) Then
             If Not {TextBox1, TextBox2, TextBox3}.All(Function(t) ComPorts.IsPlainNumber(t.Text)) Then
                 MessageBox.Show("Values have to be numbers: " & TextBox1.Text & "   " & TextBox2.Text & "   " & TextBox3.Text & vbCrLf & "Please correct settings and try again!")
-            ElseIf (CheckLimits(CDbl(Val(TextBox1.Text)), CDbl(Val(TextBox2.Text)), CDbl(Val(TextBox3.Text)))) Then
+            ElseIf (CheckLimits(Val(TextBox1.Text), Val(TextBox2.Text), Val(TextBox3.Text))) Then
 
                 ' The raw text is sent, not the parsed Double, so the device gets what was typed;
                 ' "850.50" stays "850.50".
@@ -101,15 +101,15 @@ Partial Public Class Oil_Panel
     ''' </summary>
     Private Function API_Values_Changed(ByVal Density As Double, ByVal K0 As Double, ByVal K1 As Double) As Boolean
         API_Values_Changed = False
-        If (Density <> CDbl(Val(ComPorts.allGiDevices(MainForm.CurDevInd).API_Dens))) Then
+        If (Density <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).API_Dens)) Then
             API_Values_Changed = True
             Exit Function
         End If
-        If (K0 <> CDbl(Val(ComPorts.allGiDevices(MainForm.CurDevInd).API_K0))) Then
+        If (K0 <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).API_K0)) Then
             API_Values_Changed = True
             Exit Function
         End If
-        If (K1 <> CDbl(Val(ComPorts.allGiDevices(MainForm.CurDevInd).API_K1))) Then
+        If (K1 <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).API_K1)) Then
             API_Values_Changed = True
             Exit Function
         End If
