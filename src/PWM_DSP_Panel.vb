@@ -65,7 +65,6 @@ Public Class PWM_DSP_Panel
 
         Dim SamplNum_str As String      ' Number of samples [string]
         Dim TimeLimit_str As String     ' Time Limit string
-        Dim index_str As String         ' Index string
         Dim NumOfSettings As Integer = 0    ' Total number of parameters that have been changed
 
         ' Verify that NRF settings have changed
@@ -84,31 +83,23 @@ Public Class PWM_DSP_Panel
         End If
         ' Verify that Source Frequency has changed
         If CStr(ComboBox1.SelectedIndex) <> allGiDevices(MainForm.CurDevInd).PWM_VortexFreqSource Then
-            index_str = ComboBox1.SelectedIndex
-
-            SendComandToTxQueue("pw" & "," & "v" & "," & index_str)
+            SendComandToTxQueue("pw" & "," & "v" & "," & ComboBox1.SelectedIndex)
             NumOfSettings += 1
         End If
         ' Val turns the stored text into a number, so a stored "500" matches a control value of
         ' 500 and nothing is resent.
         If CDbl(numPMInterval.Value) <> Val(allGiDevices(MainForm.CurDevInd).PWM_PulseMeasureInt) Then
-            SamplNum_str = numPMInterval.Value
-
-            SendComandToTxQueue("pw" & "," & "i" & "," & SamplNum_str)
+            SendComandToTxQueue("pw" & "," & "i" & "," & numPMInterval.Value)
 
             NumOfSettings += 1
         End If
         If CDbl(numFlowDamp.Value) <> Val(allGiDevices(MainForm.CurDevInd).PWM_FlowDamping) Then
-            SamplNum_str = numFlowDamp.Value
-
-            SendComandToTxQueue("pw" & "," & "d" & "," & SamplNum_str)
+            SendComandToTxQueue("pw" & "," & "d" & "," & numFlowDamp.Value)
 
             NumOfSettings += 1
         End If
         If CDbl(numTurbWin.Value) <> Val(allGiDevices(MainForm.CurDevInd).PWM_TurbWindow) Then
-            SamplNum_str = numTurbWin.Value
-
-            SendComandToTxQueue("pw" & "," & "w" & "," & SamplNum_str)
+            SendComandToTxQueue("pw" & "," & "w" & "," & numTurbWin.Value)
 
             NumOfSettings += 1
         End If

@@ -74,11 +74,7 @@ Public Class TempAlarmPanel
     ''' </summary>
     Private Sub UpdateParameters()
 
-        Dim CommandToSend As String
-
-        CommandToSend = "ta,s"
-
-        Call ComPorts.SendComandToTxQueue(CommandToSend)
+        Call ComPorts.SendComandToTxQueue("ta,s")
 
     End Sub
 
@@ -111,7 +107,6 @@ Public Class TempAlarmPanel
     Private Sub ExececuteMethodButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExececuteMethodButton.Click
 
         Dim CommandToSend As String
-        Dim TempAlarmCmd As String
         Dim TempAlarmModeCmd As String
 
         ' Nothing is sent unless both limits pass. Each value below is queued only when it differs
@@ -121,14 +116,12 @@ Public Class TempAlarmPanel
             ' Val on both sides makes "25" and "25.0" compare equal, so no command is queued for
             ' that case.
             If Val(txtAlarmHTL.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).HighTempAlarmLimit) Then
-                TempAlarmCmd = txtAlarmHTL.Text
-                CommandToSend = "ta,h," + TempAlarmCmd
+                CommandToSend = "ta,h," + txtAlarmHTL.Text
                 Call ComPorts.SendComandToTxQueue(CommandToSend)
             End If
 
             If Val(txtAlarmLTL.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).LowTempAlarmLimit) Then
-                TempAlarmCmd = txtAlarmLTL.Text
-                CommandToSend = "ta,l," + TempAlarmCmd
+                CommandToSend = "ta,l," + txtAlarmLTL.Text
                 Call ComPorts.SendComandToTxQueue(CommandToSend)
             End If
 

@@ -91,15 +91,13 @@ Partial Public Class Total2Panel
 
             End If
 
-            Dim StartTotalCommand As String
             ' The field is in percent of full scale but is sent as a fraction with at most three
             ' decimals, e.g. 87.5 is sent as ".875", 87.56 as ".876" and 0 as "0".
             Dim StartTotalAmount As String = (Val(txtAlarmHFL.Text) / 100).ToString("#.###;;0", Globalization.CultureInfo.InvariantCulture)
             Dim VolumeLimit As String = txtAlarmLFL.Text
 
             If (CheckLimits(StartTotalAmount)) Then
-                StartTotalCommand = "t,2," & PVChar & "," & StartTotalAmount & "," & VolumeLimit
-                ComPorts.SendComandToTxQueue(StartTotalCommand) 'set start value
+                ComPorts.SendComandToTxQueue("t,2," & PVChar & "," & StartTotalAmount & "," & VolumeLimit) 'set start value
             Else
                 Exit Sub
             End If
