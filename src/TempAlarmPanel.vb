@@ -80,7 +80,7 @@ Public Class TempAlarmPanel
 
 #End Region
 
-    'Handles txt Protection Value:
+    'Key filter for the high limit text box:
     Private Sub txtAlarmHTL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlarmHTL.KeyPress
 
 
@@ -93,7 +93,7 @@ Public Class TempAlarmPanel
         If (keyascii = 0) Then e.Handled = True
     End Sub
 
-    'Handles txt Protection Value:
+    'Key filter for the low limit text box:
     Private Sub txtAlarmLTL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlarmLTL.KeyPress
 
 
