@@ -1,4 +1,3 @@
-Imports System
 Imports System.Collections.ObjectModel
 
 Public Class TempAlarmPanel
@@ -75,17 +74,13 @@ Public Class TempAlarmPanel
     ''' </summary>
     Private Sub UpdateParameters()
 
-        Dim CommandToSend As String
-
-        CommandToSend = "ta,s"
-
-        Call ComPorts.SendComandToTxQueue(CommandToSend)
+        Call ComPorts.SendComandToTxQueue("ta,s")
 
     End Sub
 
 #End Region
 
-    'Handles txt Protection Value:
+    'Key filter for the high limit text box:
     Private Sub txtAlarmHTL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlarmHTL.KeyPress
 
 
@@ -98,7 +93,7 @@ Public Class TempAlarmPanel
         If (keyascii = 0) Then e.Handled = True
     End Sub
 
-    'Handles txt Protection Value:
+    'Key filter for the low limit text box:
     Private Sub txtAlarmLTL_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlarmLTL.KeyPress
 
 
@@ -112,7 +107,6 @@ Public Class TempAlarmPanel
     Private Sub ExececuteMethodButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExececuteMethodButton.Click
 
         Dim CommandToSend As String
-        Dim TempAlarmCmd As String
         Dim TempAlarmModeCmd As String
 
         ' Nothing is sent unless both limits pass. Each value below is queued only when it differs
@@ -122,14 +116,12 @@ Public Class TempAlarmPanel
             ' Val on both sides makes "25" and "25.0" compare equal, so no command is queued for
             ' that case.
             If Val(txtAlarmHTL.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).HighTempAlarmLimit) Then
-                TempAlarmCmd = txtAlarmHTL.Text
-                CommandToSend = "ta,h," + TempAlarmCmd
+                CommandToSend = "ta,h," + txtAlarmHTL.Text
                 Call ComPorts.SendComandToTxQueue(CommandToSend)
             End If
 
             If Val(txtAlarmLTL.Text) <> Val(ComPorts.allGiDevices(MainForm.CurDevInd).LowTempAlarmLimit) Then
-                TempAlarmCmd = txtAlarmLTL.Text
-                CommandToSend = "ta,l," + TempAlarmCmd
+                CommandToSend = "ta,l," + txtAlarmLTL.Text
                 Call ComPorts.SendComandToTxQueue(CommandToSend)
             End If
 
@@ -179,29 +171,29 @@ Public Class TempAlarmPanel
     ''' </summary>
     Private Function CheckLimits(HiLimit As String, LowLimit As String) As Boolean
         Dim bRes As Boolean
-        Dim sHiLimit As Double
-        Dim sLowLimit As Double
+        Dim dHiLimit As Double
+        Dim dLowLimit As Double
 
         bRes = True
 
-        sHiLimit = Val(HiLimit)
-        sLowLimit = Val(LowLimit)
+        dHiLimit = Val(HiLimit)
+        dLowLimit = Val(LowLimit)
 
-        If sHiLimit > 260 Or sLowLimit > 260 Then
+        If dHiLimit > 260 Or dLowLimit > 260 Then
             MessageBox.Show("Temperature Alarm Limits Values more than 260 deg C: " & HiLimit & "   " & LowLimit & vbCrLf & _
                              "Please correct settings and try again!")
             bRes = False
             Return bRes
         End If
 
-        If sHiLimit < -20.1 Or sLowLimit < -20.1 Then
+        If dHiLimit < -20.1 Or dLowLimit < -20.1 Then
             MessageBox.Show("Temperature Alarm Limits Values less than -20.1 deg C: " & HiLimit & "   " & LowLimit & vbCrLf & _
                               "Please correct settings and try again!")
             bRes = False
             Return bRes
         End If
 
-        If sLowLimit >= sHiLimit Then
+        If dLowLimit >= dHiLimit Then
             MessageBox.Show("Value of the High Alarm Limit has to be more than Values of the Low Alarm Limit: " & HiLimit & "   " & LowLimit & vbCrLf & _
                               "Please correct settings and try again!")
             bRes = False
