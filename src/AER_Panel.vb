@@ -40,7 +40,7 @@ Public Class AER_Panel
     ''' Layout is suspended while the 64 table controls are added, so the table is not laid out
     ''' again after each one. Update repaints before the read commands are queued.
     ''' </summary>
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub AER_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "Alarm Events Register"
         InitializeUserControls()

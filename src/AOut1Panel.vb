@@ -30,9 +30,9 @@ Public Class AOut1Panel
     End Function ' End GetInstance
 
     ' ----------------------------------------------------------------------------
-    '   Private Sub AOut1Panel.FindDirectories_Load
+    '   Private Sub AOut1Panel.AOut1Panel_Load
     ' ----------------------------------------------------------------------------
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub AOut1Panel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.SuspendLayout()
         GroupBox2.Text = "Analog 4-20 mA #1"
@@ -46,7 +46,7 @@ Public Class AOut1Panel
         SetUpCompleted = True
 
 
-    End Sub ' End FindDirectories_Load
+    End Sub ' End AOut1Panel_Load
 
     ' ----------------------------------------------------------------------------
     '   Private Sub AOut1Panel.InitializeUserControls

@@ -21,7 +21,7 @@ Public Class CalibrationPanel
 
     End Sub
  
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub CalibrationPanel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
 
         GroupBox2.Text = "Calibration Parameters"

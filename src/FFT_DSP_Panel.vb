@@ -24,7 +24,7 @@ Public Class FFT_DSP_Panel
     End Function
 #Region "Methods"
 
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FFT_DSP_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "FFT DSP Parameters"
         Call InitializeUserControls()

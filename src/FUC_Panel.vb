@@ -18,7 +18,7 @@ Public Class FUC_Panel
     ''' <summary>
     ''' SetUpCompleted turns True only after the first three reads are queued.
     ''' </summary>
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FUC_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Me.SuspendLayout()
         GroupBox2.Text = "Flowing Units Conditions"

@@ -30,7 +30,7 @@ Public Class FlowAlarmPanel
     End Function
 
 
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FlowAlarmPanel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.SuspendLayout()
         MyBase.GroupBox2.Text = "Flow Alarm"
         Me.ExececuteMethodButton.Visible = True

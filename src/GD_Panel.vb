@@ -20,7 +20,7 @@ Public Class GD_Panel
     ''' SetUpCompleted turns True only after the read requests are queued, not after their replies
     ''' arrive.
     ''' </summary>
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub GD_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         SuspendLayout()
         GroupBox2.Text = "Goyal-Dorais (Other Liquids)"
         InitializeUserControls()

@@ -27,7 +27,7 @@ Public Class LCD_Panel
         Return panelInstance
     End Function
 
-    Private Sub FindDirectories_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub LCD_Panel_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         SuspendLayout()
 

@@ -18,7 +18,7 @@ Partial Public Class MainForm
 
     Public WithEvents lblRs As System.Windows.Forms.Label
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Show()
 

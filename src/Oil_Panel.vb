@@ -40,7 +40,7 @@ Partial Public Class Oil_Panel
     ''' The "ap" read is queued only after layout is done. SetUpCompleted turns True only once that
     ''' request is queued.
     ''' </summary>
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Oil_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         SuspendLayout()
         Me.GroupBox2.Text = "Oils: API 2540"

@@ -35,7 +35,7 @@ Partial Public Class OptOutPanel
 
 #Region "Initialize Form"
     Friend SetUpCompleted As Boolean = False
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub OptOutPanel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SuspendLayout()
         Me.GroupBox2.Text = "Digital Optically Isolated Outputs Assignment"
         ' Assignments are sent as soon as a selection is committed, so the Execute button is

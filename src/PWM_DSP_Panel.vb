@@ -27,7 +27,7 @@ Public Class PWM_DSP_Panel
         Return panelInstance
     End Function
     ' -----------------------------------------------------------------------------------------------------------------
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PWM_DSP_Panel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.SuspendLayout()
         GroupBox2.Text = "PWM DSP Parameters"

@@ -22,7 +22,7 @@ Partial Public Class PresAlarmPanel
         Return panelInstance
     End Function
 
-    Private Sub FindDirectories_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PresAlarmPanel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "Pressure Alarm"
         ExececuteMethodButton.Visible = True

@@ -21,7 +21,7 @@ Public Class PulseOutput
     End Function
 
     '--------------------------------------------------------------------------------
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PulseOutput_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         GroupBox2.Text = "Pulse Output"
         ExececuteMethodButton.Visible = True

@@ -23,7 +23,7 @@ Public Class SEM_Panel
     ''' Controls are built inside SuspendLayout so the table lays out once. The read request is
     ''' queued only after the controls exist, and SetUpCompleted turns True only after that.
     ''' </summary>
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SEM_Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "System Events Mask Register"
         InitializeUserControls()

@@ -32,7 +32,7 @@ Public Class TempAlarmPanel
 
 #Region "On form load stuff"
 
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub TempAlarmPanel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         Call Me.SuspendLayout()

@@ -19,7 +19,7 @@ Partial Public Class Total2Panel
         End If
         Return panelInstance
     End Function
-    Private Sub FindDirectories_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Total2Panel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.SuspendLayout()
         Me.GroupBox2.Text = "Totalizer #2"
 
