@@ -11,7 +11,7 @@ Public Class DL_FromFile
     Friend UnitsString As String = "litr/min"
     Friend DevSN As String = " "
     Public Chart_Active As Boolean = False
-    Public PI_Loaded As Boolean = False
+    Public DL_Loaded As Boolean = False
     Friend FileReadError As Integer = 0
     Friend RecInd As Integer = 0
 
@@ -205,7 +205,7 @@ Public Class DL_FromFile
                                 ' below.
                                 If FileReadError > 3 Then
                                     MessageBox.Show("Not Supported format of the Data Log File: Log Data are missing!" & vbCrLf & "Select only file with .VDL extension!Click [OK] to continue.", "System Monitor")
-                                    PI_Loaded = False
+                                    DL_Loaded = False
                                     Button4.Enabled = False
                                     If (fileStream IsNot Nothing) Then
                                         fileStream.Close()
@@ -234,7 +234,7 @@ Public Class DL_FromFile
 
             If RecInd > 0 Then
                 ' View Chart is enabled only after at least one data line has been read.
-                PI_Loaded = True
+                DL_Loaded = True
                 Button4.Enabled = True
             End If
 
@@ -278,7 +278,7 @@ Public Class DL_FromFile
         Dim my_title As String
 
         If Not Chart_Active Then
-            If PI_Loaded Then
+            If DL_Loaded Then
                 ' With the example header this gives " A:  B   [C]".
                 my_title = DevSN & ":  " & TytleString & "   [" & UnitsString & "]"
 
