@@ -21,8 +21,9 @@ Partial Public Class ComPorts
         result = False
         delimiter = ":"
         panelNotLoaded = False
-        ' panelNotLoaded is True when no OtherGasPanel is open. Every "If Not panelNotLoaded" below touches the panel only
-        ' when it exists, so replies are still parsed and stored with the panel closed.
+        ' panelNotLoaded is True when no OtherGasPanel is open. Every "If Not panelNotLoaded" below
+        ' touches the panel only when it exists, so replies are still parsed and stored with the
+        ' panel closed.
         panelNotLoaded = OtherGasPanel.panelInstance Is Nothing
 
         Dim RemainingStr As String
@@ -266,8 +267,8 @@ Partial Public Class ComPorts
         result = False
         delimiter = ":"
         panelNotLoaded = False
-        ' As in Process_OG_Message, panelNotLoaded is True when no NG_Panel is open, and the panel is only
-        ' written when it exists.
+        ' As in Process_OG_Message, panelNotLoaded is True when no NG_Panel is open, and the panel is
+        ' only written when it exists.
         panelNotLoaded = NG_Panel.panelInstance Is Nothing
 
         Dim RemainingStr As String
@@ -483,8 +484,8 @@ Partial Public Class ComPorts
         result = False
         delimiter = ":"
         panelNotLoaded = False
-        ' panelNotLoaded is True when no DT_Panel is open. Date and time are only shown, never stored in
-        ' allGiDevices, so with the panel closed they are parsed and dropped.
+        ' panelNotLoaded is True when no DT_Panel is open. Date and time are only shown, never stored
+        ' in allGiDevices, so with the panel closed they are parsed and dropped.
         panelNotLoaded = DT_Panel.panelInstance Is Nothing
 
         Dim RemainingStr As String
@@ -563,7 +564,8 @@ Partial Public Class ComPorts
         result = False
         delimiter = ":"
         panelNotLoaded = False
-        ' panelNotLoaded is True when no AER_Panel is open. The labels are only updated when the panel exists.
+        ' panelNotLoaded is True when no AER_Panel is open. The labels are only updated when the
+        ' panel exists.
         panelNotLoaded = AER_Panel.panelInstance Is Nothing
 
 
@@ -582,8 +584,8 @@ Partial Public Class ComPorts
                         If Len(fieldText) > 0 Then
                             ' The "&H" prefix makes CInt read the data as hexadecimal. Text that
                             ' is not hex makes CInt throw instead of returning False, even when
-                            ' the panel is closed, because the conversion comes before the panelNotLoaded
-                            ' check.
+                            ' the panel is closed, because the conversion comes before the
+                            ' panelNotLoaded check.
                             fieldText = "&H" & fieldText
                             data = CInt(fieldText)
                             If Not panelNotLoaded Then
@@ -690,8 +692,8 @@ Partial Public Class ComPorts
         result = False
         delimiter = ":"
         panelNotLoaded = False
-        ' The same AER_Panel carries both the error labels and the mask check boxes. panelNotLoaded is True
-        ' when it is not open.
+        ' The same AER_Panel carries both the error labels and the mask check boxes. panelNotLoaded is
+        ' True when it is not open.
         panelNotLoaded = AER_Panel.panelInstance Is Nothing
 
 
